@@ -249,10 +249,9 @@ Public Class clsXero
 #Region "ManualJournals"
     Public Function GetManualJournalsByDateRange(ByVal dtStartDate As DateTime, ByVal dtEndDate As DateTime) As List(Of ManualJournal)
         Try
-            ' Only the start date is put into the filter, and only its year, month and day, so the
-            ' time of day is dropped. The comparison is strict, so journals dated at midnight on
-            ' the start day are not returned.
-            Dim objReport As List(Of ManualJournal) = m_xeroAPICore.ManualJournals.Where("Date > DateTime(" & dtStartDate.Year & "," & dtStartDate.Month & "," & dtStartDate.Day & ")").Find().ToList
+            ' Only year, month and day of each bound are used, so the time of day is dropped. Both
+            ' comparisons are strict, so journals dated at midnight on either day are not returned.
+            Dim objReport As List(Of ManualJournal) = m_xeroAPICore.ManualJournals.Where("Date > DateTime(" & dtStartDate.Year & "," & dtStartDate.Month & "," & dtStartDate.Day & ") && Date < DateTime(" & dtEndDate.Year & "," & dtEndDate.Month & "," & dtEndDate.Day & ")").Find().ToList
             Return objReport
         Catch vex As ValidationException
             Throw vex
