@@ -22,33 +22,19 @@ namespace Xero.Api.Infrastructure.Exceptions
 
 namespace Xero.Api.Infrastructure.OAuth
 {
-    /// <summary>The application's consumer key and secret.</summary>
+    /// <summary>The application's consumer key and secret; the in-process service signs nothing, so they are not kept.</summary>
     public class Consumer
     {
-        public Consumer(string key, string secret)
-        {
-            Key = key;
-            Secret = secret;
-        }
-
-        internal string Key { get; }
-        internal string Secret { get; }
+        public Consumer(string key, string secret) { }
     }
 }
 
 namespace Xero.Api.Example.Applications.Private
 {
-    /// <summary>A private application's signing certificate, by path and password.</summary>
+    /// <summary>A private application's signing certificate, by path and password; the in-process service signs nothing, so they are not kept.</summary>
     public class PrivateAuthenticator
     {
-        public PrivateAuthenticator(string certificatePath, string certificatePassword)
-        {
-            CertificatePath = certificatePath;
-            CertificatePassword = certificatePassword;
-        }
-
-        internal string CertificatePath { get; }
-        internal string CertificatePassword { get; }
+        public PrivateAuthenticator(string certificatePath, string certificatePassword) { }
     }
 
     /// <summary>The application's settings, read from the appSettings of the program's .config file.</summary>
