@@ -13,7 +13,7 @@ Public Class DeliveryDataReader
 
     private sub init_reader()
         Initialize
-        dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), AppConfig.Configuration.ConnectionString)       
+        dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)       
         m_Disposed = False
 
     End sub

@@ -80,7 +80,7 @@ Public Class DeliveryViewDataAdapter
     Private m_StateName As String
     Private m_SuburbPostcode As String
     Private m_DeliveryInstructions As String
-    Private dsDefault As New Deklarit.Data.DataStore(New SqlServerHandler(), AppConfig.Configuration.ConnectionString)
+    Private dsDefault As New Deklarit.Data.DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     Private resourceManager As System.Resources.ResourceManager
 
     Private connDeliveryDetailsSelect1 As ReadOnlyConnection

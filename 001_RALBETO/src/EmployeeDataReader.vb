@@ -24,7 +24,7 @@ Public Class EmployeeDataReader
 
     Private Sub init_reader()
         Initialize()
-        dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, DeklaritLibrary.Configuration.ConnectionString)
+        dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
         ' Clearing the flag on every open lets the same instance be disposed again after it is
         ' reopened.
         m_Disposed = False

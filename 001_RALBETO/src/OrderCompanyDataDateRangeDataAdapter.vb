@@ -108,7 +108,7 @@ Public Class OrderCompanyDataDateRangeDataAdapter
         "T1.[OrderReady]"}
 
     ' string resource manager
-    Private resourceManager As ResourceManager
+    Private resourceManager As System.Resources.ResourceManager
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As DataTable() Implements System.Data.IDataAdapter.FillSchema
         Dim adapters(dataSet.Tables.Count) As DataTable

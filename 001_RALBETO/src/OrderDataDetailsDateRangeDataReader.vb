@@ -73,7 +73,7 @@ Public Class OrderDataDetailsDateRangeDataReader
         Initialize()
 
         orderString = GetOrderString(Order)
-        dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), AppConfig.Configuration.ConnectionString)
+        dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
         m_Disposed = False
     End Sub
 

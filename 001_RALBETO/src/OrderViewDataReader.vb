@@ -13,7 +13,7 @@ Public Class OrderViewDataReader
 
    Private Sub init_reader()
       Initialize()
-      dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), AppConfig.Configuration.ConnectionString)
+      dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
       m_Disposed = False
    End Sub
    Public Function Open(ByVal lngOrderID As Integer, ByVal strOrderNo As String, _
