@@ -25,13 +25,13 @@ namespace Deklarit.Data
 
         /// <summary>
         /// The caller's connection string names the file ("Data Source=file"); a wait for another
-        /// session's lock is bounded by "Default Timeout" (seconds), 5 unless given.
+        /// session's lock is bounded by "Default Timeout" (seconds), 2 unless given.
         /// </summary>
         private static string ToSqlite(string connectionString)
         {
             var builder = new SqliteConnectionStringBuilder(connectionString ?? "");
             if (!builder.ContainsKey("Default Timeout"))
-                builder.DefaultTimeout = 5;
+                builder.DefaultTimeout = 2;
             return builder.ConnectionString;
         }
 
