@@ -341,7 +341,7 @@ Public Class AccountingExport2DataAdapter
 
     Public Overridable Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IAccountingExport2DataAdapter.Fill
         ' A typed data set is filled in place.
-        Me.AccountingExport2Set = CType(dataSet, AccountingExport2DataSet)
+        Me.AccountingExport2Set = TryCast(dataSet, AccountingExport2DataSet)
         If Not Me.AccountingExport2Set Is Nothing Then
             Return Fill(Me.AccountingExport2Set)
         Else
@@ -353,7 +353,7 @@ Public Class AccountingExport2DataAdapter
     End Function
 
     Public Overridable Function FillPage(ByVal dataSet As System.Data.DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IAccountingExport2DataAdapter.FillPage
-        Me.AccountingExport2Set = CType(dataSet, AccountingExport2DataSet)
+        Me.AccountingExport2Set = TryCast(dataSet, AccountingExport2DataSet)
         If Not Me.AccountingExport2Set Is Nothing Then
             Return FillPage(Me.AccountingExport2Set, startRow, maxRows)
         Else
@@ -436,6 +436,8 @@ Public Class AccountingExport2DataAdapter
                     "yeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[Compan" & _
                     "yID]) WHERE " & Me.filterString & " (T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndCh" & _
                     "eckoutDate) AND (T3.[CompanyCustomText5] <> 'Y')" & Me.orderString & ")" & Me.orderString & ")" & Me.orderString & ""
+                ' The query has already left out the first startRow orders.
+                startRow = 0
             End If
         Else
             scmdbuf = "SELECT T1.[OrderID], T1.[OrderAccountID], T1.[OrderNo], T1.[OrderedDate], T" & _

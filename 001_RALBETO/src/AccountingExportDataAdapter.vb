@@ -298,7 +298,7 @@ Public Class AccountingExportDataAdapter
     End Function
 
     Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IAccountingExportDataAdapter.Fill
-        AccountingExportSet = CType(dataSet, AccountingExportDataSet)
+        AccountingExportSet = TryCast(dataSet, AccountingExportDataSet)
         If Not (AccountingExportSet Is Nothing) Then
             Return Fill(AccountingExportSet)
         Else
@@ -316,7 +316,7 @@ Public Class AccountingExportDataAdapter
     End Function
 
     Public Overridable Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IAccountingExportDataAdapter.FillPage
-        AccountingExportSet = CType(dataSet, AccountingExportDataSet)
+        AccountingExportSet = TryCast(dataSet, AccountingExportDataSet)
         If Not (AccountingExportSet Is Nothing) Then
             Return FillPage(AccountingExportSet, startRow, maxRows)
         Else
@@ -382,6 +382,8 @@ Public Class AccountingExportDataAdapter
                            " FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) WHERE " + filterString + " T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndCheckoutDate" +
                            " AND T1.[OrderID] NOT IN ( SELECT TOP " + startRow.ToString + " T1.[OrderID] " +
                            " FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) WHERE " + filterString + " T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndCheckoutDate" + orderString + ")" + orderString + ")" + orderString
+                ' The query has already left out the first startRow orders.
+                startRow = 0
             End If
         Else
             ' filterString goes straight into the SQL, just before the date condition. If
