@@ -257,7 +257,7 @@ Public Class AccountingExportGroupProductDataAdapter
     End Function
 
     Public Overridable Overloads Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Fill, RALBETO.IAccountingExportGroupProductDataAdapter.Fill
-        Me.AccountingExportGroupProductSet = dataSet
+        Me.AccountingExportGroupProductSet = TryCast(dataSet, AccountingExportGroupProductDataSet)
 
         If Not Me.AccountingExportGroupProductSet Is Nothing Then
             Return Fill(Me.AccountingExportGroupProductSet)
@@ -270,7 +270,7 @@ Public Class AccountingExportGroupProductDataAdapter
     End Function
 
     Public Overridable Overloads Function FillPage(ByVal dataSet As System.Data.DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements RALBETO.IAccountingExportGroupProductDataAdapter.FillPage
-        Me.AccountingExportGroupProductSet = dataSet
+        Me.AccountingExportGroupProductSet = TryCast(dataSet, AccountingExportGroupProductDataSet)
 
         If Not Me.AccountingExportGroupProductSet Is Nothing Then
             Return FillPage(AccountingExportGroupProductSet, startRow, maxRows)

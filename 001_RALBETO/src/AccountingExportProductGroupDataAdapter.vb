@@ -454,7 +454,7 @@ Public Class AccountingExportProductGroupDataAdapter
     ' If only one table is returned, the method automatically creates a table in the data set.
     ' See System.Data.IDataAdapter interface
     Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IAccountingExportProductGroupDataAdapter.Fill
-        AccountingExportProductGroupSet = CType(dataSet, AccountingExportProductGroupDataSet)
+        AccountingExportProductGroupSet = TryCast(dataSet, AccountingExportProductGroupDataSet)
         
         If AccountingExportProductGroupSet IsNot Nothing Then
             Return Fill(AccountingExportProductGroupSet)
@@ -470,7 +470,7 @@ Public Class AccountingExportProductGroupDataAdapter
     ' Standard FillPage method.
     ' See IDataAdapter interface
     Public Overridable Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IAccountingExportProductGroupDataAdapter.FillPage
-        AccountingExportProductGroupSet = CType(dataSet, AccountingExportProductGroupDataSet)
+        AccountingExportProductGroupSet = TryCast(dataSet, AccountingExportProductGroupDataSet)
         
         If AccountingExportProductGroupSet IsNot Nothing Then
             Return FillPage(AccountingExportProductGroupSet, startRow, maxRows)
