@@ -12,23 +12,8 @@ Partial Public Class ProductDataAdapter
 	Inherits System.MarshalByRefObject
 	Implements IDataAdapter, IProductDataAdapter
 
-	''' <summary>
-	''' Supplies the filter value for the scans, so it must be set before either scan method is
-	''' called.
-	''' </summary>
-	Public rowProduct As ProductDataSet.ProductRow
-	Private RcdFound1 As Short
-
-	Private scmdbuf As String
-	Private dsDefault As Deklarit.Data.DataStore
-
-	''' <summary>
-	''' These three fields are shared by both scan methods. Each call replaces the connection,
-	''' command and reader left by the previous scan.
-	''' </summary>
-	Private connProductSelect5 As Deklarit.Data.ReadOnlyConnection
-	Private cmProductSelect5 As Deklarit.Data.ReadOnlyCommand
-	Private ProductSelect5 As IDataReader
+	' rowProduct, RcdFound1, scmdbuf, dsDefault and the Select5 connection, command and reader that
+	' both scans use are declared once, in ProductDataAdapter.vb and ProductDataAdapter.13.vb.
 	''' <summary>
 	''' Opens a reader over the products whose CyhperType equals rowProduct's CyhperType, ordered by
 	''' ProductID, and hands it to ScanLoadProduct. A negative maxRows returns every match.

@@ -47,7 +47,7 @@ Public ReadOnly Property ProductPackaging As ProductPackagingDataTable
 		Reset()
 		Dim ds As DataSet = New DataSet
 		ds.ReadXml(reader)
-		If (ds.Tables.Item("ProductPackaging") IS NOT Nothing) Then
+		If (ds.Tables.Item("ProductPackaging") IsNot Nothing) Then
 			Me.Tables.Add(New ProductPackagingDataTable(ds.Tables.Item("ProductPackaging")))
 		End If
 
@@ -68,10 +68,10 @@ Public ReadOnly Property ProductPackaging As ProductPackagingDataTable
 		' from InitClass is used. In both cases GetSerializationData then loads the serialized
 		' data.
 		Dim strSchema As String = CType(info.GetValue("XmlSchema", GetType(System.String)), String)
-		If (strSchema IS NOT NOTHING ) Then
+		If (strSchema IsNot NOTHING ) Then
 			Dim ds As DataSet = New DataSet()
 			ds.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(StrSchema)))
-			If (ds.Tables.Item("ProductPackaging") IS NOT NOTHING ) Then
+			If (ds.Tables.Item("ProductPackaging") IsNot NOTHING ) Then
 				Me.Tables.Add(New ProductPackagingDataTable(ds.Tables.Item("ProductPackaging")))
 			End If
 			Me.DataSetName = ds.DataSetName

@@ -181,7 +181,7 @@ Public Class UnitOfMeasureDataAdapter
         Return recordCount
 
     End Function
-    Public Overridable Function GetFillParameters() As System.Data.IDataParameter()
+    Public Overridable Function GetFillParameters() As System.Data.IDataParameter() Implements System.Data.IDataAdapter.GetFillParameters
         If Me.fillDataParameters Is Nothing Then
             Dim paramUnitOfMeasureID As SqlParameter = New SqlParameter("UnitOfMeasureID", SqlDbType.Int)
             Me.fillDataParameters = New SqlParameter() {paramUnitOfMeasureID}
