@@ -78,11 +78,30 @@ CREATE TABLE [Company] (
     [CompanyTypeID] SMALLINT,
     [GroupID] INT,
     [StateID] INT NOT NULL,
-    FOREIGN KEY ([CompanyTypeID]) REFERENCES [CompanyType] ([CompanyTypeID]),
-    FOREIGN KEY ([GroupID]) REFERENCES [Group] ([GroupID]),
     FOREIGN KEY ([StateID]) REFERENCES [State] ([StateID]),
     FOREIGN KEY ([SuburbID]) REFERENCES [Suburb] ([SuburbID])
 );
+
+-- A company's type and group may be left empty, which the Company adapter writes as 0 (it checks
+-- only a non-zero key, and reads NULL back as 0): these two keys are checked by triggers that let
+-- 0 and NULL through, with the foreign-key error the adapters look for.
+CREATE TRIGGER [CompanyParentsOnInsert] BEFORE INSERT ON [Company]
+WHEN (NEW.[CompanyTypeID] <> 0 AND NOT EXISTS (SELECT 1 FROM [CompanyType] WHERE [CompanyTypeID] = NEW.[CompanyTypeID]))
+  OR (NEW.[GroupID] <> 0 AND NOT EXISTS (SELECT 1 FROM [Group] WHERE [GroupID] = NEW.[GroupID]))
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [CompanyParentsOnUpdate] BEFORE UPDATE OF [CompanyTypeID], [GroupID] ON [Company]
+WHEN (NEW.[CompanyTypeID] <> 0 AND NOT EXISTS (SELECT 1 FROM [CompanyType] WHERE [CompanyTypeID] = NEW.[CompanyTypeID]))
+  OR (NEW.[GroupID] <> 0 AND NOT EXISTS (SELECT 1 FROM [Group] WHERE [GroupID] = NEW.[GroupID]))
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [CompanyTypeInUse] BEFORE DELETE ON [CompanyType]
+WHEN EXISTS (SELECT 1 FROM [Company] WHERE [CompanyTypeID] = OLD.[CompanyTypeID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [GroupInUse] BEFORE DELETE ON [Group]
+WHEN EXISTS (SELECT 1 FROM [Company] WHERE [GroupID] = OLD.[GroupID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
 
 CREATE TABLE [EmployeePosition] (
     [EmployeePositionID] INTEGER PRIMARY KEY AUTOINCREMENT,
