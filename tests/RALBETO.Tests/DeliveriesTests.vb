@@ -10,17 +10,26 @@ Public Class DeliveriesTests
 
     ''' <summary>
     ''' Two vans and two drivers; delivery 1 (van A, Ann, 5 March) carries orders 1 and 2, delivery 2
-    ''' (van B, Bob, 6 March) order 3, delivery 3 (van A, Bob, 6 March) none.
+    ''' (van B, Bob, 6 March) order 3, delivery 3 (van A, Bob, 6 March) none. Order 1 is for the
+    ''' active company Cafe Uno in Carlton, Victoria, and has two lines.
     ''' </summary>
     Private Class Round
-        Public VanA, VanB, Ann, Bob, Order1, Order2, Order3, Delivery1, Delivery2, Delivery3 As Integer
+        Public VanA, VanB, Ann, Bob, Cafe, Order1, Order2, Order3, Delivery1, Delivery2, Delivery3 As Integer
 
         Public Sub New(ByVal db As FreshDatabase)
             VanA = Put(db, "Vehicle", "CarPlate", "AAA111", "VehicleModel", "Hiace")
             VanB = Put(db, "Vehicle", "CarPlate", "BBB222", "VehicleModel", "Transit")
             Ann = PutEmployee(db, "Ann", "Archer")
             Bob = PutEmployee(db, "Bob", "Baker")
-            Order1 = PutOrder(db, Ann, "N1")
+            Dim state As Integer = Put(db, "State", "StateName", "Victoria")
+            Dim suburb As Integer = Put(db, "Suburb", "SuburbName", "Carlton", "SuburbPostcode", "3053")
+            Cafe = Put(db, "Company", "CompanyName", "Cafe Uno", "CompanyCode", "UNO", "SuburbID", suburb, "StateID", state, "CompanyDeliveryPriority", 2)
+            Put(db, "Company", "CompanyName", "Closed Deli", "SuburbID", suburb, "StateID", state, "CompanyInactive", 1)
+            Order1 = Put(db, "Orders", "EmployeeID", Ann, "OrderNo", "N1", "CompanyID", Cafe)
+            Dim bread As Integer = Put(db, "Product", "ProductDescription", "Bread", "ProductWeight", 0.5)
+            Dim ham As Integer = Put(db, "Product", "ProductDescription", "Ham", "ProductWeight", 2)
+            Put(db, "OrdersDetails", "OrderID", Order1, "ProductID", bread, "OrderItemQuantity", 3, "ItemUnitPrice", 2.5, "OrderItemWeight", 1.5)
+            Put(db, "OrdersDetails", "OrderID", Order1, "ProductID", ham, "OrderItemWeightBased", 1, "OrderItemQuantity", 1, "ItemUnitPrice", 10, "OrderItemWeight", 1.2)
             Order2 = PutOrder(db, Ann, "N2")
             Order3 = PutOrder(db, Bob, "N3")
             Delivery1 = Put(db, "Delivery", "VehicleID", VanA, "EmployeeID", Ann, "DeliveryDate", "2024-03-05 00:00:00")
@@ -224,6 +233,329 @@ Public Class DeliveriesTests
                 Assert.Equal({CStr(r.Delivery1), CStr(r.Delivery3)}, Column(reader.OpenByVehicleID(r.VanA), "DeliveryID"))
                 Assert.Equal({CStr(r.Delivery2), CStr(r.Delivery3)}, Column(reader.OpenByEmployeeID(r.Bob), "DeliveryID"))
             End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryViewLoadsTheDeliveredLinesWithTheirTotals()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim pickup As Integer = Put(db, "Orders", "EmployeeID", r.Bob, "OrderNo", "P1", "OrderPickup", 1)
+            Put(db, "DeliveryDetails", "DeliveryID", r.Delivery3, "OrderID", pickup, "DeliveryPriority", 1)
+            Dim adapter As IDeliveryViewDataAdapter = Factory.GetDeliveryViewDataAdapter()
+            Dim ds As New DeliveryViewDataSet()
+            adapter.Fill(ds)
+            Assert.Equal(3, ds.DeliveryDetails.Count)
+            Dim first As DeliveryViewDataSet.DeliveryDetailsRow = ds.DeliveryDetails.Select("OrderID = " & r.Order1)(0)
+            Assert.Equal(19.5D, first.OrderTotalCost)
+            Assert.Equal(2.7D, first.OrderTotalWeight)
+            Assert.Equal("Cafe Uno", first.CompanyName)
+            Assert.Equal("Carlton", first.SuburbName)
+            Assert.Equal("AAA111", first.CarPlate)
+
+            Dim filtered As New DeliveryViewDataSet()
+            adapter.Filter = "T6.[EmployeeID] = " & r.Bob
+            adapter.Fill(filtered)
+            Assert.Equal(1, filtered.DeliveryDetails.Count)
+            Assert.Equal(r.Order3, filtered.DeliveryDetails(0).OrderID)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryViewPagesAndCountsTheDeliveredLines()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim adapter As IDeliveryViewDataAdapter = Factory.GetDeliveryViewDataAdapter()
+            Dim page As New DeliveryViewDataSet()
+            adapter.FillPage(page, 1, 5)
+            Assert.Equal(2, page.DeliveryDetails.Count)
+            Assert.Equal(3, adapter.GetRecordCount())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryViewReaderOpensTheDeliveredLines()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Using reader As New DeliveryViewDataReader()
+                Dim orders As String() = Column(reader.Open(), "OrderID")
+                Array.Sort(orders)
+                Assert.Equal({CStr(r.Order1), CStr(r.Order2), CStr(r.Order3)}, orders)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryReportLoadsADriversVanOnADay()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim adapter As IDeliveryRptViewDataAdapter = Factory.GetDeliveryRptViewDataAdapter()
+            Dim ds As New DeliveryRptViewDataSet()
+            adapter.Fill(ds, "nn", "", "AAA111", New Date(2024, 3, 5))
+            Assert.Equal(2, ds.DeliveryDetails.Count)
+            Assert.Equal("Archer", ds.DeliveryDetails(0).EmployeeLastName)
+            Dim none As New DeliveryRptViewDataSet()
+            adapter.Fill(none, "Bob", "", "AAA111", New Date(2024, 3, 5))
+            Assert.Equal(0, none.DeliveryDetails.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryReportPagesAndCountsItsLines()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim adapter As IDeliveryRptViewDataAdapter = Factory.GetDeliveryRptViewDataAdapter()
+            Dim page As New DeliveryRptViewDataSet()
+            adapter.FillPage(page, "Ann", "Arch", "AAA111", New Date(2024, 3, 5), 1, 5)
+            Assert.Equal(1, page.DeliveryDetails.Count)
+            Assert.Equal(2, adapter.GetRecordCount("Ann", "Arch", "AAA111", New Date(2024, 3, 5)))
+            Assert.Equal(0, adapter.GetRecordCount("Ann", "", "BBB222", New Date(2024, 3, 5)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryReportReaderOpensTheLines()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Using reader As New DeliveryRptViewDataReader()
+                Assert.Equal({CStr(r.Order3)}, Column(reader.Open("", "Bak", "BBB222", New Date(2024, 3, 6)), "OrderID"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryDetailsReportLoadsAVanOnADay()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim adapter As New DeliveryDetailsRptViewDataAdapter()
+            Dim ds As New DeliveryDetailsRptViewDataSet()
+            adapter.Fill(ds, "AAA111", New Date(2024, 3, 5))
+            Assert.Equal(2, ds.DeliveryDetails.Count)
+            Dim line As DeliveryDetailsRptViewDataSet.DeliveryDetailsRow = ds.DeliveryDetails.Select("OrderID = " & r.Order1)(0)
+            Assert.Equal("Cafe Uno", line.CompanyName)
+            Assert.Equal("Victoria", line.StateName)
+            Assert.True(ds.DeliveryDetails.Select("OrderID = " & r.Order2)(0).IsNull("CompanyName"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryDetailsReportPagesAndCountsAVansLines()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim adapter As New DeliveryDetailsRptViewDataAdapter()
+            Dim page As New DeliveryDetailsRptViewDataSet()
+            adapter.FillPage(page, "AAA111", New Date(2024, 3, 5), 1, 1)
+            Assert.Equal(1, page.DeliveryDetails.Count)
+            Assert.Equal(2, adapter.GetRecordCount("AAA111", New Date(2024, 3, 5)))
+            Assert.Equal(0, adapter.GetRecordCount("AAA111", New Date(2024, 3, 6)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryDetailsReportReaderOpensAVansLines()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Using reader As New DeliveryDetailsRptViewDataReader()
+                Assert.Equal({CStr(r.Order3)}, Column(reader.Open("BBB222", New Date(2024, 3, 6)), "OrderID"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryPriorityDetailsLoadsTheActiveCompanies()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim second As Integer = Put(db, "Company", "CompanyName", "Bakery Due", "SuburbID", 1, "StateID", 1)
+            Dim adapter As IDeliveryPriorityDetailsDataAdapter = Factory.GetDeliveryPriorityDetailsDataAdapter()
+            Dim ds As New DeliveryPriorityDetailsDataSet()
+            adapter.Fill(ds)
+            Assert.Equal(2, ds.Company.Count)
+            Dim cafe As DeliveryPriorityDetailsDataSet.CompanyRow = ds.Company.Select("CompanyID = " & r.Cafe)(0)
+            Assert.Equal("UNO", cafe.CompanyCode)
+            Assert.Equal(2, cafe.CompanyDeliveryPriority)
+            Assert.Equal("3053", cafe.SuburbPostcode)
+            Dim page As New DeliveryPriorityDetailsDataSet()
+            adapter.FillPage(page, 1, 1)
+            Assert.Equal(1, page.Company.Count)
+            Assert.Equal(2, adapter.GetRecordCount())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryPriorityDetailsReaderOpensTheActiveCompanies()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Using reader As New DeliveryPriorityDetailsDataReader()
+                Assert.Equal({"Cafe Uno"}, Column(reader.Open(), "CompanyName"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveriesDataLoadsTheDeliveriesOfADateRange()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim adapter As IDeliveriesDataDataAdapter = Factory.GetDeliveriesDataDataAdapter()
+            Dim ds As New DeliveriesDataDataSet()
+            adapter.Fill(ds, New Date(2024, 3, 6), New Date(2024, 3, 31))
+            Dim found As New List(Of Integer)
+            For Each row As DeliveriesDataDataSet.DeliveryRow In ds.Delivery
+                found.Add(row.DeliveryID)
+            Next
+            found.Sort()
+            Assert.Equal({r.Delivery2, r.Delivery3}, found.ToArray())
+            Assert.Equal("BBB222", ds.Delivery.Select("DeliveryID = " & r.Delivery2)(0)("CarPlate"))
+            Assert.Equal(2D, ds.OrdersDetails.Select("OrderItemWeight = 1.2")(0)("ProductWeight"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveriesDataPagesAndCountsADateRange()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim adapter As IDeliveriesDataDataAdapter = Factory.GetDeliveriesDataDataAdapter()
+            Dim page As New DeliveriesDataDataSet()
+            adapter.FillPage(page, New Date(2024, 3, 1), New Date(2024, 3, 6), 1, 1)
+            Assert.Equal(1, page.Delivery.Count)
+            Assert.Equal(3, adapter.GetRecordCount(New Date(2024, 3, 1), New Date(2024, 3, 6)))
+            Assert.Equal(1, adapter.GetRecordCount(New Date(2024, 3, 5), New Date(2024, 3, 5)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub VehicleFillLoadsAllOneOrAPage()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim adapter As IVehicleDataAdapter = Factory.GetVehicleDataAdapter()
+            Dim all As New VehicleDataSet()
+            adapter.Fill(all)
+            Assert.Equal({"AAA111", "BBB222"}, {all.Vehicle(0).CarPlate, all.Vehicle(1).CarPlate})
+            Dim one As New VehicleDataSet()
+            adapter.Fill(one, r.VanB)
+            Assert.Equal("Transit", one.Vehicle(0).VehicleModel)
+            Dim page As New VehicleDataSet()
+            adapter.FillPage(page, 1, 1)
+            Assert.Equal(r.VanB, page.Vehicle(0).VehicleID)
+            Assert.Equal(2, adapter.GetRecordCount())
+            Assert.False(adapter.FillByVehicleID(New VehicleDataSet(), 999))
+            Assert.Throws(Of VehicleDataAdapter.VehicleNotFoundException)(Sub() adapter.Fill(New VehicleDataSet(), 999))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub VehicleUpdateInsertsUpdatesAndDeletes()
+        Using db As New FreshDatabase()
+            Dim spare As Integer = Put(db, "Vehicle", "CarPlate", "OLD000")
+            Dim adapter As IVehicleDataAdapter = Factory.GetVehicleDataAdapter()
+            Dim ds As New VehicleDataSet()
+            adapter.Fill(ds)
+            ds.Vehicle(0).VehicleCapacity = 900
+            ds.Vehicle.AddVehicleRow("NEW123", "Sprinter", "", 1200, False)
+            adapter.Update(ds)
+            Assert.Equal(900L, db.Execute("SELECT [VehicleCapacity] FROM [Vehicle] WHERE [VehicleID] = @p0", spare))
+            Dim added As Integer = ds.Vehicle(1).VehicleID
+            Assert.Equal("Sprinter", db.Execute("SELECT [VehicleModel] FROM [Vehicle] WHERE [VehicleID] = @p0", added))
+
+            ds.Vehicle.FindByVehicleID(spare).Delete()
+            adapter.Update(ds)
+            Assert.Equal(1L, db.Execute("SELECT COUNT(*) FROM [Vehicle]"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub VehicleUpdateRefusesAChangedOrLockedRowAndADeleteDeliveriesNeed()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim adapter As IVehicleDataAdapter = Factory.GetVehicleDataAdapter()
+            Dim ds As New VehicleDataSet()
+            adapter.Fill(ds)
+            ds.Vehicle.FindByVehicleID(r.VanA).Delete()
+            Assert.Throws(Of VehicleDataAdapter.DeliveryInvalidDeleteException)(Sub() adapter.Update(ds))
+            ds.RejectChanges()
+
+            db.Execute("UPDATE [Vehicle] SET [VehicleNote] = 'Serviced' WHERE [VehicleID] = @p0", r.VanB)
+            ds.Vehicle.FindByVehicleID(r.VanB).VehicleInactive = True
+            Assert.Throws(Of VehicleDataAdapter.VehicleDataChangedException)(Sub() adapter.Update(ds))
+
+            ds = New VehicleDataSet()
+            adapter.Fill(ds)
+            ds.Vehicle(0).VehicleInactive = True
+            WhileLocked(db, Sub() Assert.Throws(Of VehicleDataAdapter.VehicleDataLockedException)(Sub() adapter.Update(ds)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub VehicleReaderOpensAllOrOne()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Using reader As New VehicleDataReader()
+                Assert.Equal({"AAA111", "BBB222"}, Column(reader.Open(), "CarPlate"))
+                Assert.Equal({"BBB222"}, Column(reader.OpenByVehicleID(r.VanB), "CarPlate"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FreightCompanyFillLoadsAllOneOrAPage()
+        Using db As New FreshDatabase()
+            Dim fast As Integer = Put(db, "FreightCompany", "FreightCompanyDescription", "Fast Freight", "FreightCompanyActive", 1)
+            Dim slow As Integer = Put(db, "FreightCompany", "FreightCompanyDescription", "Slow Boat")
+            Dim adapter As IFreightCompanyDataAdapter = Factory.GetFreightCompanyDataAdapter()
+            Dim all As New FreightCompanyDataSet()
+            adapter.Fill(all)
+            Assert.Equal(2, all.FreightCompany.Count)
+            Assert.True(all.FreightCompany.FindByFreightCompanyID(fast).FreightCompanyActive)
+            Dim one As New FreightCompanyDataSet()
+            adapter.Fill(one, slow)
+            Assert.Equal("Slow Boat", one.FreightCompany(0).FreightCompanyDescription)
+            Dim page As New FreightCompanyDataSet()
+            adapter.FillPage(page, 1, 1)
+            Assert.Equal(slow, page.FreightCompany(0).FreightCompanyID)
+            Assert.Equal(2, adapter.GetRecordCount())
+            Assert.False(adapter.FillByFreightCompanyID(New FreightCompanyDataSet(), 999))
+            Assert.Throws(Of FreightCompanyDataAdapter.FreightCompanyNotFoundException)(Sub() adapter.Fill(New FreightCompanyDataSet(), 999))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FreightCompanyUpdateInsertsUpdatesAndDeletes()
+        Using db As New FreshDatabase()
+            Dim old As Integer = Put(db, "FreightCompany", "FreightCompanyDescription", "Old Carrier")
+            Dim adapter As IFreightCompanyDataAdapter = Factory.GetFreightCompanyDataAdapter()
+            Dim ds As New FreightCompanyDataSet()
+            adapter.Fill(ds)
+            ds.FreightCompany(0).FreightCompanyActive = True
+            ds.FreightCompany.AddFreightCompanyRow("New Carrier", True)
+            adapter.Update(ds)
+            Assert.Equal(True, db.Execute("SELECT [FreightCompanyActive] FROM [FreightCompany] WHERE [FreightCompanyID] = @p0", old))
+            Assert.Equal("New Carrier", db.Execute("SELECT [FreightCompanyDescription] FROM [FreightCompany] WHERE [FreightCompanyID] = @p0", ds.FreightCompany(1).FreightCompanyID))
+
+            ds.FreightCompany.FindByFreightCompanyID(old).Delete()
+            adapter.Update(ds)
+            Assert.Equal(1L, db.Execute("SELECT COUNT(*) FROM [FreightCompany]"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FreightCompanyUpdateRefusesAChangedOrLockedRowAndADeleteOrdersNeed()
+        Using db As New FreshDatabase()
+            Dim used As Integer = Put(db, "FreightCompany", "FreightCompanyDescription", "Used")
+            Put(db, "Orders", "EmployeeID", PutEmployee(db, "Ann", "Archer"), "FreightCompanyID", used)
+            Dim adapter As IFreightCompanyDataAdapter = Factory.GetFreightCompanyDataAdapter()
+            Dim ds As New FreightCompanyDataSet()
+            adapter.Fill(ds)
+            ds.FreightCompany(0).Delete()
+            Assert.Throws(Of FreightCompanyDataAdapter.OrdersInvalidDeleteException)(Sub() adapter.Update(ds))
+            ds.RejectChanges()
+
+            db.Execute("UPDATE [FreightCompany] SET [FreightCompanyDescription] = 'Renamed'")
+            ds.FreightCompany(0).FreightCompanyActive = True
+            Assert.Throws(Of FreightCompanyDataAdapter.FreightCompanyDataChangedException)(Sub() adapter.Update(ds))
+
+            ds = New FreightCompanyDataSet()
+            adapter.Fill(ds)
+            ds.FreightCompany(0).FreightCompanyActive = True
+            WhileLocked(db, Sub() Assert.Throws(Of FreightCompanyDataAdapter.FreightCompanyDataLockedException)(Sub() adapter.Update(ds)))
         End Using
     End Sub
 

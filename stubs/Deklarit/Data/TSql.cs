@@ -11,7 +11,8 @@ namespace Deklarit.Data
     /// <summary>
     /// Rewrites only the forms the files use: the table hints (NOLOCK) and (UPDLOCK), SELECT TOP n
     /// (to LIMIT n at the end of its own SELECT, also inside IN ( ... ) and NOT IN ( ... )),
-    /// SCOPE_IDENTITY(), convert( DATETIME, 'text', style ) and string concatenation with +.
+    /// SCOPE_IDENTITY(), convert( DATETIME, 'text', style ), string concatenation with + and a
+    /// qualified ORDER BY column after a derived table.
     /// String literals are left as they are.
     /// </summary>
     internal sealed class TSql
@@ -26,6 +27,8 @@ namespace Deklarit.Data
         private static readonly Regex PlusAfterLiteral = new Regex(@"\u0002(\s*)\+");
         private static readonly Regex PlusBeforeLiteral = new Regex(@"\+(\s*)\u0001");
         private static readonly Regex Top = new Regex(@"\bSELECT\s+TOP\s*(\(\s*)?(\d+)(?(1)\s*\))\s*", RegexOptions.IgnoreCase | RegexOptions.RightToLeft);
+        private static readonly Regex DerivedOrder = new Regex(@"(\)\s*DK_A\d+\s+ORDER\s+BY\s)([^)]*)", RegexOptions.IgnoreCase);
+        private static readonly Regex Qualifier = new Regex(@"\bT\d+\.");
         private static readonly Regex ParameterName = new Regex(@"@[A-Za-z_][A-Za-z0-9_]*");
         private static readonly Regex Write = new Regex(@"^\s*(INSERT|UPDATE|DELETE)\b", RegexOptions.IgnoreCase);
 
@@ -64,6 +67,9 @@ namespace Deklarit.Data
                 return "";
             });
             text = ScopeIdentity.Replace(text, "last_insert_rowid()");
+            // SQL Server resolves a qualified ORDER BY column after a derived table (") DK_A1 ORDER
+            // BY T1.[X]") by its name among the derived table's columns; SQLite needs the bare name.
+            text = DerivedOrder.Replace(text, m => m.Groups[1].Value + Qualifier.Replace(m.Groups[2].Value, ""));
             text = PlusAfterLiteral.Replace(text, Close + "$1||");
             text = PlusBeforeLiteral.Replace(text, "||$1" + Open);
             for (Match top = Top.Match(text); top.Success; top = Top.Match(text))
