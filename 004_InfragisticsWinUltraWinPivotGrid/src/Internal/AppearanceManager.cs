@@ -312,10 +312,8 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal
             if (this.control.ShouldSerializeCellAppearance())
                 appearanceSetsAsList.Add(this.control.CellAppearance);
 
-            // The cell is passed as context, although the cell callback casts the context to a
-            // TableViewResultCell. If the two types differ, the cast gives null, and text then
-            // aligns left.
-            ResolveAppearance(this.control, appearanceSetsAsList.ToArray(), cell, ref appearance, ref flags, states, this.control.ComponentRole, role, (UIStates)cellState, this.CellCallback);
+            // The result cell is passed as context: the cell callback reads its data type.
+            ResolveAppearance(this.control, appearanceSetsAsList.ToArray(), resultCell, ref appearance, ref flags, states, this.control.ComponentRole, role, (UIStates)cellState, this.CellCallback);
         }
 		#endregion // Cell
 
@@ -1084,7 +1082,7 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal
 
             List<AppearanceSetBase> appearances = new List<AppearanceSetBase>();
 
-            if (item != null && item.ShouldSerializeRemoveButtonAppearance())
+            if (item != null && item.ShouldSerializeFilterButtonAppearance())
                 appearances.Add(item.FilterButtonAppearance);
 
             if (filterableItem != null && filterableItem.ShouldSerializeFilterButtonAppearance())
