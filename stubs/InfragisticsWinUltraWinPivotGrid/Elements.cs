@@ -1,5 +1,5 @@
-// Stand-in: the grid's panel, its element and the column header element, which no file of the part
-// holds. Compiled into the part's own assembly. The panel paints its back and border colours,
+// Stand-in: the grid's SimplePanel, its PanelUIElement and the ColumnHeaderUIElement, which no file
+// of the part holds. Compiled into the part's own assembly. The panel paints its back and border colours,
 // resolved from its owner's appearance, then the grid's control appearance.
 using System.Drawing;
 using System.Windows.Forms;

@@ -194,14 +194,7 @@ namespace Infragistics.Win
 		public Color ForeColor { get { return this.data.ForeColor; } set { this.data.ForeColor = value; this.OnChanged("ForeColor"); } }
 		public Color ForeColorDisabled { get { return this.data.ForeColorDisabled; } set { this.data.ForeColorDisabled = value; this.OnChanged("ForeColorDisabled"); } }
 		public Color BackColor { get { return this.data.BackColor; } set { this.data.BackColor = value; this.OnChanged("BackColor"); } }
-		public Color BackColor2 { get { return this.data.BackColor2; } set { this.data.BackColor2 = value; this.OnChanged("BackColor2"); } }
-		public GradientStyle BackGradientStyle { get { return this.data.BackGradientStyle; } set { this.data.BackGradientStyle = value; this.OnChanged("BackGradientStyle"); } }
 		public Color BorderColor { get { return this.data.BorderColor; } set { this.data.BorderColor = value; this.OnChanged("BorderColor"); } }
-		public Cursor Cursor { get { return this.data.Cursor; } set { this.data.Cursor = value; this.OnChanged("Cursor"); } }
-		public Image Image { get { return this.data.Image; } set { this.data.Image = value; this.OnChanged("Image"); } }
-		public HAlign TextHAlign { get { return this.data.TextHAlign; } set { this.data.TextHAlign = value; this.OnChanged("TextHAlign"); } }
-		public TextTrimming TextTrimming { get { return this.data.TextTrimming; } set { this.data.TextTrimming = value; this.OnChanged("TextTrimming"); } }
-		public FontData FontData { get { return this.data.FontData; } }
 
 		/// <summary>Copies each property requested in flags that this appearance sets, and clears its flag.</summary>
 		public void MergeData(ref AppearanceData appearance, ref AppearancePropFlags flags)

@@ -3,6 +3,7 @@
 // pivot grid part's calls only.
 using System;
 using System.ComponentModel;
+using System.Drawing;
 using System.Windows.Forms;
 using Infragistics.Shared;
 
@@ -19,6 +20,8 @@ namespace Infragistics.Win.UltraWinEditors
 		{
 			this.combo.Dock = DockStyle.Fill;
 			this.combo.DropDownStyle = ComboBoxStyle.DropDown;
+			this.combo.DrawMode = DrawMode.OwnerDrawFixed;
+			this.combo.DrawItem += this.OnComboDrawItem;
 			this.combo.SelectedIndexChanged += (sender, e) => this.OnSelectionChanged(EventArgs.Empty);
 			this.Controls.Add(this.combo);
 			this.items = new ValueListItemsCollectionView(this.combo);
@@ -32,7 +35,7 @@ namespace Infragistics.Win.UltraWinEditors
 			set { this.combo.DropDownStyle = value == DropDownStyle.DropDownList ? ComboBoxStyle.DropDownList : ComboBoxStyle.DropDown; }
 		}
 
-		/// <summary>The prompt for an empty selection (kept; the inner combo box has no place to show it).</summary>
+		/// <summary>The prompt shown, greyed, while nothing is selected.</summary>
 		public string NullText { get; set; }
 
 		public ValueListItemsCollection Items
@@ -102,6 +105,14 @@ namespace Infragistics.Win.UltraWinEditors
 			EventHandler handler = this.SelectionChanged;
 			if (handler != null)
 				handler(this, e);
+		}
+
+		private void OnComboDrawItem(object sender, DrawItemEventArgs e)
+		{
+			e.DrawBackground();
+			string text = e.Index >= 0 ? this.items[e.Index].DisplayText : this.NullText;
+			Color color = e.Index >= 0 ? e.ForeColor : SystemColors.GrayText;
+			TextRenderer.DrawText(e.Graphics, text, e.Font, e.Bounds, color, TextFormatFlags.Left | TextFormatFlags.VerticalCenter);
 		}
 
 		private void OnAppearanceChanged(PropChangeInfo propChange)

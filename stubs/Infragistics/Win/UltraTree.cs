@@ -182,10 +182,7 @@ namespace Infragistics.Win.UltraWinTree
 		public TreeNodeUIElement(UltraTreeNode node)
 			: base(node.TreeView, node.Bounds)
 		{
-			this.Node = node;
 		}
-
-		public UltraTreeNode Node { get; private set; }
 	}
 
 	public class NodeImagesCollection : List<Image>
