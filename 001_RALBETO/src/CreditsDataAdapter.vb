@@ -406,12 +406,8 @@ Public Class CreditsDataAdapter
     End Function
 
 
-    ''' <summary>
-    ''' With Option Strict Off, this assignment casts the DataSet to CreditsDataSet. Any other
-    ''' DataSet type throws InvalidCastException.
-    ''' </summary>
     Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements System.Data.IDataAdapter.Fill, ICreditsDataAdapter.Fill
-        CreditsSet = dataSet
+        CreditsSet = TryCast(dataSet, CreditsDataSet)
 
         If CreditsSet Is Nothing Then
             CreditsSet = New CreditsDataSet()

@@ -300,7 +300,7 @@ Public Class DeliveriesDataDataAdapter
     Public Overloads Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Fill, IDeliveriesDataDataAdapter.Fill
         ' Hands off to the typed Fill that takes no dates, which reads the range from the fill
         ' parameters.
-        DeliveriesDataSet = CType(dataSet, DeliveriesDataDataSet)
+        DeliveriesDataSet = TryCast(dataSet, DeliveriesDataDataSet)
         If DeliveriesDataSet IsNot Nothing Then
             Return Fill(DeliveriesDataSet)
         Else
@@ -313,7 +313,7 @@ Public Class DeliveriesDataDataAdapter
 
 
     Public Overloads Overridable Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IDeliveriesDataDataAdapter.FillPage
-        DeliveriesDataSet = CType(dataSet, DeliveriesDataDataSet)
+        DeliveriesDataSet = TryCast(dataSet, DeliveriesDataDataSet)
         If DeliveriesDataSet IsNot Nothing Then
             Return FillPage(DeliveriesDataSet, startRow, maxRows)
         Else

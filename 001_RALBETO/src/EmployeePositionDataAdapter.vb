@@ -163,8 +163,7 @@ Public Class EmployeePositionDataAdapter
 
     Overridable Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IEmployeePositionDataAdapter.Fill
 
-        ' Parameter can only be of the correct type
-        EmployeePositionSet = CType(dataSet, EmployeePositionDataSet)
+        EmployeePositionSet = TryCast(dataSet, EmployeePositionDataSet)
 
         If Not EmployeePositionSet Is Nothing Then
             Return Fill(EmployeePositionSet)

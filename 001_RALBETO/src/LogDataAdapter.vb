@@ -424,11 +424,8 @@ Public Class LogDataAdapter
     End Function
 
 
-    ''' <summary>
-    ''' A data set that is not a LogDataSet fails the cast here, before any query runs.
-    ''' </summary>
     Public Overridable Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Fill, ILogDataAdapter.Fill
-        Me.LogSet = CType(dataSet, LogDataSet)
+        Me.LogSet = TryCast(dataSet, LogDataSet)
 
         If (Not (LogSet) Is Nothing) Then
             Return Fill(LogSet)

@@ -196,7 +196,7 @@ Public Class LogViewDataAdapter
     ''' Fills DataSet with records from database. DataSet will be of type LogViewDataSet
     ''' </summary>
     Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements Data.IDataAdapter.Fill, ILogViewDataAdapter.Fill
-       LogViewSet = dataSet
+       LogViewSet = TryCast(dataSet, LogViewDataSet)
        If Not LogViewSet Is Nothing Then
           ' LogViewSet is typed LogViewDataSet, so this calls the overload that takes its filter
           ' from the fill parameters.
@@ -215,7 +215,7 @@ Public Class LogViewDataAdapter
     ''' be optionally paged
     ''' </summary>
     Public Overridable Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements ILogViewDataAdapter.FillPage
-       LogViewSet = dataSet
+       LogViewSet = TryCast(dataSet, LogViewDataSet)
        If Not LogViewSet Is Nothing Then
           Return FillPage(LogViewSet, startRow, maxRows)
        Else

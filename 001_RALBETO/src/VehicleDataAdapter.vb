@@ -145,7 +145,7 @@ Public Class VehicleDataAdapter
 		End Function
 
 		Public Overridable Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IVehicleDataAdapter.Fill
-			VehicleSet = CType(dataSet, VehicleDataSet)
+			VehicleSet = TryCast(dataSet, VehicleDataSet)
 			If VehicleSet IsNot Nothing Then
 				Return Fill(VehicleSet)
 			Else

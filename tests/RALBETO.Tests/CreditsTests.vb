@@ -265,4 +265,15 @@ Public Class CreditsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FillOfAPlainDataSetMergesTheCreditsAndLines()
+        Using db As New FreshDatabase()
+            Dim c As New Credits(db)
+            Dim credits As New DataSet()
+            Factory.GetCreditsDataAdapter().Fill(credits)
+            Assert.Equal(3, credits.Tables("Credits").Rows.Count)
+            Assert.Equal(2, credits.Tables("CreditsLines").Rows.Count)
+        End Using
+    End Sub
+
 End Class

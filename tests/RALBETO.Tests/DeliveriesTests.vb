@@ -559,4 +559,25 @@ Public Class DeliveriesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FillOfAPlainDataSetMergesTheRows()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim vehicles As New DataSet()
+            Factory.GetVehicleDataAdapter().Fill(vehicles)
+            Assert.Equal(2, vehicles.Tables("Vehicle").Rows.Count)
+
+            Dim adapter As IDeliveriesDataDataAdapter = Factory.GetDeliveriesDataDataAdapter()
+            Dim range As IDataParameter() = CType(adapter, IDataAdapter).GetFillParameters()
+            range(0).Value = New Date(2024, 3, 6)
+            range(1).Value = New Date(2024, 3, 6)
+            Dim deliveries As New DataSet()
+            adapter.Fill(deliveries)
+            Assert.Equal(2, deliveries.Tables("Delivery").Rows.Count)
+            Dim page As New DataSet()
+            adapter.FillPage(page, 1, 1)
+            Assert.Equal(1, page.Tables("Delivery").Rows.Count)
+        End Using
+    End Sub
+
 End Class

@@ -380,4 +380,34 @@ Public Class LogsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FillOfAPlainDataSetMergesTheRows()
+        Using db As New FreshDatabase()
+            Dim l As New Logs(db)
+            Put(db, "Config", "fldConfigKey", "Printer", "fldConfigValue", "Dock")
+            Dim log As New DataSet()
+            Factory.GetLogDataAdapter().Fill(log)
+            Assert.Equal(3, log.Tables("Log").Rows.Count)
+            Dim types As New DataSet()
+            Factory.GetLogTypeDataAdapter().Fill(types)
+            Assert.Equal(2, types.Tables("LogType").Rows.Count)
+            Dim settings As New DataSet()
+            Factory.GetConfigDataAdapter().Fill(settings)
+            Assert.Equal("Dock", settings.Tables("Config").Rows(0)("fldConfigValue"))
+
+            Dim view As ILogViewDataAdapter = Factory.GetLogViewDataAdapter()
+            Dim filter As IDataParameter() = CType(view, IDataAdapter).GetFillParameters()
+            filter(0).Value = New Date(2024, 4, 2)
+            filter(1).Value = New Date(2024, 4, 30)
+            filter(2).Value = 0
+            filter(3).Value = ""
+            Dim viewed As New DataSet()
+            view.Fill(viewed)
+            Assert.Equal(2, viewed.Tables("Log").Rows.Count)
+            Dim page As New DataSet()
+            view.FillPage(page, 1, 1)
+            Assert.Equal(1, page.Tables("Log").Rows.Count)
+        End Using
+    End Sub
+
 End Class

@@ -407,4 +407,14 @@ Public Class StaffTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EmployeePositionFillOfAPlainDataSetMergesTheRows()
+        Using db As New FreshDatabase()
+            Dim s As New Staff(db)
+            Dim positions As New DataSet()
+            Factory.GetEmployeePositionDataAdapter().Fill(positions)
+            Assert.Equal(2, positions.Tables("EmployeePosition").Rows.Count)
+        End Using
+    End Sub
+
 End Class
