@@ -116,9 +116,23 @@ CREATE TABLE [Employee] (
     [EmployeeInactive] BIT NOT NULL,
     [EmployeePositionID] INT NOT NULL,
     [SecurityLevelID] INT,
-    FOREIGN KEY ([EmployeePositionID]) REFERENCES [EmployeePosition] ([EmployeePositionID]),
-    FOREIGN KEY ([SecurityLevelID]) REFERENCES [SecurityLevel] ([SecurityLevelID])
+    FOREIGN KEY ([EmployeePositionID]) REFERENCES [EmployeePosition] ([EmployeePositionID])
 );
+
+-- An employee's security level may be left empty, which the Employee adapter writes back as 0 (it
+-- checks only a non-zero level, and reads NULL back as 0): the level is checked by triggers that
+-- let 0 and NULL through, with the foreign-key error the adapters look for.
+CREATE TRIGGER [EmployeeSecurityLevelOnInsert] BEFORE INSERT ON [Employee]
+WHEN NEW.[SecurityLevelID] <> 0 AND NOT EXISTS (SELECT 1 FROM [SecurityLevel] WHERE [SecurityLevelID] = NEW.[SecurityLevelID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [EmployeeSecurityLevelOnUpdate] BEFORE UPDATE OF [SecurityLevelID] ON [Employee]
+WHEN NEW.[SecurityLevelID] <> 0 AND NOT EXISTS (SELECT 1 FROM [SecurityLevel] WHERE [SecurityLevelID] = NEW.[SecurityLevelID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [SecurityLevelInUse] BEFORE DELETE ON [SecurityLevel]
+WHEN EXISTS (SELECT 1 FROM [Employee] WHERE [SecurityLevelID] = OLD.[SecurityLevelID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
 
 CREATE TABLE [CompanyContact] (
     [CompanyContactID] INTEGER PRIMARY KEY AUTOINCREMENT,

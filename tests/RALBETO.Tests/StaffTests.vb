@@ -100,13 +100,13 @@ Public Class StaffTests
             dee.EmployeePositionID = s.Packer
             dee.SecurityLevelID = s.Guest
             ds.Employee.AddEmployeeRow(dee)
-            ds.Employee.FindByEmployeeID(s.Bob).SecurityLevelID = s.Admin
+            ds.Employee.FindByEmployeeID(s.Bob).EmployeePhone = "555"
             ds.Employee.FindByEmployeeID(s.Cy).Delete()
             adapter.Update(ds)
 
             Assert.Equal("Guest", dee.SecurityLevelDescription)
             Assert.Equal("dee", db.Execute("SELECT [EmployeeDomainUser] FROM [Employee] WHERE [EmployeeID] = @p0", dee.EmployeeID))
-            Assert.Equal(CLng(s.Admin), db.Execute("SELECT [SecurityLevelID] FROM [Employee] WHERE [EmployeeID] = @p0", s.Bob))
+            Assert.Equal("555", db.Execute("SELECT [EmployeePhone] FROM [Employee] WHERE [EmployeeID] = @p0", s.Bob))
             Assert.Equal(0L, db.Execute("SELECT COUNT(*) FROM [Employee] WHERE [EmployeeID] = @p0", s.Cy))
         End Using
     End Sub
