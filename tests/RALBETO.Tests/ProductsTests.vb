@@ -1,0 +1,371 @@
+Imports System.Collections.Generic
+Imports Xunit
+
+''' <summary>
+''' Products: the Product adapter (products with their exception prices) and reader, its look-up
+''' tables (types, packagings, locations, areas, groups, species, units of measure), specials, and
+''' the product views and production reports.
+''' </summary>
+Public Class ProductsTests
+
+    Private Shared ReadOnly Factory As New SimpleDataAdapterFactory()
+
+    ''' <summary>
+    ''' Two of each look-up (the first of each named in the fields), company types Retail and
+    ''' Wholesale, cyphers A and B; Rump (100) and Mince (200) use the first of every look-up and
+    ''' cypher A, Carrot (300) the second ones and cypher B. Companies Alpha (Retail) and Beta.
+    ''' </summary>
+    Private Class Catalog
+        Public Meat, Veg, Box, Bag, Retail, Wholesale, Cold, Dry, Front, Back, Steaks, Roots, Beef, Pork, Kg, Piece As Integer
+        Public Rump, Mince, Carrot, Alpha, Beta As Integer
+
+        Public Sub New(ByVal db As FreshDatabase)
+            Meat = Put(db, "ProductType", "ProductType", "Meat")
+            Veg = Put(db, "ProductType", "ProductType", "Veg")
+            Box = Put(db, "ProductPackaging", "ProductPackaging", "Box")
+            Bag = Put(db, "ProductPackaging", "ProductPackaging", "Bag")
+            Retail = Put(db, "CompanyType", "CompanyTypeDesc", "Retail")
+            Wholesale = Put(db, "CompanyType", "CompanyTypeDesc", "Wholesale")
+            Cold = Put(db, "ProductLocation", "ProductLocationDescription", "Cold room", "ProductLocationActive", 1)
+            Dry = Put(db, "ProductLocation", "ProductLocationDescription", "Dry store", "ProductLocationActive", 1)
+            Front = Put(db, "ProductArea", "ProductAreaDescription", "Front", "ProductAreaSortOrder", 2, "ProductAreaActive", 1)
+            Back = Put(db, "ProductArea", "ProductAreaDescription", "Back", "ProductAreaSortOrder", 1, "ProductAreaActive", 1)
+            Steaks = Put(db, "ProductGroup", "ProductGroupDescription", "Steaks", "ProductGroupActive", 1)
+            Roots = Put(db, "ProductGroup", "ProductGroupDescription", "Roots", "ProductGroupActive", 1)
+            Beef = Put(db, "Specie", "SpecieDescription", "Beef", "SpecieActive", 1)
+            Pork = Put(db, "Specie", "SpecieDescription", "Pork", "SpecieActive", 1)
+            Kg = Put(db, "UnitOfMeasure", "UnitOfMeasureDescription", "kg", "UnitOfMeasureActive", 1)
+            Piece = Put(db, "UnitOfMeasure", "UnitOfMeasureDescription", "each", "UnitOfMeasureActive", 1)
+            Put(db, "Cypher", "CyhperType", "A")
+            Put(db, "Cypher", "CyhperType", "B")
+            Rump = PutProduct(db, "100", "Rump", 12.5D, Meat, Box, Retail, "A", Cold, Front, Steaks, Beef, Kg)
+            Mince = PutProduct(db, "200", "Mince", 8D, Meat, Box, Retail, "A", Cold, Front, Steaks, Beef, Kg)
+            Carrot = PutProduct(db, "300", "Carrot", 1D, Veg, Bag, Wholesale, "B", Dry, Back, Roots, Pork, Piece)
+            Alpha = Put(db, "Company", "CompanyName", "Alpha", "CompanyCode", "AL", "CompanyTypeID", Retail, "CompanyTruckRunNo", 2, "CompanyPricingLevel", 1)
+            Beta = Put(db, "Company", "CompanyName", "Beta", "CompanyCode", "BE", "CompanyTruckRunNo", 1, "CompanyPricingLevel", 2)
+        End Sub
+    End Class
+
+    Private Shared Function PutProduct(ByVal db As FreshDatabase, ByVal plu As String, ByVal description As String, ByVal price As Decimal,
+                                       ByVal type As Integer, ByVal packaging As Integer, ByVal companyType As Integer, ByVal cypher As String,
+                                       ByVal location As Integer, ByVal area As Integer, ByVal group As Integer, ByVal specie As Integer, ByVal unit As Integer) As Integer
+        Return Put(db, "Product", "ProductPLUCode", plu, "ProductDescription", description, "ProductPrice", price, "ProductAccountingCode", "AC" & plu,
+                   "ProductEANBarcode", CLng(plu) * 1000, "ProductTax", 1, "ProductOrderWarn", 0, "ProductWeight", 0, "ProductCost", 1,
+                   "ProductCurrentQTY", 5, "ProductCurrentWeight", 0, "ProductTypeID", type, "ProductPackagingID", packaging, "CompanyTypeID", companyType,
+                   "CyhperType", cypher, "ProductLocationID", location, "ProductAreaID", area, "ProductGroupID", group, "SpecieCode", specie,
+                   "UnitOfMeasureID", unit)
+    End Function
+
+    ''' <summary>The values of one column of a table's rows, in order, as text joined with commas.</summary>
+    Private Shared Function Values(ByVal table As DataTable, ByVal column As String) As String
+        Dim list As New List(Of String)
+        For Each row As DataRow In table.Rows
+            list.Add(Convert.ToString(row(column), Globalization.CultureInfo.InvariantCulture))
+        Next
+        Return String.Join(",", list)
+    End Function
+
+    ''' <summary>The values of one column of every row a reader returns, joined with commas; the reader is closed.</summary>
+    Private Shared Function Values(ByVal reader As IDataReader, ByVal column As String) As String
+        Return String.Join(",", DeliveryRows.Column(reader, column))
+    End Function
+
+    ' Product types (the other look-up tables follow the same adapter form and are tested the same way).
+
+    <Fact>
+    Public Sub ProductTypeLoadsAllByKeyAndByPage()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Dim adapter As IProductTypeDataAdapter = Factory.GetProductTypeDataAdapter()
+            Dim ds As New ProductTypeDataSet()
+            adapter.Fill(ds)
+            Assert.Equal("Meat,Veg", Values(ds.ProductType, "ProductType"))
+            ds = New ProductTypeDataSet()
+            adapter.FillPage(ds, 1, 1)
+            Assert.Equal("Veg", Values(ds.ProductType, "ProductType"))
+            Assert.Equal(2, adapter.GetRecordCount())
+            ds = New ProductTypeDataSet()
+            Assert.True(adapter.FillByProductTypeID(ds, c.Veg))
+            Assert.Equal("Veg", ds.ProductType.FindByProductTypeID(c.Veg).ProductType)
+            Assert.False(adapter.FillByProductTypeID(New ProductTypeDataSet(), 99))
+            Assert.Throws(Of ProductTypeDataAdapter.ProductTypeNotFoundException)(Sub() adapter.Fill(New ProductTypeDataSet(), 99))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductTypeUpdateInsertsChangesAndDeletes()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Dim adapter As IProductTypeDataAdapter = Factory.GetProductTypeDataAdapter()
+            Dim ds As New ProductTypeDataSet()
+            adapter.Fill(ds)
+            Dim added As ProductTypeDataSet.ProductTypeRow = ds.ProductType.AddProductTypeRow("Fish")
+            ds.ProductType.FindByProductTypeID(c.Meat).ProductType = "Beef cuts"
+            adapter.Update(ds)
+            Assert.Equal(3, added.ProductTypeID)
+            Assert.Equal("Beef cuts", db.Execute("SELECT [ProductType] FROM [ProductType] WHERE [ProductTypeID] = @p0", c.Meat))
+            ds.ProductType.FindByProductTypeID(added.ProductTypeID).Delete()
+            adapter.Update(ds)
+            Assert.Equal(2L, db.Execute("SELECT COUNT(*) FROM [ProductType]"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductTypeUpdateRefusesAChangedRowAndADeleteThatProductsForbid()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Dim adapter As IProductTypeDataAdapter = Factory.GetProductTypeDataAdapter()
+            Dim ds As New ProductTypeDataSet()
+            adapter.Fill(ds)
+            db.Execute("UPDATE [ProductType] SET [ProductType] = 'Game' WHERE [ProductTypeID] = @p0", c.Veg)
+            ds.ProductType.FindByProductTypeID(c.Veg).ProductType = "Greens"
+            Assert.Throws(Of ProductTypeDataAdapter.ProductTypeDataChangedException)(Sub() adapter.Update(ds))
+            ds = New ProductTypeDataSet()
+            adapter.Fill(ds)
+            ds.ProductType.FindByProductTypeID(c.Meat).Delete()
+            Assert.Throws(Of ProductTypeDataAdapter.ProductInvalidDeleteException)(Sub() adapter.Update(ds))
+            Assert.Equal(2L, db.Execute("SELECT COUNT(*) FROM [ProductType]"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductTypeReaderOpensAllAndByKey()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Assert.Equal("Meat,Veg", Values(New ProductTypeDataReader().Open(), "ProductType"))
+            Assert.Equal("Veg", Values(New ProductTypeDataReader().OpenByProductTypeID(c.Veg), "ProductType"))
+        End Using
+    End Sub
+
+    ' Products with their exception prices.
+
+    ''' <summary>An exception price of the product for the company, from 1 to 31 March 2024.</summary>
+    Private Shared Sub PutException(ByVal db As FreshDatabase, ByVal product As Integer, ByVal company As Integer, ByVal price As Decimal)
+        Put(db, "ProductException", "ProductID", product, "CompanyID", company, "ExceptionPrice", price, "ExceptionStartDate", "2024-03-01 00:00:00",
+            "ExceptionEndDate", "2024-03-31 00:00:00", "ExceptionDateRequired", 1, "ExceptionActive", 1)
+    End Sub
+
+    <Fact>
+    Public Sub ProductFillLoadsEveryProductWithItsLookupsAndExceptionPrices()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutException(db, c.Rump, c.Beta, 11D)
+            PutException(db, c.Rump, c.Alpha, 10D)
+            Dim ds As New ProductDataSet()
+            Factory.GetProductDataAdapter().Fill(ds)
+            Assert.Equal("Rump,Mince,Carrot", Values(ds.Product, "ProductDescription"))
+            Dim carrot As ProductDataSet.ProductRow = ds.Product.FindByProductID(c.Carrot)
+            Assert.Equal("Veg|Bag|Wholesale|Dry store|Back|Roots|Pork|each", String.Join("|", carrot.ProductType, carrot.ProductPackaging, carrot.CompanyTypeDesc,
+                carrot.ProductLocationDescription, carrot.ProductAreaDescription, carrot.ProductGroupDescription, carrot.SpecieDescription, carrot.UnitOfMeasureDescription))
+            Assert.Equal(300000L, carrot.ProductEANBarcode)
+            Dim exceptions As ProductDataSet.ProductExceptionRow() = ds.Product.FindByProductID(c.Rump).GetProductExceptionRows()
+            Assert.Equal("Alpha,Beta", String.Join(",", Array.ConvertAll(exceptions, Function(e) e.CompanyName)))
+            Assert.Equal(New Date(2024, 3, 31), exceptions(0).ExceptionEndDate)
+            Assert.Empty(ds.Product.FindByProductID(c.Mince).GetProductExceptionRows())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductLoadsByKeyByPageAndCounts()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutException(db, c.Mince, c.Alpha, 7D)
+            Dim adapter As IProductDataAdapter = Factory.GetProductDataAdapter()
+            Dim ds As New ProductDataSet()
+            Assert.True(adapter.FillByProductID(ds, c.Mince))
+            Assert.Equal("Mince", Values(ds.Product, "ProductDescription"))
+            Assert.Equal(7D, ds.ProductException(0).ExceptionPrice)
+            Assert.False(adapter.FillByProductID(New ProductDataSet(), 99))
+            Assert.Throws(Of ProductDataAdapter.ProductNotFoundException)(Sub() adapter.Fill(New ProductDataSet(), 99))
+            ds = New ProductDataSet()
+            adapter.FillPage(ds, 1, 1)
+            Assert.Equal("Mince", Values(ds.Product, "ProductDescription"))
+            Assert.Equal(3, adapter.GetRecordCount())
+            Dim plain As New DataSet()
+            adapter.Fill(plain)
+            Assert.Equal("100,200,300", Values(plain.Tables("Product"), "ProductPLUCode"))
+        End Using
+    End Sub
+
+    ''' <summary>Each key the products are filled, paged and counted by: Rump and Mince have the first value, Carrot the second.</summary>
+    <Theory>
+    <InlineData("ProductPackagingID", 1)>
+    <InlineData("ProductTypeID", 1)>
+    <InlineData("CompanyTypeID", 1)>
+    <InlineData("CyhperType", "A")>
+    <InlineData("ProductLocationID", 1)>
+    <InlineData("SpecieCode", 1)>
+    <InlineData("ProductAreaID", 1)>
+    <InlineData("ProductGroupID", 1)>
+    <InlineData("UnitOfMeasureID", 1)>
+    Public Sub ProductLoadsPagesAndCountsByEachKey(ByVal key As String, ByVal value As Object)
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Dim adapter As IProductDataAdapter = Factory.GetProductDataAdapter()
+            If TypeOf value Is Integer AndAlso (key = "CompanyTypeID" OrElse key = "SpecieCode") Then value = CShort(value)
+            Dim ds As New ProductDataSet()
+            CallByName(adapter, "FillBy" & key, CallType.Method, ds, value)
+            Assert.Equal("Rump,Mince", Values(ds.Product, "ProductDescription"))
+            Assert.Equal("Meat", ds.Product(1).ProductType)
+            ds = New ProductDataSet()
+            CallByName(adapter, "FillPageBy" & key, CallType.Method, ds, value, 1, 5)
+            Assert.Equal("Mince", Values(ds.Product, "ProductDescription"))
+            Assert.Equal(2, CallByName(adapter, "GetRecordCountBy" & key, CallType.Method, value))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductUpdateInsertsAProductWithItsExceptionPrice()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Dim adapter As IProductDataAdapter = Factory.GetProductDataAdapter()
+            Dim ds As New ProductDataSet()
+            Dim row As ProductDataSet.ProductRow = NewProduct(ds, c, "400", "Scotch")
+            Dim price As ProductDataSet.ProductExceptionRow = ds.ProductException.NewProductExceptionRow()
+            price.ProductID = row.ProductID
+            price.CompanyID = c.Beta
+            price.ExceptionPrice = 20D
+            price.ExceptionStartDate = New Date(2024, 5, 1, 8, 30, 15, 500)
+            price.ExceptionEndDate = New Date(2024, 5, 31)
+            price.ExceptionDateRequired = True
+            price.ExceptionActive = True
+            ds.ProductException.AddProductExceptionRow(price)
+            adapter.Update(ds)
+            Assert.Equal(4, row.ProductID)
+            Assert.Equal(4, price.ProductID)
+            Assert.Equal("Beta", price.CompanyName)
+            Assert.Equal("Scotch", db.Execute("SELECT [ProductDescription] FROM [Product] WHERE [ProductID] = 4"))
+            Assert.Equal(New Date(2024, 5, 1, 8, 30, 15), db.Execute("SELECT [ExceptionStartDate] FROM [ProductException] WHERE [ProductID] = 4 AND [CompanyID] = @p0", c.Beta))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductUpdateChangesAndDeletesAProductWithItsExceptionPrices()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutException(db, c.Rump, c.Alpha, 10D)
+            PutException(db, c.Mince, c.Alpha, 7D)
+            Dim adapter As IProductDataAdapter = Factory.GetProductDataAdapter()
+            Dim ds As New ProductDataSet()
+            adapter.Fill(ds)
+            ds.Product.FindByProductID(c.Rump).ProductPrice = 13D
+            ds.ProductException.FindByProductIDCompanyID(c.Rump, c.Alpha).ExceptionPrice = 9.5D
+            ds.Product.FindByProductID(c.Mince).Delete()
+            adapter.Update(ds)
+            Assert.Equal(13.0, db.Execute("SELECT [ProductPrice] FROM [Product] WHERE [ProductID] = @p0", c.Rump))
+            Assert.Equal(9.5, db.Execute("SELECT [ExceptionPrice] FROM [ProductException] WHERE [ProductID] = @p0", c.Rump))
+            Assert.Equal(0L, db.Execute("SELECT COUNT(*) FROM [Product] WHERE [ProductID] = @p0", c.Mince))
+            Assert.Equal(1L, db.Execute("SELECT COUNT(*) FROM [ProductException]"))
+        End Using
+    End Sub
+
+    ''' <summary>A new product of the catalog's first look-ups, priced 5.</summary>
+    Private Shared Function NewProduct(ByVal ds As ProductDataSet, ByVal c As Catalog, ByVal plu As String, ByVal description As String) As ProductDataSet.ProductRow
+        Dim row As ProductDataSet.ProductRow = ds.Product.NewProductRow()
+        row.ProductPLUCode = plu
+        row.ProductDescription = description
+        row.ProductEANBarcode = 0
+        row.ProductAccountingCode = "AC" & plu
+        row.CyhperType = "A"
+        row.ProductTypeID = c.Meat
+        row.ProductPackagingID = c.Box
+        row.ProductPrice = 5D
+        row.ProductInactive = False
+        row.ProductWeightBased = False
+        For level As Integer = 1 To 30
+            row("PriceLvl" & level) = 5D
+        Next
+        ds.Product.AddProductRow(row)
+        Return row
+    End Function
+
+    <Fact>
+    Public Sub ProductUpdateRefusesAMissingParentAChangedRowAndADuplicateExceptionPrice()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Dim adapter As IProductDataAdapter = Factory.GetProductDataAdapter()
+            Dim ds As New ProductDataSet()
+            NewProduct(ds, c, "400", "Scotch").ProductTypeID = 99
+            Assert.Throws(Of ProductDataAdapter.ProductTypeForeignKeyNotFoundException)(Sub() adapter.Update(ds))
+            ds = New ProductDataSet()
+            NewProduct(ds, c, "400", "Scotch").CyhperType = "Z"
+            Assert.Throws(Of ProductDataAdapter.CypherForeignKeyNotFoundException)(Sub() adapter.Update(ds))
+            ds = New ProductDataSet()
+            adapter.Fill(ds)
+            db.Execute("UPDATE [Product] SET [ProductPrice] = 99 WHERE [ProductID] = @p0", c.Rump)
+            ds.Product.FindByProductID(c.Rump).ProductDescription = "Rump steak"
+            Assert.Throws(Of ProductDataAdapter.ProductDataChangedException)(Sub() adapter.Update(ds))
+            ds = New ProductDataSet()
+            adapter.Fill(ds)
+            PutException(db, c.Mince, c.Alpha, 7D)
+            ds.Product.FindByProductID(c.Mince).ProductPrice = 9D
+            Dim price As ProductDataSet.ProductExceptionRow = ds.ProductException.NewProductExceptionRow()
+            price.ItemArray = New Object() {c.Mince, c.Alpha, Nothing, 6D, New Date(2024, 1, 1), New Date(2024, 1, 2), False, True}
+            ds.ProductException.AddProductExceptionRow(price)
+            Assert.Throws(Of ProductDataAdapter.ProductExceptionDuplicateKeyException)(Sub() adapter.Update(ds))
+            Assert.Equal(8.0, db.Execute("SELECT [ProductPrice] FROM [Product] WHERE [ProductID] = @p0", c.Mince))
+            Assert.Equal(3L, db.Execute("SELECT COUNT(*) FROM [Product]"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductUpdateRefusesADeleteThatOrderLinesOrSpecialsForbid()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Dim order As Integer = DeliveryRows.PutOrder(db, DeliveryRows.PutEmployee(db, "Ann", "Archer"), "N1")
+            Put(db, "OrdersDetails", "OrderID", order, "ProductID", c.Rump)
+            Put(db, "SpecialsProducts", "SpecialID", Put(db, "Specials", "SpecialDescription", "Easter"), "ProductID", c.Mince, "SpecialPrice", 6)
+            Dim adapter As IProductDataAdapter = Factory.GetProductDataAdapter()
+            Dim ds As New ProductDataSet()
+            adapter.Fill(ds)
+            ds.Product.FindByProductID(c.Rump).Delete()
+            Assert.Throws(Of ProductDataAdapter.OrdersDetailsInvalidDeleteException)(Sub() adapter.Update(ds))
+            ds = New ProductDataSet()
+            adapter.Fill(ds)
+            ds.Product.FindByProductID(c.Mince).Delete()
+            Assert.Throws(Of ProductDataAdapter.SpecialsProductsInvalidDeleteException)(Sub() adapter.Update(ds))
+            Assert.Equal(3L, db.Execute("SELECT COUNT(*) FROM [Product]"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductUpdateReportsARowLockedByAnotherSession()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Dim adapter As IProductDataAdapter = Factory.GetProductDataAdapter()
+            Dim ds As New ProductDataSet()
+            adapter.Fill(ds)
+            ds.Product.FindByProductID(c.Rump).ProductPrice = 13D
+            DeliveryRows.WhileLocked(db, Sub() Assert.Throws(Of ProductDataAdapter.ProductDataLockedException)(Sub() adapter.Update(ds)))
+        End Using
+    End Sub
+
+    ''' <summary>Each key the reader opens the products by; Open takes them all.</summary>
+    <Theory>
+    <InlineData("ProductPackagingID", 1)>
+    <InlineData("ProductTypeID", 1)>
+    <InlineData("CompanyTypeID", 1)>
+    <InlineData("CyhperType", "A")>
+    <InlineData("ProductLocationID", 1)>
+    <InlineData("SpecieCode", 1)>
+    <InlineData("ProductAreaID", 1)>
+    <InlineData("ProductGroupID", 1)>
+    <InlineData("UnitOfMeasureID", 1)>
+    Public Sub ProductReaderOpensByEachKey(ByVal key As String, ByVal value As Object)
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            If TypeOf value Is Integer AndAlso (key = "CompanyTypeID" OrElse key = "SpecieCode") Then value = CShort(value)
+            Assert.Equal("Rump,Mince", Values(CType(CallByName(New ProductDataReader(), "OpenBy" & key, CallType.Method, value), IDataReader), "ProductDescription"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductReaderOpensAllAndByProductID()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Assert.Equal("Rump,Mince,Carrot", Values(New ProductDataReader().Open(), "ProductDescription"))
+            Assert.Equal("300", Values(New ProductDataReader().OpenByProductID(c.Carrot), "ProductPLUCode"))
+        End Using
+    End Sub
+
+End Class
