@@ -70,70 +70,125 @@ Public Class ProductsTests
         Return String.Join(",", DeliveryRows.Column(reader, column))
     End Function
 
-    ' Product types (the other look-up tables follow the same adapter form and are tested the same way).
+    ' The look-up tables: one adapter form for each, so each test runs on every one of them. The
+    ' catalog puts two rows in each; the first is used by Rump and Mince, the second by Carrot.
 
-    <Fact>
-    Public Sub ProductTypeLoadsAllByKeyAndByPage()
+    ''' <summary>The look-up's adapter from the factory, a new typed data set of it and its table.</summary>
+    Private Shared Function Lookup(ByVal name As String, ByRef ds As DataSet) As Object
+        ds = CType(Activator.CreateInstance(GetType(ProductDataSet).Assembly.GetType("RALBETO." & name & "DataSet")), DataSet)
+        Return CallByName(Factory, "Get" & name & "DataAdapter", CallType.Method)
+    End Function
+
+    ''' <summary>The name of the exception the call throws.</summary>
+    Private Shared Function Thrown(ByVal action As Action) As String
+        Dim e As Exception = Record.Exception(action)
+        Return If(e Is Nothing, "nothing", e.GetType().Name)
+    End Function
+
+    <Theory>
+    <InlineData("ProductType", "ProductTypeID", "ProductType")>
+    <InlineData("ProductPackaging", "ProductPackagingID", "ProductPackaging")>
+    <InlineData("ProductLocation", "ProductLocationID", "ProductLocationDescription")>
+    <InlineData("ProductArea", "ProductAreaID", "ProductAreaDescription")>
+    <InlineData("ProductGroup", "ProductGroupID", "ProductGroupDescription")>
+    <InlineData("Specie", "SpecieCode", "SpecieDescription")>
+    <InlineData("UnitOfMeasure", "UnitOfMeasureID", "UnitOfMeasureDescription")>
+    Public Sub LookupLoadsAllByPageAndByKey(ByVal name As String, ByVal key As String, ByVal text As String)
         Using db As New FreshDatabase()
             Dim c As New Catalog(db)
-            Dim adapter As IProductTypeDataAdapter = Factory.GetProductTypeDataAdapter()
-            Dim ds As New ProductTypeDataSet()
+            Dim ds As DataSet = Nothing
+            Dim adapter As Object = Lookup(name, ds)
             adapter.Fill(ds)
-            Assert.Equal("Meat,Veg", Values(ds.ProductType, "ProductType"))
-            ds = New ProductTypeDataSet()
+            Dim both As String = Values(ds.Tables(name), text)
+            Assert.Equal(2, ds.Tables(name).Rows.Count)
+            Lookup(name, ds)
             adapter.FillPage(ds, 1, 1)
-            Assert.Equal("Veg", Values(ds.ProductType, "ProductType"))
+            Assert.Equal(both.Split(","c)(1), Values(ds.Tables(name), text))
             Assert.Equal(2, adapter.GetRecordCount())
-            ds = New ProductTypeDataSet()
-            Assert.True(adapter.FillByProductTypeID(ds, c.Veg))
-            Assert.Equal("Veg", ds.ProductType.FindByProductTypeID(c.Veg).ProductType)
-            Assert.False(adapter.FillByProductTypeID(New ProductTypeDataSet(), 99))
-            Assert.Throws(Of ProductTypeDataAdapter.ProductTypeNotFoundException)(Sub() adapter.Fill(New ProductTypeDataSet(), 99))
+            Dim second As Object = Convert.ChangeType(2, ds.Tables(name).Columns(key).DataType)
+            Lookup(name, ds)
+            Assert.True(CallByName(adapter, "FillBy" & key, CallType.Method, ds, second))
+            Assert.Equal(both.Split(","c)(1), Values(ds.Tables(name), text))
+            Assert.False(CallByName(adapter, "FillBy" & key, CallType.Method, ds, Convert.ChangeType(99, second.GetType())))
+            Assert.Equal(name & "NotFoundException", Thrown(Sub() adapter.Fill(ds, Convert.ChangeType(99, second.GetType()))))
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ProductTypeUpdateInsertsChangesAndDeletes()
+    <Theory>
+    <InlineData("ProductType", "ProductTypeID", "ProductType", "")>
+    <InlineData("ProductPackaging", "ProductPackagingID", "ProductPackaging", "")>
+    <InlineData("ProductLocation", "ProductLocationID", "ProductLocationDescription", "ProductLocationActive")>
+    <InlineData("ProductArea", "ProductAreaID", "ProductAreaDescription", "ProductAreaActive")>
+    <InlineData("ProductGroup", "ProductGroupID", "ProductGroupDescription", "ProductGroupActive")>
+    <InlineData("Specie", "SpecieCode", "SpecieDescription", "SpecieActive")>
+    <InlineData("UnitOfMeasure", "UnitOfMeasureID", "UnitOfMeasureDescription", "UnitOfMeasureActive")>
+    Public Sub LookupUpdateInsertsChangesAndDeletes(ByVal name As String, ByVal key As String, ByVal text As String, ByVal flag As String)
         Using db As New FreshDatabase()
             Dim c As New Catalog(db)
-            Dim adapter As IProductTypeDataAdapter = Factory.GetProductTypeDataAdapter()
-            Dim ds As New ProductTypeDataSet()
+            Dim ds As DataSet = Nothing
+            Dim adapter As Object = Lookup(name, ds)
             adapter.Fill(ds)
-            Dim added As ProductTypeDataSet.ProductTypeRow = ds.ProductType.AddProductTypeRow("Fish")
-            ds.ProductType.FindByProductTypeID(c.Meat).ProductType = "Beef cuts"
+            Dim table As DataTable = ds.Tables(name)
+            Dim added As DataRow = table.NewRow()
+            added(text) = "New"
+            If flag <> "" Then added(flag) = True
+            table.Rows.Add(added)
+            table.Rows(0)(text) = "First"
             adapter.Update(ds)
-            Assert.Equal(3, added.ProductTypeID)
-            Assert.Equal("Beef cuts", db.Execute("SELECT [ProductType] FROM [ProductType] WHERE [ProductTypeID] = @p0", c.Meat))
-            ds.ProductType.FindByProductTypeID(added.ProductTypeID).Delete()
+            Assert.Equal(3, CInt(added(key)))
+            Assert.Equal("First,New", String.Join(",", db.Execute("SELECT group_concat([" & text & "]) FROM [" & name & "] WHERE [" & key & "] <> 2")))
+            Lookup(name, ds)
+            adapter.Fill(ds)
+            ds.Tables(name).Rows.Find(3).Delete()
             adapter.Update(ds)
-            Assert.Equal(2L, db.Execute("SELECT COUNT(*) FROM [ProductType]"))
+            Assert.Equal(2L, db.Execute("SELECT COUNT(*) FROM [" & name & "]"))
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ProductTypeUpdateRefusesAChangedRowAndADeleteThatProductsForbid()
+    <Theory>
+    <InlineData("ProductType", "ProductType")>
+    <InlineData("ProductPackaging", "ProductPackaging")>
+    <InlineData("ProductLocation", "ProductLocationDescription")>
+    <InlineData("ProductArea", "ProductAreaDescription")>
+    <InlineData("ProductGroup", "ProductGroupDescription")>
+    <InlineData("Specie", "SpecieDescription")>
+    <InlineData("UnitOfMeasure", "UnitOfMeasureDescription")>
+    Public Sub LookupUpdateRefusesAChangedOrLockedRowAndADeleteThatProductsForbid(ByVal name As String, ByVal text As String)
         Using db As New FreshDatabase()
             Dim c As New Catalog(db)
-            Dim adapter As IProductTypeDataAdapter = Factory.GetProductTypeDataAdapter()
-            Dim ds As New ProductTypeDataSet()
+            Dim ds As DataSet = Nothing
+            Dim adapter As Object = Lookup(name, ds)
             adapter.Fill(ds)
-            db.Execute("UPDATE [ProductType] SET [ProductType] = 'Game' WHERE [ProductTypeID] = @p0", c.Veg)
-            ds.ProductType.FindByProductTypeID(c.Veg).ProductType = "Greens"
-            Assert.Throws(Of ProductTypeDataAdapter.ProductTypeDataChangedException)(Sub() adapter.Update(ds))
-            ds = New ProductTypeDataSet()
+            db.Execute("UPDATE [" & name & "] SET [" & text & "] = 'Other' WHERE rowid = 2")
+            ds.Tables(name).Rows(1)(text) = "Changed"
+            Assert.Equal(name & "DataChangedException", Thrown(Sub() adapter.Update(ds)))
+            Lookup(name, ds)
             adapter.Fill(ds)
-            ds.ProductType.FindByProductTypeID(c.Meat).Delete()
-            Assert.Throws(Of ProductTypeDataAdapter.ProductInvalidDeleteException)(Sub() adapter.Update(ds))
-            Assert.Equal(2L, db.Execute("SELECT COUNT(*) FROM [ProductType]"))
+            ds.Tables(name).Rows(1)(text) = "Changed"
+            DeliveryRows.WhileLocked(db, Sub() Assert.Equal(name & "DataLockedException", Thrown(Sub() adapter.Update(ds))))
+            AppConfig.Config.Instance.ConnectionString = "Data Source=" & db.FileName
+            Lookup(name, ds)
+            adapter.Fill(ds)
+            ds.Tables(name).Rows(0).Delete()
+            Assert.Equal("ProductInvalidDeleteException", Thrown(Sub() adapter.Update(ds)))
+            Assert.Equal(2L, db.Execute("SELECT COUNT(*) FROM [" & name & "]"))
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ProductTypeReaderOpensAllAndByKey()
+    <Theory>
+    <InlineData("ProductType", "ProductTypeID", "ProductType")>
+    <InlineData("ProductPackaging", "ProductPackagingID", "ProductPackaging")>
+    <InlineData("ProductLocation", "ProductLocationID", "ProductLocationDescription")>
+    <InlineData("ProductArea", "ProductAreaID", "ProductAreaDescription")>
+    <InlineData("ProductGroup", "ProductGroupID", "ProductGroupDescription")>
+    <InlineData("UnitOfMeasure", "UnitOfMeasureID", "UnitOfMeasureDescription")>
+    Public Sub LookupReaderOpensAllAndByKey(ByVal name As String, ByVal key As String, ByVal text As String)
         Using db As New FreshDatabase()
             Dim c As New Catalog(db)
-            Assert.Equal("Meat,Veg", Values(New ProductTypeDataReader().Open(), "ProductType"))
-            Assert.Equal("Veg", Values(New ProductTypeDataReader().OpenByProductTypeID(c.Veg), "ProductType"))
+            Dim reader As Type = GetType(ProductDataSet).Assembly.GetType("RALBETO." & name & "DataReader")
+            Dim both As String = Values(CType(CallByName(Activator.CreateInstance(reader), "Open", CallType.Method), IDataReader), text)
+            Assert.Equal(2, both.Split(","c).Length)
+            Assert.Equal(both.Split(","c)(1), Values(CType(CallByName(Activator.CreateInstance(reader), "OpenBy" & key, CallType.Method, 2), IDataReader), text))
         End Using
     End Sub
 
