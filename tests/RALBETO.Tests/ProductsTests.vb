@@ -423,4 +423,120 @@ Public Class ProductsTests
         End Using
     End Sub
 
+    ' Specials with their products and companies.
+
+    ''' <summary>Specials Easter (Rump at 9 and Mince at 6, for Alpha) and Winter (Carrot at 0.5, for Alpha and Beta).</summary>
+    Private Shared Sub PutSpecials(ByVal db As FreshDatabase, ByVal c As Catalog)
+        Dim easter As Integer = Put(db, "Specials", "SpecialDescription", "Easter", "SpecialStartDate", "2024-03-28 00:00:00", "SpecialEndDate", "2024-04-01 00:00:00", "SpecialActive", 1)
+        Dim winter As Integer = Put(db, "Specials", "SpecialDescription", "Winter", "SpecialStartDate", "2024-06-01 00:00:00", "SpecialEndDate", "2024-08-31 00:00:00", "SpecialAllLevels", 1)
+        Put(db, "SpecialsProducts", "SpecialID", easter, "ProductID", c.Rump, "SpecialPrice", 9)
+        Put(db, "SpecialsProducts", "SpecialID", easter, "ProductID", c.Mince, "SpecialPrice", 6)
+        Put(db, "SpecialsProducts", "SpecialID", winter, "ProductID", c.Carrot, "SpecialPrice", 0.5)
+        Put(db, "SpecialsCompany", "SpecialID", easter, "CompanyID", c.Alpha)
+        Put(db, "SpecialsCompany", "SpecialID", winter, "CompanyID", c.Alpha)
+        Put(db, "SpecialsCompany", "SpecialID", winter, "CompanyID", c.Beta)
+    End Sub
+
+    <Fact>
+    Public Sub SpecialsLoadWithTheirProductsAndCompaniesAllByKeyAndByPage()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutSpecials(db, c)
+            Dim adapter As ISpecialsDataAdapter = Factory.GetSpecialsDataAdapter()
+            Dim ds As New SpecialsDataSet()
+            adapter.Fill(ds)
+            Assert.Equal("Easter,Winter", Values(ds.Specials, "SpecialDescription"))
+            Dim easter As SpecialsDataSet.SpecialsRow = ds.Specials.FindBySpecialID(1)
+            Assert.Equal("Rump,Mince", String.Join(",", Array.ConvertAll(easter.GetSpecialsProductsRows(), Function(p) p.ProductDescription)))
+            Assert.Equal("Alpha", String.Join(",", Array.ConvertAll(easter.GetSpecialsCompanyRows(), Function(p) p.CompanyName)))
+            Assert.Equal(New Date(2024, 4, 1), easter.SpecialEndDate)
+            ds = New SpecialsDataSet()
+            adapter.FillPage(ds, 1, 1)
+            Assert.Equal("Winter", Values(ds.Specials, "SpecialDescription"))
+            Assert.Equal("Alpha,Beta", Values(ds.SpecialsCompany, "CompanyName"))
+            Assert.Equal(2, adapter.GetRecordCount())
+            ds = New SpecialsDataSet()
+            Assert.True(adapter.FillBySpecialID(ds, 2))
+            Assert.Equal("300", Values(ds.SpecialsProducts, "ProductPLUCode"))
+            Assert.False(adapter.FillBySpecialID(New SpecialsDataSet(), 9))
+            Assert.Throws(Of SpecialsDataAdapter.SpecialsNotFoundException)(Sub() adapter.Fill(New SpecialsDataSet(), 9))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SpecialsUpdateSavesASpecialWithItsProductsAndCompaniesThenDeletesIt()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Dim adapter As ISpecialsDataAdapter = Factory.GetSpecialsDataAdapter()
+            Dim ds As New SpecialsDataSet()
+            Dim special As SpecialsDataSet.SpecialsRow = ds.Specials.NewSpecialsRow()
+            special.ItemArray = New Object() {Nothing, "Spring", New Date(2024, 9, 1), New Date(2024, 9, 30), False, True}
+            ds.Specials.AddSpecialsRow(special)
+            Dim product As SpecialsDataSet.SpecialsProductsRow = ds.SpecialsProducts.NewSpecialsProductsRow()
+            product.SpecialID = special.SpecialID
+            product.ProductID = c.Mince
+            product.SpecialPrice = 5.5D
+            ds.SpecialsProducts.AddSpecialsProductsRow(product)
+            Dim company As SpecialsDataSet.SpecialsCompanyRow = ds.SpecialsCompany.NewSpecialsCompanyRow()
+            company.SpecialID = special.SpecialID
+            company.CompanyID = c.Beta
+            ds.SpecialsCompany.AddSpecialsCompanyRow(company)
+            adapter.Update(ds)
+            Assert.Equal(1, special.SpecialID)
+            Assert.Equal("Mince", product.ProductDescription)
+            Assert.Equal(5.5, db.Execute("SELECT [SpecialPrice] FROM [SpecialsProducts] WHERE [SpecialID] = 1 AND [ProductID] = @p0", c.Mince))
+            Assert.Equal(1L, db.Execute("SELECT COUNT(*) FROM [SpecialsCompany] WHERE [SpecialID] = 1 AND [CompanyID] = @p0", c.Beta))
+            ds = New SpecialsDataSet()
+            adapter.Fill(ds)
+            ds.Specials(0).SpecialDescription = "Spring sale"
+            ds.SpecialsProducts(0).SpecialPrice = 5D
+            adapter.Update(ds)
+            Assert.Equal("Spring sale|5", String.Join("|", db.Execute("SELECT [SpecialDescription] FROM [Specials]"), db.Execute("SELECT [SpecialPrice] FROM [SpecialsProducts]")))
+            ds = New SpecialsDataSet()
+            adapter.Fill(ds)
+            ds.Specials(0).Delete()
+            adapter.Update(ds)
+            Assert.Equal(0L, db.Execute("SELECT (SELECT COUNT(*) FROM [Specials]) + (SELECT COUNT(*) FROM [SpecialsProducts]) + (SELECT COUNT(*) FROM [SpecialsCompany])"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SpecialsUpdateRefusesAMissingProductOrCompanyADuplicateAndAChangedRow()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutSpecials(db, c)
+            Dim adapter As ISpecialsDataAdapter = Factory.GetSpecialsDataAdapter()
+            Dim ds As New SpecialsDataSet()
+            adapter.Fill(ds)
+            ds.Specials(0).SpecialActive = False
+            Dim product As SpecialsDataSet.SpecialsProductsRow = ds.SpecialsProducts.NewSpecialsProductsRow()
+            product.ItemArray = New Object() {1, 99, Nothing, Nothing, 1D}
+            ds.SpecialsProducts.AddSpecialsProductsRow(product)
+            Assert.Throws(Of SpecialsDataAdapter.ProductForeignKeyNotFoundException)(Sub() adapter.Update(ds))
+            product.ProductID = c.Carrot
+            Dim company As SpecialsDataSet.SpecialsCompanyRow = ds.SpecialsCompany.NewSpecialsCompanyRow()
+            company.SpecialID = 1
+            company.CompanyID = 99
+            ds.SpecialsCompany.AddSpecialsCompanyRow(company)
+            Assert.Throws(Of SpecialsDataAdapter.CompanyForeignKeyNotFoundException)(Sub() adapter.Update(ds))
+            ds.SpecialsCompany.RemoveSpecialsCompanyRow(company)
+            Put(db, "SpecialsProducts", "SpecialID", 1, "ProductID", c.Carrot, "SpecialPrice", 2)
+            Assert.Throws(Of SpecialsDataAdapter.SpecialsProductsDuplicateKeyException)(Sub() adapter.Update(ds))
+            db.Execute("DELETE FROM [SpecialsProducts] WHERE [ProductID] = @p0", c.Carrot)
+            db.Execute("UPDATE [Specials] SET [SpecialDescription] = 'Easter egg' WHERE [SpecialID] = 1")
+            Assert.Throws(Of SpecialsDataAdapter.SpecialsDataChangedException)(Sub() adapter.Update(ds))
+            Assert.Equal(True, db.Execute("SELECT [SpecialActive] FROM [Specials] WHERE [SpecialID] = 1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SpecialsReaderOpensAllAndByKey()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutSpecials(db, c)
+            Assert.Equal("Easter,Winter", Values(New SpecialsDataReader().Open(), "SpecialDescription"))
+            Assert.Equal("Winter", Values(New SpecialsDataReader().OpenBySpecialID(2), "SpecialDescription"))
+        End Using
+    End Sub
+
 End Class
