@@ -177,6 +177,45 @@ Public Class CompanyTests
     End Sub
 
     <Fact>
+    Public Sub CompanyDeleteRefusedByEachKindOfChild()
+        Using db As New FreshDatabase()
+            Dim p As New Places(db)
+            Dim refusals As New Dictionary(Of Integer, Type)
+            Dim company As Func(Of Integer) = Function() Put(db, "Company", "CompanyName", "Child " & refusals.Count, "SuburbID", p.Glebe, "StateID", p.Nsw)
+            Dim id As Integer = company()
+            Put(db, "OrderTemplates", "CompanyID", id, "OrderTemplateDescription", "Weekly")
+            refusals.Add(id, GetType(CompanyDataAdapter.OrderTemplatesInvalidDeleteException))
+            id = company()
+            Put(db, "Orders", "CompanyID", id, "OrderNo", "A-1")
+            refusals.Add(id, GetType(CompanyDataAdapter.OrdersInvalidDeleteException))
+            id = company()
+            Put(db, "ProductException", "CompanyID", id, "ProductID", Put(db, "Product", "ProductDescription", "Rump"))
+            refusals.Add(id, GetType(CompanyDataAdapter.ProductExceptionInvalidDeleteException))
+            id = company()
+            Put(db, "SpecialsCompany", "CompanyID", id, "SpecialID", 1)
+            refusals.Add(id, GetType(CompanyDataAdapter.SpecialsCompanyInvalidDeleteException))
+            Dim adapter As ICompanyDataAdapter = New SimpleDataAdapterFactory().GetCompanyDataAdapter()
+
+            For Each refusal As KeyValuePair(Of Integer, Type) In refusals
+                Dim companies As New CompanyDataSet()
+                adapter.Fill(companies, refusal.Key)
+                companies.Company(0).Delete()
+                Assert.Throws(refusal.Value, Function() adapter.Update(companies))
+            Next
+            Assert.Equal(7L, db.Execute("SELECT COUNT(*) FROM [Company]"))
+
+            ' A company type that a product names can't go either.
+            Dim retail As Integer = Put(db, "CompanyType", "CompanyTypeDesc", "Retail", "CompanyTypeInactive", 0)
+            Put(db, "Product", "ProductDescription", "Mince", "CompanyTypeID", retail)
+            Dim types As New CompanyTypeDataSet()
+            Dim typeAdapter As ICompanyTypeDataAdapter = New SimpleDataAdapterFactory().GetCompanyTypeDataAdapter()
+            typeAdapter.Fill(types, CShort(retail))
+            types.CompanyType(0).Delete()
+            Assert.Throws(Of CompanyTypeDataAdapter.ProductInvalidDeleteException)(Function() typeAdapter.Update(types))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CompanyReader()
         Using db As New FreshDatabase()
             Dim p As New Places(db)
