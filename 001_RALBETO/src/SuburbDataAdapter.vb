@@ -160,7 +160,7 @@ Public Class SuburbDataAdapter
     End Function
     
     Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Fill, ISuburbDataAdapter.Fill
-        Me.SuburbSet = CType(dataSet, SuburbDataSet)
+        Me.SuburbSet = TryCast(dataSet, SuburbDataSet)
         If (Not Me.SuburbSet Is Nothing) Then
             Return Fill(Me.SuburbSet)
         Else

@@ -53,6 +53,7 @@ Public Class CompanyContactTests
             adapter.FillPage(page, 2, 2)
             Assert.Equal("Cat", FirstNames(page))
             Assert.Equal(3, adapter.GetRecordCount())
+            Assert.Equal(3, Plain(adapter).Tables("CompanyContact").Rows.Count)
 
             Dim byCompany As New CompanyContactDataSet()
             adapter.FillByCompanyID(byCompany, c.Alpha)
@@ -151,6 +152,7 @@ Public Class CompanyContactTests
             adapter.FillPage(page, 1, 1)
             Assert.Equal("second", Notes(page))
             Assert.Equal(3, adapter.GetRecordCount())
+            Assert.Equal(3, Plain(adapter).Tables("CallTransaction").Rows.Count)
 
             Dim byContact As New CallTransactionDataSet()
             adapter.FillByCompanyContactID(byContact, c.Ann)

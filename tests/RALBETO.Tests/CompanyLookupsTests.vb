@@ -39,6 +39,7 @@ Public Class CompanyLookupsTests
             Assert.Equal("Wholesale", page.CompanyType(0).CompanyTypeDesc)
             Assert.Equal(1, page.CompanyType.Count)
             Assert.Equal(3, adapter.GetRecordCount())
+            Assert.Equal(3, Plain(adapter).Tables("CompanyType").Rows.Count)
         End Using
     End Sub
 
@@ -127,6 +128,7 @@ Public Class CompanyLookupsTests
             adapter.FillPage(page, 1, 2)
             Assert.Equal(New String() {"South", "West"}, page.Group.Select("", "GroupID").Select(Function(r) CStr(r("GroupName"))).ToArray())
             Assert.Equal(3, adapter.GetRecordCount())
+            Assert.Equal(3, Plain(adapter).Tables("Group").Rows.Count)
         End Using
     End Sub
 
@@ -213,6 +215,7 @@ Public Class CompanyLookupsTests
             Assert.Equal("Queensland", page.State(0).StateName)
             Assert.Equal(1, page.State.Count)
             Assert.Equal(3, adapter.GetRecordCount())
+            Assert.Equal(3, Plain(adapter).Tables("State").Rows.Count)
         End Using
     End Sub
 
@@ -298,6 +301,7 @@ Public Class CompanyLookupsTests
             adapter.FillPage(page, 0, 2)
             Assert.Equal(2, page.Suburb.Count)
             Assert.Equal(3, adapter.GetRecordCount())
+            Assert.Equal(3, Plain(adapter).Tables("Suburb").Rows.Count)
         End Using
     End Sub
 
@@ -382,6 +386,7 @@ Public Class CompanyLookupsTests
             adapter.FillPage(page, 1, 1)
             Assert.Equal("On hold", page.CompanyStatus(0).CompanyStatusDescription)
             Assert.Equal(3, adapter.GetRecordCount())
+            Assert.Equal(3, Plain(adapter).Tables("CompanyStatus").Rows.Count)
 
             Dim statuses As New CompanyStatusDataSet()
             adapter.Fill(statuses)

@@ -26,4 +26,11 @@ Friend Module CompanyRows
         Return String.Join("|", found)
     End Function
 
+    ''' <summary>A plain DataSet filled by the adapter (which fills its typed set and merges it in).</summary>
+    Function Plain(ByVal adapter As IDataAdapter) As DataSet
+        Dim data As New DataSet()
+        adapter.Fill(data)
+        Return data
+    End Function
+
 End Module

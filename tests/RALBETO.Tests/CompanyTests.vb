@@ -50,6 +50,7 @@ Public Class CompanyTests
             adapter.FillPage(page, 1, 5)
             Assert.Equal("Beta|Gamma", Names(page))
             Assert.Equal(3, adapter.GetRecordCount())
+            Assert.Equal(3, Plain(adapter).Tables("Company").Rows.Count)
         End Using
     End Sub
 
