@@ -349,7 +349,7 @@ Public Class ProductCompanySaleDataAdapter
     End Function
 
     Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Fill, IProductCompanySaleDataAdapter.Fill
-        ProductCompanySaleSet = dataSet
+        ProductCompanySaleSet = TryCast(dataSet, ProductCompanySaleDataSet)
 
         ' When the given DataSet is a ProductCompanySaleDataSet, rows are loaded into it directly.
         If Not ProductCompanySaleSet Is Nothing Then
@@ -367,7 +367,7 @@ Public Class ProductCompanySaleDataAdapter
     End Function
 
     Public Overridable Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IProductCompanySaleDataAdapter.FillPage
-        ProductCompanySaleSet = dataSet
+        ProductCompanySaleSet = TryCast(dataSet, ProductCompanySaleDataSet)
 
         If Not ProductCompanySaleSet Is Nothing Then
             Return FillPage(ProductCompanySaleSet, startRow, maxRows)

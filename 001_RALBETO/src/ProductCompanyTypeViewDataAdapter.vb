@@ -367,7 +367,7 @@ Public Class ProductCompanyTypeViewDataAdapter
 	Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IProductCompanyTypeViewDataAdapter.Fill
 		' The parameterless overloads this leads to take the search text from
 		' GetFillParameters, so its Value must be set first.
-		ProductCompanyTypeViewSet = CType(dataSet, ProductCompanyTypeViewDataSet)
+		ProductCompanyTypeViewSet = TryCast(dataSet, ProductCompanyTypeViewDataSet)
 		If Not ProductCompanyTypeViewSet Is Nothing Then
 			Return Fill(ProductCompanyTypeViewSet)
 		Else
@@ -382,7 +382,7 @@ Public Class ProductCompanyTypeViewDataAdapter
 
 	' Fill
 	Public Overridable Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IProductCompanyTypeViewDataAdapter.FillPage
-		ProductCompanyTypeViewSet = CType(dataSet, ProductCompanyTypeViewDataSet)
+		ProductCompanyTypeViewSet = TryCast(dataSet, ProductCompanyTypeViewDataSet)
 		If Not ProductCompanyTypeViewSet Is Nothing Then
 			Return FillPage(ProductCompanyTypeViewSet, startRow, maxRows)
 		Else

@@ -185,7 +185,7 @@ Public Class ProductExceptionsDataAdapter
       Return Me.fillDataParameters
   End Function
   Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements IProductExceptionsDataAdapter.Fill, IDataAdapter.Fill
-      Me.ProductExceptionsSet = CType(dataSet, ProductExceptionsDataSet)
+      Me.ProductExceptionsSet = TryCast(dataSet, ProductExceptionsDataSet)
       If (Not (Me.ProductExceptionsSet) Is Nothing) Then
           Return Fill(Me.ProductExceptionsSet)
       Else
@@ -196,7 +196,7 @@ Public Class ProductExceptionsDataAdapter
       End If
   End Function
   Public Overridable Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IProductExceptionsDataAdapter.FillPage
-      Me.ProductExceptionsSet = CType(dataSet, ProductExceptionsDataSet)
+      Me.ProductExceptionsSet = TryCast(dataSet, ProductExceptionsDataSet)
       If (Not (Me.ProductExceptionsSet) Is Nothing) Then
           Return FillPage(Me.ProductExceptionsSet, startRow, maxRows)
       Else

@@ -298,7 +298,7 @@ Public Class ProductPackagingDataAdapter
     End Function
 
     Public Overridable Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IProductPackagingDataAdapter.Fill
-        Me.ProductPackagingSet = CType(dataSet, ProductPackagingDataSet)
+        Me.ProductPackagingSet = TryCast(dataSet, ProductPackagingDataSet)
         If (Not Me.ProductPackagingSet Is Nothing) Then
             Return Fill(ProductPackagingSet)
         Else

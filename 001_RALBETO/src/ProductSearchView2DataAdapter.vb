@@ -229,7 +229,7 @@ Private ProductSelect2 As IDataReader
 
     Public Overridable Overloads Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements IDataAdapter.Fill, IProductSearchView2DataAdapter.Fill
 
-        Me.ProductSearchView2Set = CType(dataSet, ProductSearchView2DataSet)
+        Me.ProductSearchView2Set = TryCast(dataSet, ProductSearchView2DataSet)
 
         If Not (Me.ProductSearchView2Set Is Nothing) Then
             Return Fill(Me.ProductSearchView2Set)
@@ -244,7 +244,7 @@ Private ProductSelect2 As IDataReader
     End Function
 
     Public Overridable Overloads Function FillPage(ByVal dataSet As System.Data.DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IProductSearchView2DataAdapter.FillPage
-        Me.ProductSearchView2Set = CType(dataSet, ProductSearchView2DataSet)
+        Me.ProductSearchView2Set = TryCast(dataSet, ProductSearchView2DataSet)
 
         If Not (Me.ProductSearchView2Set Is Nothing) Then
             Return FillPage(Me.ProductSearchView2Set, startRow, maxRows)

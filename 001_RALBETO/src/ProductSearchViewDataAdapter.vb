@@ -274,7 +274,7 @@ Public Class ProductSearchViewDataAdapter
 	''' parameters.
 	''' </summary>
 	Public Overridable Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IProductSearchViewDataAdapter.Fill
-		ProductSearchViewSet = CType(dataSet, ProductSearchViewDataSet)
+		ProductSearchViewSet = TryCast(dataSet, ProductSearchViewDataSet)
 		If (Not ProductSearchViewSet Is Nothing) Then
 			Return Fill(ProductSearchViewSet)
 		End If
@@ -285,7 +285,7 @@ Public Class ProductSearchViewDataAdapter
 	End Function
 	
 	Public Overridable Function FillPage(ByVal dataSet As System.Data.DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IProductSearchViewDataAdapter.FillPage
-		ProductSearchViewSet = CType(dataSet, ProductSearchViewDataSet)
+		ProductSearchViewSet = TryCast(dataSet, ProductSearchViewDataSet)
 		If (Not ProductSearchViewSet Is Nothing) Then
 			Return FillPage(ProductSearchViewSet, startRow, maxRows)
 		End If

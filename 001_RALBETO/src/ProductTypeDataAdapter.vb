@@ -127,8 +127,8 @@ Public Class ProductTypeDataAdapter
 	End Function
 
 	Public Overridable Overloads Function Fill(dataSet As DataSet) As Integer Implements IDataAdapter.Fill, IProductTypeDataAdapter.Fill
-		' CType throws InvalidCastException for a DataSet of any other type.
-		ProductTypeSet = CType(dataSet, ProductTypeDataSet)
+		' A DataSet of any other type gives Nothing here and is filled through a typed set it merges.
+		ProductTypeSet = TryCast(dataSet, ProductTypeDataSet)
 		If Not ProductTypeSet Is Nothing Then
 			Return Fill(ProductTypeSet)
 		Else

@@ -328,7 +328,7 @@ Public Class ProductionReportDataAdapter
    End Function
 
    Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer
-      ProductionReportSet = (dataSet)
+      ProductionReportSet = TryCast(dataSet, ProductionReportDataSet)
       If ProductionReportSet IsNot Nothing Then
          Return Fill(ProductionReportSet)
       Else
@@ -348,7 +348,7 @@ Public Class ProductionReportDataAdapter
     End Function
 
    Public Overridable Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Int32, ByVal maxRows As Int32) As Integer Implements IProductionReportDataAdapter.FillPage
-      ProductionReportSet = DirectCast(dataSet, ProductionReportDataSet)
+      ProductionReportSet = TryCast(dataSet, ProductionReportDataSet)
       If ProductionReportSet IsNot Nothing Then
          Return FillPage(ProductionReportSet, startRow, maxRows)
       Else

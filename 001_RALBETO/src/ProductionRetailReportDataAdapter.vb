@@ -275,7 +275,7 @@ Public Class ProductionRetailReportDataAdapter
     End Function
 
     Public Overridable Overloads Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IProductionRetailReportDataAdapter.Fill
-        Me.ProductionRetailReportSet = CType(dataSet, ProductionRetailReportDataSet)
+        Me.ProductionRetailReportSet = TryCast(dataSet, ProductionRetailReportDataSet)
         If Not ProductionRetailReportSet Is Nothing Then
             Return Me.Fill(ProductionRetailReportSet)
         Else
@@ -287,7 +287,7 @@ Public Class ProductionRetailReportDataAdapter
     End Function
 
     Public Overridable Overloads Function FillPage(ByVal dataSet As System.Data.DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IProductionRetailReportDataAdapter.FillPage
-        Me.ProductionRetailReportSet = CType(dataSet, ProductionRetailReportDataSet)
+        Me.ProductionRetailReportSet = TryCast(dataSet, ProductionRetailReportDataSet)
         If Not ProductionRetailReportSet Is Nothing Then
             Return Me.FillPage(ProductionRetailReportSet, startRow, maxRows)
         Else

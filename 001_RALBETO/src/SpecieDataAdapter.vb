@@ -169,7 +169,7 @@ Public Class SpecieDataAdapter
 	End Function
 	
 	Public Overridable Overloads Function Fill(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Fill, ISpecieDataAdapter.Fill
-		SpecieSet = CType(dataSet, SpecieDataSet)
+		SpecieSet = TryCast(dataSet, SpecieDataSet)
 		If (Not SpecieSet Is Nothing) Then
 			Return Fill(SpecieSet)
 		End If

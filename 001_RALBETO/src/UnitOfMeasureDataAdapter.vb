@@ -135,7 +135,7 @@ Public Class UnitOfMeasureDataAdapter
         Return 0
     End Function
     Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements Data.IDataAdapter.Fill, IUnitOfMeasureDataAdapter.Fill
-        UnitOfMeasureSet = CType(dataSet, UnitOfMeasureDataSet)
+        UnitOfMeasureSet = TryCast(dataSet, UnitOfMeasureDataSet)
         If UnitOfMeasureSet IsNot Nothing Then
             Return Fill(UnitOfMeasureSet)
         Else

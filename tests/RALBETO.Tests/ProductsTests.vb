@@ -101,6 +101,9 @@ Public Class ProductsTests
             adapter.Fill(ds)
             Dim both As String = Values(ds.Tables(name), text)
             Assert.Equal(2, ds.Tables(name).Rows.Count)
+            Dim plain As New DataSet()
+            adapter.Fill(plain)
+            Assert.Equal(both, Values(plain.Tables(name), text))
             Lookup(name, ds)
             adapter.FillPage(ds, 1, 1)
             Assert.Equal(both.Split(","c)(1), Values(ds.Tables(name), text))
@@ -536,6 +539,264 @@ Public Class ProductsTests
             PutSpecials(db, c)
             Assert.Equal("Easter,Winter", Values(New SpecialsDataReader().Open(), "SpecialDescription"))
             Assert.Equal("Winter", Values(New SpecialsDataReader().OpenBySpecialID(2), "SpecialDescription"))
+        End Using
+    End Sub
+
+    ' The product views and the production and sales reports.
+
+    Private Shared ReadOnly March As New Date(2024, 3, 1), EndOfMarch As New Date(2024, 3, 31, 23, 59, 59)
+
+    ''' <summary>
+    ''' Orders A-1 (Alpha: Rump 2 at 12.5 repriced as damaged, Mince 3 at 8), A-2 (Beta: Rump 1 at
+    ''' 12.5, Carrot 5 at 1 already picked) and X-1 (Retail Christmas Orders: Mince 6 at 8) in March,
+    ''' A-3 (Alpha: Rump 4) in April.
+    ''' </summary>
+    Private Shared Sub PutSales(ByVal db As FreshDatabase, ByVal c As Catalog)
+        Dim ann As Integer = DeliveryRows.PutEmployee(db, "Ann", "Archer")
+        Dim xmas As Integer = Put(db, "Company", "CompanyName", "RETAIL CHRISTMAS ORDERS", "CompanyCode", "XM", "CompanyTypeID", c.Retail)
+        Dim a1 As Integer = PutSale(db, ann, c.Alpha, "A-1", "2024-03-05")
+        Dim a2 As Integer = PutSale(db, ann, c.Beta, "A-2", "2024-03-10")
+        Dim a3 As Integer = PutSale(db, ann, c.Alpha, "A-3", "2024-04-10")
+        Dim x1 As Integer = PutSale(db, ann, xmas, "X-1", "2024-03-12")
+        PutLine(db, a1, c.Rump, 2, 12.5D, "Damaged", False)
+        PutLine(db, a1, c.Mince, 3, 8D, "", False)
+        PutLine(db, a2, c.Rump, 1, 12.5D, "", False)
+        PutLine(db, a2, c.Carrot, 5, 1D, "", True)
+        PutLine(db, a3, c.Rump, 4, 12.5D, "", False)
+        PutLine(db, x1, c.Mince, 6, 8D, "", False)
+    End Sub
+
+    Private Shared Function PutSale(ByVal db As FreshDatabase, ByVal employee As Integer, ByVal company As Integer, ByVal orderNo As String, ByVal day As String) As Integer
+        Return Put(db, "Orders", "EmployeeID", employee, "CompanyID", company, "OrderNo", orderNo, "OrderedDate", day & " 09:00:00",
+                   "OrderCheckoutDate", day & " 15:00:00", "OrderInstructions", "Gate " & orderNo)
+    End Function
+
+    Private Shared Sub PutLine(ByVal db As FreshDatabase, ByVal order As Integer, ByVal product As Integer, ByVal quantity As Decimal, ByVal price As Decimal, ByVal reason As String, ByVal picked As Boolean)
+        Put(db, "OrdersDetails", "OrderID", order, "ProductID", product, "ItemQuantity", quantity, "OrderItemQuantity", quantity, "ItemUnitPrice", price,
+            "OrderItemWeight", 0, "OrderItemType", "Standard", "PriceChangeReason", reason, "ProductPick", picked, "OrderItemNote", "Note " & order)
+    End Sub
+
+    ''' <summary>Fills a plain data set through IDataAdapter, the adapter's fill parameters taking the values.</summary>
+    Private Shared Sub FillWith(ByVal adapter As IDataAdapter, ByVal ds As DataSet, ByVal ParamArray values() As Object)
+        Dim parameters As IDataParameter() = adapter.GetFillParameters()
+        For i As Integer = 0 To values.Length - 1
+            parameters(i).Value = values(i)
+        Next
+        adapter.Fill(ds)
+    End Sub
+
+    ''' <summary>The values of one column of a table's rows, sorted and joined with commas.</summary>
+    Private Shared Function Sorted(ByVal table As DataTable, ByVal column As String) As String
+        Return Sorted(Values(table, column))
+    End Function
+
+    ''' <summary>Values joined with commas, sorted.</summary>
+    Private Shared Function Sorted(ByVal values As String) As String
+        Dim list As New List(Of String)(values.Split(","c))
+        list.Sort(StringComparer.Ordinal)
+        Return String.Join(",", list)
+    End Function
+
+    <Fact>
+    Public Sub ProductCompanySaleLoadsTheProductsLinesOfTheDateRange()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutSales(db, c)
+            Dim adapter As IProductCompanySaleDataAdapter = Factory.GetProductCompanySaleDataAdapter()
+            Dim ds As New ProductCompanySaleDataSet()
+            adapter.Fill(ds, c.Rump, March, EndOfMarch)
+            Assert.Equal("A-1,A-2", Sorted(ds.OrdersDetails, "OrderNo"))
+            Assert.Equal("Alpha,Beta", Sorted(ds.OrdersDetails, "CompanyName"))
+            Assert.Equal(2, Factory.GetProductCompanySaleDataAdapter().GetRecordCount(c.Rump, March, EndOfMarch))
+            ds = New ProductCompanySaleDataSet()
+            Factory.GetProductCompanySaleDataAdapter().FillPage(ds, c.Rump, March, EndOfMarch, 1, 5)
+            Assert.Equal(1, ds.OrdersDetails.Count)
+            Assert.Throws(Of ArgumentException)(Sub() Factory.GetProductCompanySaleDataAdapter().Fill(New ProductCompanySaleDataSet()))
+            Dim plain As New DataSet()
+            FillWith(Factory.GetProductCompanySaleDataAdapter(), plain, c.Carrot, March, EndOfMarch)
+            Assert.Equal("A-2", Values(plain.Tables("OrdersDetails"), "OrderNo"))
+            Assert.Equal("A-1,A-2", Sorted(Values(New ProductCompanySaleDataReader().Open(c.Rump, March, EndOfMarch), "OrderNo")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductCompanyTypeViewLoadsTheActiveProductsOfTheCompanyType()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            db.Execute("UPDATE [Product] SET [ProductInactive] = 1 WHERE [ProductID] = @p0", c.Mince)
+            Put(db, "Product", "ProductPLUCode", "500", "ProductDescription", "Fillet", "ProductTypeID", c.Meat, "ProductPackagingID", c.Box, "CompanyTypeID", c.Retail, "CyhperType", "A")
+            Dim ds As New ProductCompanyTypeViewDataSet()
+            Factory.GetProductCompanyTypeViewDataAdapter().Fill(ds, "reta")
+            Assert.Equal("Fillet,Rump", Sorted(ds.Product, "ProductDescription"))
+            Assert.Equal(2, Factory.GetProductCompanyTypeViewDataAdapter().GetRecordCount("reta"))
+            ds = New ProductCompanyTypeViewDataSet()
+            Factory.GetProductCompanyTypeViewDataAdapter().FillPage(ds, "reta", 1, 5)
+            Assert.Equal(1, ds.Product.Count)
+            Assert.Equal("Carrot", Values(New ProductCompanyTypeViewDataReader().Open("Whole"), "ProductDescription"))
+            Dim plain As New DataSet()
+            FillWith(Factory.GetProductCompanyTypeViewDataAdapter(), plain, "Whole")
+            Assert.Equal("Carrot", Values(plain.Tables("Product"), "ProductDescription"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductDataLoadsEveryProductAndTheFilteredOnes()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Dim adapter As IProductDataDataAdapter = Factory.GetProductDataDataAdapter()
+            Dim ds As New ProductDataDataSet()
+            adapter.Fill(ds)
+            Assert.Equal("Rump,Mince,Carrot", Values(ds.Product, "ProductDescription"))
+            Assert.Equal("Meat|Box|Steaks|Beef", String.Join("|", ds.Product(0).ProductType, ds.Product(0).ProductPackaging, ds.Product(0).ProductGroupDescription, ds.Product(0).SpecieDescription))
+            Assert.Equal(3, Factory.GetProductDataDataAdapter().GetRecordCount())
+            adapter = Factory.GetProductDataDataAdapter()
+            adapter.Filter = "T1.[ProductTypeID] = 1"
+            ds = New ProductDataDataSet()
+            adapter.FillPage(ds, 1, 5)
+            Assert.Equal("Mince", Values(ds.Product, "ProductDescription"))
+            Dim reader As New ProductDataDataReader()
+            reader.Filter = "T2.[ProductType] = 'Veg'"
+            Assert.Equal("Carrot", Values(reader.Open(), "ProductDescription"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductExceptionsLoadEveryExceptionPriceAndTheFilteredOnes()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutException(db, c.Rump, c.Alpha, 10D)
+            PutException(db, c.Mince, c.Beta, 7D)
+            Dim adapter As IProductExceptionsDataAdapter = Factory.GetProductExceptionsDataAdapter()
+            Dim ds As New ProductExceptionsDataSet()
+            adapter.Fill(ds)
+            Assert.Equal("Alpha,Beta", Sorted(ds.ProductException, "CompanyName"))
+            Assert.Equal(2, Factory.GetProductExceptionsDataAdapter().GetRecordCount())
+            adapter = Factory.GetProductExceptionsDataAdapter()
+            adapter.Filter = "T3.[CompanyName] = 'Beta'"
+            ds = New ProductExceptionsDataSet()
+            adapter.Fill(ds)
+            Assert.Equal("Mince|7", ds.ProductException(0).ProductDescription & "|" & ds.ProductException(0).ExceptionPrice.ToString(Globalization.CultureInfo.InvariantCulture))
+            ds = New ProductExceptionsDataSet()
+            Factory.GetProductExceptionsDataAdapter().FillPage(ds, 1, 5)
+            Assert.Equal(1, ds.ProductException.Count)
+            Assert.Equal("100,200", Values(New ProductExceptionsDataReader().Open(), "ProductPLUCode"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductSearchViewsFindTheProductsByCode()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Put(db, "Product", "ProductPLUCode", "1001", "ProductDescription", "Rump cap", "ProductAccountingCode", "AC1001", "ProductTypeID", c.Meat,
+                "ProductPackagingID", c.Box, "CyhperType", "A", "ProductInactive", 1)
+            Dim search As New ProductSearchViewDataSet()
+            Factory.GetProductSearchViewDataAdapter().Fill(search, "10", 0, "")
+            Assert.Equal("Rump,Rump cap", Values(search.Product, "ProductDescription"))
+            Assert.Equal(1, Factory.GetProductSearchViewDataAdapter().GetRecordCount("", 200000, ""))
+            search = New ProductSearchViewDataSet()
+            Factory.GetProductSearchViewDataAdapter().FillPage(search, "", 0, "C", 1, 2)
+            Assert.Equal("Mince,Carrot", Values(search.Product, "ProductDescription"))
+            Assert.Equal("1001", Values(New ProductSearchViewDataReader().Open("", 0, "1001"), "ProductPLUCode"))
+            Dim plain As New DataSet()
+            FillWith(Factory.GetProductSearchViewDataAdapter(), plain, "", 300000, "")
+            Assert.Equal("Carrot", Values(plain.Tables("Product"), "ProductDescription"))
+            Dim search2 As New ProductSearchView2DataSet()
+            Factory.GetProductSearchView2DataAdapter().Fill(search2, "10", "", 0, "", False)
+            Assert.Equal("Rump", Values(search2.Product, "ProductDescription"))
+            Assert.Equal(1, Factory.GetProductSearchView2DataAdapter().GetRecordCount("", "cap", 0, "", True))
+            search2 = New ProductSearchView2DataSet()
+            Factory.GetProductSearchView2DataAdapter().FillPage(search2, "", "", 0, "", False, 1, 5)
+            Assert.Equal("Mince,Carrot", Values(search2.Product, "ProductDescription"))
+            Assert.Equal("Carrot", Values(New ProductSearchView2DataReader().Open("", "", 300000, "", False), "ProductDescription"))
+            plain = New DataSet()
+            FillWith(Factory.GetProductSearchView2DataAdapter(), plain, "", "cap", 0, "", True)
+            Assert.Equal("Rump cap", Values(plain.Tables("Product"), "ProductDescription"))
+            Dim view As New ProductViewDataSet()
+            Factory.GetProductViewDataAdapter().Fill(view, "", 0, "", "", False, c.Meat)
+            Assert.Equal("Rump,Mince", Values(view.Product, "ProductDescription"))
+            Assert.Equal(1, Factory.GetProductViewDataAdapter().GetRecordCount("", 0, "ump", "", True, 0))
+            view = New ProductViewDataSet()
+            Factory.GetProductViewDataAdapter().FillPage(view, "", 0, "", "", False, 0, 1, 1)
+            Assert.Equal("Mince", Values(view.Product, "ProductDescription"))
+            Assert.Equal("Carrot", Values(New ProductViewDataReader().Open("", 0, "", "AC3", False, 0), "ProductDescription"))
+            plain = New DataSet()
+            FillWith(Factory.GetProductViewDataAdapter(), plain, "", 0, "", "", False, c.Veg)
+            Assert.Equal("Carrot", Values(plain.Tables("Product"), "ProductDescription"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The production reports over March's checkouts: the history takes every line, the level and
+    ''' production reports the lines not yet picked outside the Christmas orders, the retail report
+    ''' those of the Christmas orders.
+    ''' </summary>
+    <Theory>
+    <InlineData("ProductionHistoryReport", "A-1,A-1,A-2,A-2,X-1")>
+    <InlineData("ProductionLevelReport", "A-1,A-1,A-2")>
+    <InlineData("ProductionReport", "A-1,A-1,A-2")>
+    <InlineData("ProductionRetailReport", "X-1")>
+    Public Sub ProductionReportsLoadTheLinesOfTheCheckoutDates(ByVal name As String, ByVal orders As String)
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutSales(db, c)
+            Dim ds As DataSet = Nothing
+            Dim adapter As Object = Lookup(name, ds)
+            adapter.Fill(ds, March, EndOfMarch)
+            Dim ids As New List(Of String)
+            For Each row As DataRow In ds.Tables("OrdersDetails").Rows
+                ids.Add(CStr(db.Execute("SELECT [OrderNo] FROM [Orders] WHERE [OrderID] = @p0", row("OrderID"))))
+            Next
+            ids.Sort(StringComparer.Ordinal)
+            Assert.Equal(orders, String.Join(",", ids))
+            Assert.Equal(ids.Count, CallByName(Factory, "Get" & name & "DataAdapter", CallType.Method).GetRecordCount(March, EndOfMarch))
+            Lookup(name, ds)
+            CallByName(Factory, "Get" & name & "DataAdapter", CallType.Method).FillPage(ds, March, EndOfMarch, 1, 5)
+            Assert.Equal(Math.Min(ids.Count - 1, 5), ds.Tables("OrdersDetails").Rows.Count)
+            Dim plain As New DataSet()
+            FillWith(CallByName(Factory, "Get" & name & "DataAdapter", CallType.Method), plain, March, EndOfMarch)
+            Assert.Equal(ids.Count, plain.Tables("OrdersDetails").Rows.Count)
+            Dim reader As Object = Activator.CreateInstance(GetType(ProductDataSet).Assembly.GetType("RALBETO." & name & "DataReader"))
+            Assert.Equal(ids.Count, Values(CType(reader.Open(March, EndOfMarch), IDataReader), "OrderID").Split(","c).Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProductSaleSummaryLoadsTheCompanysLinesOfTheDateRangeWithTheirTotals()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutSales(db, c)
+            Dim ds As New dvProductSaleSummaryDataSet()
+            Factory.GetdvProductSaleSummaryDataAdapter().Fill(ds, March, EndOfMarch, c.Alpha)
+            Assert.Equal("Mince,Rump", Sorted(ds.OrdersDetails, "ProductDescription"))
+            Assert.Equal(49D, CDec(ds.OrdersDetails.Compute("SUM(ItemTotalPrice)", "")))
+            Assert.Equal(2, Factory.GetdvProductSaleSummaryDataAdapter().GetRecordCount(March, EndOfMarch, c.Alpha))
+            ds = New dvProductSaleSummaryDataSet()
+            Factory.GetdvProductSaleSummaryDataAdapter().FillPage(ds, March, New Date(2024, 4, 30), c.Alpha, 1, 5)
+            Assert.Equal(2, ds.OrdersDetails.Count)
+            Assert.Equal("Rump", Values(New dvProductSaleSummaryDataReader().Open(New Date(2024, 4, 1), New Date(2024, 4, 30), c.Alpha), "ProductDescription"))
+            Dim plain As New DataSet()
+            FillWith(Factory.GetdvProductSaleSummaryDataAdapter(), plain, March, EndOfMarch, c.Beta)
+            Assert.Equal("Rump,Carrot", Values(plain.Tables("OrdersDetails"), "ProductDescription"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PriceChangeReasonReportLoadsTheRepricedLinesOfTheCompanies()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutSales(db, c)
+            db.Execute("UPDATE [OrdersDetails] SET [PriceChangeReason] = 'Short weight' WHERE [ProductID] = @p0", c.Mince)
+            Dim ds As New PriceChangeReasonRptViewDataSet()
+            Factory.GetPriceChangeReasonRptViewDataAdapter().Fill(ds, "%", March, EndOfMarch)
+            Assert.Equal("Damaged,Short weight,Short weight", Sorted(ds.OrdersDetails, "PriceChangeReason"))
+            Assert.Equal(2, Factory.GetPriceChangeReasonRptViewDataAdapter().GetRecordCount("Al%", March, EndOfMarch))
+            ds = New PriceChangeReasonRptViewDataSet()
+            Factory.GetPriceChangeReasonRptViewDataAdapter().FillPage(ds, "Al%", March, EndOfMarch, 1, 5)
+            Assert.Equal(1, ds.OrdersDetails.Count)
+            Assert.Equal("Ann", Values(New PriceChangeReasonRptViewDataReader().Open("RETAIL%", March, EndOfMarch), "EmployeeFirstName"))
+            Dim plain As New DataSet()
+            FillWith(Factory.GetPriceChangeReasonRptViewDataAdapter(), plain, "B%", March, EndOfMarch)
+            Assert.Equal(0, plain.Tables("OrdersDetails").Rows.Count)
         End Using
     End Sub
 
