@@ -107,6 +107,9 @@ Public Class ProductsTests
             Lookup(name, ds)
             adapter.FillPage(ds, 1, 1)
             Assert.Equal(both.Split(","c)(1), Values(ds.Tables(name), text))
+            Lookup(name, ds)
+            adapter.FillPage(ds, 0, 1)
+            Assert.Equal(both.Split(","c)(0), Values(ds.Tables(name), text))
             Assert.Equal(2, adapter.GetRecordCount())
             Dim second As Object = Convert.ChangeType(2, ds.Tables(name).Columns(key).DataType)
             Lookup(name, ds)
@@ -238,6 +241,9 @@ Public Class ProductsTests
             ds = New ProductDataSet()
             adapter.FillPage(ds, 1, 1)
             Assert.Equal("Mince", Values(ds.Product, "ProductDescription"))
+            ds = New ProductDataSet()
+            adapter.FillPage(ds, 0, 1)
+            Assert.Equal("Rump", Values(ds.Product, "ProductDescription"))
             Assert.Equal(3, adapter.GetRecordCount())
             Dim plain As New DataSet()
             adapter.Fill(plain)
@@ -268,6 +274,9 @@ Public Class ProductsTests
             ds = New ProductDataSet()
             CallByName(adapter, "FillPageBy" & key, CallType.Method, ds, value, 1, 5)
             Assert.Equal("Mince", Values(ds.Product, "ProductDescription"))
+            ds = New ProductDataSet()
+            CallByName(adapter, "FillPageBy" & key, CallType.Method, ds, value, 0, 1)
+            Assert.Equal("Rump", Values(ds.Product, "ProductDescription"))
             Assert.Equal(2, CallByName(adapter, "GetRecordCountBy" & key, CallType.Method, value))
         End Using
     End Sub
@@ -457,6 +466,9 @@ Public Class ProductsTests
             adapter.FillPage(ds, 1, 1)
             Assert.Equal("Winter", Values(ds.Specials, "SpecialDescription"))
             Assert.Equal("Alpha,Beta", Values(ds.SpecialsCompany, "CompanyName"))
+            ds = New SpecialsDataSet()
+            adapter.FillPage(ds, 0, 1)
+            Assert.Equal("Rump,Mince", Values(ds.SpecialsProducts, "ProductDescription"))
             Assert.Equal(2, adapter.GetRecordCount())
             ds = New SpecialsDataSet()
             Assert.True(adapter.FillBySpecialID(ds, 2))
@@ -529,6 +541,10 @@ Public Class ProductsTests
             db.Execute("UPDATE [Specials] SET [SpecialDescription] = 'Easter egg' WHERE [SpecialID] = 1")
             Assert.Throws(Of SpecialsDataAdapter.SpecialsDataChangedException)(Sub() adapter.Update(ds))
             Assert.Equal(True, db.Execute("SELECT [SpecialActive] FROM [Specials] WHERE [SpecialID] = 1"))
+            ds = New SpecialsDataSet()
+            adapter.Fill(ds)
+            ds.Specials(1).SpecialActive = False
+            DeliveryRows.WhileLocked(db, Sub() Assert.Throws(Of SpecialsDataAdapter.SpecialsDataLockedException)(Sub() adapter.Update(ds)))
         End Using
     End Sub
 
@@ -578,11 +594,21 @@ Public Class ProductsTests
 
     ''' <summary>Fills a plain data set through IDataAdapter, the adapter's fill parameters taking the values.</summary>
     Private Shared Sub FillWith(ByVal adapter As IDataAdapter, ByVal ds As DataSet, ByVal ParamArray values() As Object)
+        SetFillParameters(adapter, values)
+        adapter.Fill(ds)
+    End Sub
+
+    ''' <summary>Fills a page of a plain data set, the adapter's fill parameters taking the values.</summary>
+    Private Shared Sub PageWith(ByVal adapter As Object, ByVal ds As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer, ByVal ParamArray values() As Object)
+        SetFillParameters(CType(adapter, IDataAdapter), values)
+        adapter.FillPage(ds, startRow, maxRows)
+    End Sub
+
+    Private Shared Sub SetFillParameters(ByVal adapter As IDataAdapter, ByVal values() As Object)
         Dim parameters As IDataParameter() = adapter.GetFillParameters()
         For i As Integer = 0 To values.Length - 1
             parameters(i).Value = values(i)
         Next
-        adapter.Fill(ds)
     End Sub
 
     ''' <summary>The values of one column of a table's rows, sorted and joined with commas.</summary>
@@ -615,6 +641,9 @@ Public Class ProductsTests
             Dim plain As New DataSet()
             FillWith(Factory.GetProductCompanySaleDataAdapter(), plain, c.Carrot, March, EndOfMarch)
             Assert.Equal("A-2", Values(plain.Tables("OrdersDetails"), "OrderNo"))
+            plain = New DataSet()
+            PageWith(Factory.GetProductCompanySaleDataAdapter(), plain, 0, 1, c.Rump, March, EndOfMarch)
+            Assert.Equal(1, plain.Tables("OrdersDetails").Rows.Count)
             Assert.Equal("A-1,A-2", Sorted(Values(New ProductCompanySaleDataReader().Open(c.Rump, March, EndOfMarch), "OrderNo")))
         End Using
     End Sub
@@ -636,6 +665,9 @@ Public Class ProductsTests
             Dim plain As New DataSet()
             FillWith(Factory.GetProductCompanyTypeViewDataAdapter(), plain, "Whole")
             Assert.Equal("Carrot", Values(plain.Tables("Product"), "ProductDescription"))
+            plain = New DataSet()
+            PageWith(Factory.GetProductCompanyTypeViewDataAdapter(), plain, 0, 1, "reta")
+            Assert.Equal(1, plain.Tables("Product").Rows.Count)
         End Using
     End Sub
 
@@ -654,6 +686,9 @@ Public Class ProductsTests
             ds = New ProductDataDataSet()
             adapter.FillPage(ds, 1, 5)
             Assert.Equal("Mince", Values(ds.Product, "ProductDescription"))
+            Dim plain As New DataSet()
+            Factory.GetProductDataDataAdapter().FillPage(plain, 2, 5)
+            Assert.Equal("Carrot", Values(plain.Tables("Product"), "ProductDescription"))
             Dim reader As New ProductDataDataReader()
             reader.Filter = "T2.[ProductType] = 'Veg'"
             Assert.Equal("Carrot", Values(reader.Open(), "ProductDescription"))
@@ -679,6 +714,9 @@ Public Class ProductsTests
             ds = New ProductExceptionsDataSet()
             Factory.GetProductExceptionsDataAdapter().FillPage(ds, 1, 5)
             Assert.Equal(1, ds.ProductException.Count)
+            Dim plain As New DataSet()
+            Factory.GetProductExceptionsDataAdapter().FillPage(plain, 0, 5)
+            Assert.Equal(2, plain.Tables("ProductException").Rows.Count)
             Assert.Equal("100,200", Values(New ProductExceptionsDataReader().Open(), "ProductPLUCode"))
         End Using
     End Sub
@@ -700,6 +738,9 @@ Public Class ProductsTests
             Dim plain As New DataSet()
             FillWith(Factory.GetProductSearchViewDataAdapter(), plain, "", 300000, "")
             Assert.Equal("Carrot", Values(plain.Tables("Product"), "ProductDescription"))
+            plain = New DataSet()
+            PageWith(Factory.GetProductSearchViewDataAdapter(), plain, 1, 5, "", 0, "AC")
+            Assert.Equal("Mince,Carrot,Rump cap", Values(plain.Tables("Product"), "ProductDescription"))
             Dim search2 As New ProductSearchView2DataSet()
             Factory.GetProductSearchView2DataAdapter().Fill(search2, "10", "", 0, "", False)
             Assert.Equal("Rump", Values(search2.Product, "ProductDescription"))
@@ -711,6 +752,9 @@ Public Class ProductsTests
             plain = New DataSet()
             FillWith(Factory.GetProductSearchView2DataAdapter(), plain, "", "cap", 0, "", True)
             Assert.Equal("Rump cap", Values(plain.Tables("Product"), "ProductDescription"))
+            plain = New DataSet()
+            PageWith(Factory.GetProductSearchView2DataAdapter(), plain, 0, 1, "", "", 0, "", False)
+            Assert.Equal("Rump", Values(plain.Tables("Product"), "ProductDescription"))
             Dim view As New ProductViewDataSet()
             Factory.GetProductViewDataAdapter().Fill(view, "", 0, "", "", False, c.Meat)
             Assert.Equal("Rump,Mince", Values(view.Product, "ProductDescription"))
@@ -722,6 +766,9 @@ Public Class ProductsTests
             plain = New DataSet()
             FillWith(Factory.GetProductViewDataAdapter(), plain, "", 0, "", "", False, c.Veg)
             Assert.Equal("Carrot", Values(plain.Tables("Product"), "ProductDescription"))
+            plain = New DataSet()
+            PageWith(Factory.GetProductViewDataAdapter(), plain, 0, 1, "", 0, "", "", True, 0)
+            Assert.Equal("Rump cap", Values(plain.Tables("Product"), "ProductDescription"))
         End Using
     End Sub
 
@@ -731,11 +778,11 @@ Public Class ProductsTests
     ''' those of the Christmas orders.
     ''' </summary>
     <Theory>
-    <InlineData("ProductionHistoryReport", "A-1,A-1,A-2,A-2,X-1")>
-    <InlineData("ProductionLevelReport", "A-1,A-1,A-2")>
-    <InlineData("ProductionReport", "A-1,A-1,A-2")>
-    <InlineData("ProductionRetailReport", "X-1")>
-    Public Sub ProductionReportsLoadTheLinesOfTheCheckoutDates(ByVal name As String, ByVal orders As String)
+    <InlineData("ProductionHistoryReport", "A-1,A-1,A-2,A-2,X-1", 2)>
+    <InlineData("ProductionLevelReport", "A-1,A-1,A-2", 1)>
+    <InlineData("ProductionReport", "A-1,A-1,A-2", 1)>
+    <InlineData("ProductionRetailReport", "X-1", 0)>
+    Public Sub ProductionReportsLoadTheLinesOfTheCheckoutDates(ByVal name As String, ByVal orders As String, ByVal linesOfBeta As Integer)
         Using db As New FreshDatabase()
             Dim c As New Catalog(db)
             PutSales(db, c)
@@ -749,12 +796,20 @@ Public Class ProductsTests
             ids.Sort(StringComparer.Ordinal)
             Assert.Equal(orders, String.Join(",", ids))
             Assert.Equal(ids.Count, CallByName(Factory, "Get" & name & "DataAdapter", CallType.Method).GetRecordCount(March, EndOfMarch))
+            Dim filtered As Object = CallByName(Factory, "Get" & name & "DataAdapter", CallType.Method)
+            filtered.Filter = "T7.[CompanyName] = 'Beta'"
+            Lookup(name, ds)
+            filtered.Fill(ds, March, EndOfMarch)
+            Assert.Equal(linesOfBeta, ds.Tables("OrdersDetails").Rows.Count)
             Lookup(name, ds)
             CallByName(Factory, "Get" & name & "DataAdapter", CallType.Method).FillPage(ds, March, EndOfMarch, 1, 5)
             Assert.Equal(Math.Min(ids.Count - 1, 5), ds.Tables("OrdersDetails").Rows.Count)
             Dim plain As New DataSet()
             FillWith(CallByName(Factory, "Get" & name & "DataAdapter", CallType.Method), plain, March, EndOfMarch)
             Assert.Equal(ids.Count, plain.Tables("OrdersDetails").Rows.Count)
+            plain = New DataSet()
+            PageWith(CallByName(Factory, "Get" & name & "DataAdapter", CallType.Method), plain, 0, 1, March, EndOfMarch)
+            Assert.Equal(1, plain.Tables("OrdersDetails").Rows.Count)
             Dim reader As Object = Activator.CreateInstance(GetType(ProductDataSet).Assembly.GetType("RALBETO." & name & "DataReader"))
             Assert.Equal(ids.Count, Values(CType(reader.Open(March, EndOfMarch), IDataReader), "OrderID").Split(","c).Length)
         End Using
@@ -777,6 +832,9 @@ Public Class ProductsTests
             Dim plain As New DataSet()
             FillWith(Factory.GetdvProductSaleSummaryDataAdapter(), plain, March, EndOfMarch, c.Beta)
             Assert.Equal("Rump,Carrot", Values(plain.Tables("OrdersDetails"), "ProductDescription"))
+            plain = New DataSet()
+            PageWith(Factory.GetdvProductSaleSummaryDataAdapter(), plain, 1, 5, March, EndOfMarch, c.Beta)
+            Assert.Equal("Carrot", Values(plain.Tables("OrdersDetails"), "ProductDescription"))
         End Using
     End Sub
 
@@ -797,6 +855,9 @@ Public Class ProductsTests
             Dim plain As New DataSet()
             FillWith(Factory.GetPriceChangeReasonRptViewDataAdapter(), plain, "B%", March, EndOfMarch)
             Assert.Equal(0, plain.Tables("OrdersDetails").Rows.Count)
+            plain = New DataSet()
+            PageWith(Factory.GetPriceChangeReasonRptViewDataAdapter(), plain, 0, 5, "%", March, EndOfMarch)
+            Assert.Equal(3, plain.Tables("OrdersDetails").Rows.Count)
         End Using
     End Sub
 
