@@ -86,21 +86,20 @@ Public Class ProductsTests
     End Function
 
     <Theory>
-    <InlineData("ProductType", "ProductTypeID", "ProductType")>
-    <InlineData("ProductPackaging", "ProductPackagingID", "ProductPackaging")>
-    <InlineData("ProductLocation", "ProductLocationID", "ProductLocationDescription")>
-    <InlineData("ProductArea", "ProductAreaID", "ProductAreaDescription")>
-    <InlineData("ProductGroup", "ProductGroupID", "ProductGroupDescription")>
-    <InlineData("Specie", "SpecieCode", "SpecieDescription")>
-    <InlineData("UnitOfMeasure", "UnitOfMeasureID", "UnitOfMeasureDescription")>
-    Public Sub LookupLoadsAllByPageAndByKey(ByVal name As String, ByVal key As String, ByVal text As String)
+    <InlineData("ProductType", "ProductTypeID", "ProductType", "Meat,Veg")>
+    <InlineData("ProductPackaging", "ProductPackagingID", "ProductPackaging", "Box,Bag")>
+    <InlineData("ProductLocation", "ProductLocationID", "ProductLocationDescription", "Cold room,Dry store")>
+    <InlineData("ProductArea", "ProductAreaID", "ProductAreaDescription", "Front,Back")>
+    <InlineData("ProductGroup", "ProductGroupID", "ProductGroupDescription", "Steaks,Roots")>
+    <InlineData("Specie", "SpecieCode", "SpecieDescription", "Beef,Pork")>
+    <InlineData("UnitOfMeasure", "UnitOfMeasureID", "UnitOfMeasureDescription", "kg,each")>
+    Public Sub LookupLoadsAllByPageAndByKey(ByVal name As String, ByVal key As String, ByVal text As String, ByVal both As String)
         Using db As New FreshDatabase()
             Dim c As New Catalog(db)
             Dim ds As DataSet = Nothing
             Dim adapter As Object = Lookup(name, ds)
             adapter.Fill(ds)
-            Dim both As String = Values(ds.Tables(name), text)
-            Assert.Equal(2, ds.Tables(name).Rows.Count)
+            Assert.Equal(both, Values(ds.Tables(name), text))
             Dim plain As New DataSet()
             adapter.Fill(plain)
             Assert.Equal(both, Values(plain.Tables(name), text))
@@ -182,18 +181,17 @@ Public Class ProductsTests
     End Sub
 
     <Theory>
-    <InlineData("ProductType", "ProductTypeID", "ProductType")>
-    <InlineData("ProductPackaging", "ProductPackagingID", "ProductPackaging")>
-    <InlineData("ProductLocation", "ProductLocationID", "ProductLocationDescription")>
-    <InlineData("ProductArea", "ProductAreaID", "ProductAreaDescription")>
-    <InlineData("ProductGroup", "ProductGroupID", "ProductGroupDescription")>
-    <InlineData("UnitOfMeasure", "UnitOfMeasureID", "UnitOfMeasureDescription")>
-    Public Sub LookupReaderOpensAllAndByKey(ByVal name As String, ByVal key As String, ByVal text As String)
+    <InlineData("ProductType", "ProductTypeID", "ProductType", "Meat,Veg")>
+    <InlineData("ProductPackaging", "ProductPackagingID", "ProductPackaging", "Box,Bag")>
+    <InlineData("ProductLocation", "ProductLocationID", "ProductLocationDescription", "Cold room,Dry store")>
+    <InlineData("ProductArea", "ProductAreaID", "ProductAreaDescription", "Front,Back")>
+    <InlineData("ProductGroup", "ProductGroupID", "ProductGroupDescription", "Steaks,Roots")>
+    <InlineData("UnitOfMeasure", "UnitOfMeasureID", "UnitOfMeasureDescription", "kg,each")>
+    Public Sub LookupReaderOpensAllAndByKey(ByVal name As String, ByVal key As String, ByVal text As String, ByVal both As String)
         Using db As New FreshDatabase()
             Dim c As New Catalog(db)
             Dim reader As Type = GetType(ProductDataSet).Assembly.GetType("RALBETO." & name & "DataReader")
-            Dim both As String = Values(CType(CallByName(Activator.CreateInstance(reader), "Open", CallType.Method), IDataReader), text)
-            Assert.Equal(2, both.Split(","c).Length)
+            Assert.Equal(both, Values(CType(CallByName(Activator.CreateInstance(reader), "Open", CallType.Method), IDataReader), text))
             Assert.Equal(both.Split(","c)(1), Values(CType(CallByName(Activator.CreateInstance(reader), "OpenBy" & key, CallType.Method, 2), IDataReader), text))
         End Using
     End Sub
@@ -297,7 +295,11 @@ Public Class ProductsTests
             price.ExceptionDateRequired = True
             price.ExceptionActive = True
             ds.ProductException.AddProductExceptionRow(price)
+            Dim events As New List(Of String)
+            AddHandler CType(adapter, ProductDataAdapter).ProductUpdating, Sub(sender, e) events.Add("Product " & e.StatementType.ToString())
+            AddHandler CType(adapter, ProductDataAdapter).ProductExceptionUpdated, Sub(sender, e) events.Add("Exception " & e.Row.ProductID)
             adapter.Update(ds)
+            Assert.Equal("Product Insert,Exception 4", String.Join(",", events))
             Assert.Equal(4, row.ProductID)
             Assert.Equal(4, price.ProductID)
             Assert.Equal("Beta", price.CompanyName)
