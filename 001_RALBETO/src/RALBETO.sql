@@ -396,13 +396,48 @@ CREATE TABLE [Orders] (
     [OrdersLocationID] INT,
     [CreditReasonID] INT,
     [FreightCompanyID] INT,
-    FOREIGN KEY ([EmployeeID]) REFERENCES [Employee] ([EmployeeID]),
-    FOREIGN KEY ([SalesRepID]) REFERENCES [Employee] ([EmployeeID]),
-    FOREIGN KEY ([CompanyID]) REFERENCES [Company] ([CompanyID]),
-    FOREIGN KEY ([OrdersLocationID]) REFERENCES [OrdersLocation] ([OrdersLocationID]),
-    FOREIGN KEY ([CreditReasonID]) REFERENCES [CreditReason] ([CreditReasonID]),
-    FOREIGN KEY ([FreightCompanyID]) REFERENCES [FreightCompany] ([FreightCompanyID])
+    FOREIGN KEY ([EmployeeID]) REFERENCES [Employee] ([EmployeeID])
 );
+
+-- An order's sales rep, company, location, credit reason and freight company may be left empty,
+-- which the Orders adapter writes back as 0 (it checks only a non-zero key, and reads NULL back as
+-- 0): these keys are checked by triggers that let 0 and NULL through, with the foreign-key error
+-- the adapters look for, and a parent that orders use can't be deleted.
+CREATE TRIGGER [OrdersParentsOnInsert] BEFORE INSERT ON [Orders]
+WHEN (NEW.[SalesRepID] <> 0 AND NOT EXISTS (SELECT 1 FROM [Employee] WHERE [EmployeeID] = NEW.[SalesRepID]))
+  OR (NEW.[CompanyID] <> 0 AND NOT EXISTS (SELECT 1 FROM [Company] WHERE [CompanyID] = NEW.[CompanyID]))
+  OR (NEW.[OrdersLocationID] <> 0 AND NOT EXISTS (SELECT 1 FROM [OrdersLocation] WHERE [OrdersLocationID] = NEW.[OrdersLocationID]))
+  OR (NEW.[CreditReasonID] <> 0 AND NOT EXISTS (SELECT 1 FROM [CreditReason] WHERE [CreditReasonID] = NEW.[CreditReasonID]))
+  OR (NEW.[FreightCompanyID] <> 0 AND NOT EXISTS (SELECT 1 FROM [FreightCompany] WHERE [FreightCompanyID] = NEW.[FreightCompanyID]))
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [OrdersParentsOnUpdate] BEFORE UPDATE OF [SalesRepID], [CompanyID], [OrdersLocationID], [CreditReasonID], [FreightCompanyID] ON [Orders]
+WHEN (NEW.[SalesRepID] <> 0 AND NOT EXISTS (SELECT 1 FROM [Employee] WHERE [EmployeeID] = NEW.[SalesRepID]))
+  OR (NEW.[CompanyID] <> 0 AND NOT EXISTS (SELECT 1 FROM [Company] WHERE [CompanyID] = NEW.[CompanyID]))
+  OR (NEW.[OrdersLocationID] <> 0 AND NOT EXISTS (SELECT 1 FROM [OrdersLocation] WHERE [OrdersLocationID] = NEW.[OrdersLocationID]))
+  OR (NEW.[CreditReasonID] <> 0 AND NOT EXISTS (SELECT 1 FROM [CreditReason] WHERE [CreditReasonID] = NEW.[CreditReasonID]))
+  OR (NEW.[FreightCompanyID] <> 0 AND NOT EXISTS (SELECT 1 FROM [FreightCompany] WHERE [FreightCompanyID] = NEW.[FreightCompanyID]))
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [SalesRepInUse] BEFORE DELETE ON [Employee]
+WHEN EXISTS (SELECT 1 FROM [Orders] WHERE [SalesRepID] = OLD.[EmployeeID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [CompanyOrdersInUse] BEFORE DELETE ON [Company]
+WHEN EXISTS (SELECT 1 FROM [Orders] WHERE [CompanyID] = OLD.[CompanyID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [OrdersLocationInUse] BEFORE DELETE ON [OrdersLocation]
+WHEN EXISTS (SELECT 1 FROM [Orders] WHERE [OrdersLocationID] = OLD.[OrdersLocationID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [CreditReasonInUse] BEFORE DELETE ON [CreditReason]
+WHEN EXISTS (SELECT 1 FROM [Orders] WHERE [CreditReasonID] = OLD.[CreditReasonID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [FreightCompanyInUse] BEFORE DELETE ON [FreightCompany]
+WHEN EXISTS (SELECT 1 FROM [Orders] WHERE [FreightCompanyID] = OLD.[FreightCompanyID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
 
 CREATE TABLE [OrdersDetails] (
     [OrderID] INT NOT NULL,
