@@ -1,0 +1,341 @@
+Imports Xunit
+
+''' <summary>
+''' The order views and reports: each adapter's load by its arguments, by page and by the fill
+''' parameters, its count, and its reader, on the orders of OrdersTests.Shop.
+''' </summary>
+Public Class OrderViewsTests
+
+    Private Shared ReadOnly Factory As New SimpleDataAdapterFactory()
+    Private Shared ReadOnly March5 As Date = #3/5/2024#
+    Private Shared ReadOnly March6 As Date = #3/6/2024#
+    Private Shared ReadOnly March7 As Date = #3/7/2024#
+
+    ''' <summary>One column of every row of the table, in row order, joined with "|" (amounts as 0.##).</summary>
+    Private Shared Function Values(ByVal table As DataTable, ByVal column As String) As String
+        Return String.Join("|", table.Rows.Cast(Of DataRow)().Select(Function(r) If(TypeOf r(column) Is Decimal, CDec(r(column)).ToString("0.##", Globalization.CultureInfo.InvariantCulture), Convert.ToString(r(column), Globalization.CultureInfo.InvariantCulture))))
+    End Function
+
+    ''' <summary>Sets the adapter's fill parameters, in their order, for its Fill and FillPage without arguments.</summary>
+    Private Shared Sub Params(ByVal adapter As Object, ByVal ParamArray values() As Object)
+        Dim parameters As IDataParameter() = CType(adapter, IDataAdapter).GetFillParameters()
+        For i As Integer = 0 To values.Length - 1
+            parameters(i).Value = values(i)
+        Next
+    End Sub
+
+    Private Shared Function Read(ByVal reader As IDataReader, ByVal name As String) As String
+        Return String.Join("|", Column(reader, name))
+    End Function
+
+    <Fact>
+    Public Sub OrderViewLoadsTheOrdersItsFiltersLetThrough()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            Dim adapter As IOrderViewDataAdapter = Factory.GetOrderViewDataAdapter()
+            Dim ds As New OrderViewDataSet()
+            adapter.Fill(ds, 0, "", "", March5, March6, False, False, False, False, False, False, 0, "", 0)
+            Assert.Equal("N1|N2", Values(ds.Orders, "OrderNo"))
+            Assert.Equal(19.5D, ds.Orders(0).OrderTotalCost)
+            ds = New OrderViewDataSet()
+            adapter.FillPage(ds, 0, "N%", "Cafe", March5, March7, False, False, False, False, False, False, 3, "", s.Fridge, 1, 1)
+            Assert.Equal("N3", Values(ds.Orders, "OrderNo"))
+            Assert.Equal(1, adapter.GetRecordCount(s.Order2, "", "", March5, March7, False, False, False, False, False, False, 0, "", 0))
+            ds = New OrderViewDataSet()
+            Params(adapter, s.Order3, "", "", March5, March7, False, False, False, False, False, False, 0, "", 0)
+            adapter.Fill(ds)
+            Assert.Equal("N3", Values(ds.Orders, "OrderNo"))
+            Using reader As New OrderViewDataReader()
+                Assert.Equal("N1|N3", Read(reader.Open(0, "", "Cafe", March5, March7, False, False, False, False, False, False, 0, "", 0), "OrderNo"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OrderReportLoadsAnOrdersLines()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            Dim adapter As IOrderReportDataAdapter = Factory.GetOrderReportDataAdapter()
+            Dim ds As New OrderReportDataSet()
+            adapter.Fill(ds, s.Order1)
+            Assert.Equal("Bread|Ham", Values(ds.OrdersDetails, "ProductDescription"))
+            Assert.Equal("7.5|12", Values(ds.OrdersDetails, "ItemTotalPrice"))
+            Assert.Equal("Carlton", ds.OrdersDetails(0).SuburbName)
+            ds = New OrderReportDataSet()
+            adapter.FillPage(ds, s.Order1, 1, 1)
+            Assert.Equal("Ham", Values(ds.OrdersDetails, "ProductDescription"))
+            Assert.Equal(2, adapter.GetRecordCount(s.Order1))
+            ds = New OrderReportDataSet()
+            Params(adapter, s.Order2)
+            adapter.Fill(ds)
+            Assert.Equal("N2", Values(ds.OrdersDetails, "OrderNo"))
+            Using reader As New OrderReportDataReader()
+                Assert.Equal("Bread|Ham", Read(reader.Open(s.Order1), "ProductDescription"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OrderRptViewLoadsACompanysLinesOrderedOnADay()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            Dim adapter As IOrderRptViewDataAdapter = Factory.GetOrderRptViewDataAdapter()
+            Dim ds As New OrderRptViewDataSet()
+            adapter.Fill(ds, s.Cafe, #3/4/2024#)
+            Assert.Equal("Bread|Ham", Values(ds.OrdersDetails, "ProductDescription"))
+            Assert.Equal("7.5|12", Values(ds.OrdersDetails, "ItemTotalPrice"))
+            ds = New OrderRptViewDataSet()
+            adapter.FillPage(ds, s.Cafe, #3/4/2024#, 1, 1)
+            Assert.Equal("Ham", Values(ds.OrdersDetails, "ProductDescription"))
+            Assert.Equal(1, adapter.GetRecordCount(s.Cafe, #3/6/2024#))
+            ds = New OrderRptViewDataSet()
+            Params(adapter, s.Deli, #3/5/2024#)
+            adapter.Fill(ds)
+            Assert.Equal("N2", Values(ds.OrdersDetails, "OrderNo"))
+            Using reader As New OrderRptViewDataReader()
+                Assert.Equal("Bread|Ham", Read(reader.Open(s.Cafe, #3/4/2024#), "ProductDescription"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OrderListRptViewLoadsTheLinesOfActiveOrdersOrderedInARange()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            db.Execute("UPDATE [Orders] SET [OrderInactive] = 1 WHERE [OrderID] = @p0", s.Order2)
+            Dim adapter As IOrderListRptViewDataAdapter = Factory.GetOrderListRptViewDataAdapter()
+            Dim ds As New OrderListRptViewDataSet()
+            adapter.Fill(ds, #3/4/2024#, #3/6/2024#)
+            Assert.Equal("N1|N1|N3", Values(ds.OrdersDetails, "OrderNo"))
+            Assert.Equal("7.5|12|0", Values(ds.OrdersDetails, "ItemTotalPrice"))
+            ds = New OrderListRptViewDataSet()
+            adapter.FillPage(ds, #3/4/2024#, #3/6/2024#, 2, 5)
+            Assert.Equal("N3", Values(ds.OrdersDetails, "OrderNo"))
+            Assert.Equal(3, adapter.GetRecordCount(#3/4/2024#, #3/6/2024#))
+            ds = New OrderListRptViewDataSet()
+            Params(adapter, #3/6/2024#, #3/6/2024#)
+            adapter.Fill(ds)
+            Assert.Equal("N3", Values(ds.OrdersDetails, "OrderNo"))
+            Using reader As New OrderListRptViewDataReader()
+                Assert.Equal("N1|N1|N3", Read(reader.Open(#3/4/2024#, #3/6/2024#), "OrderNo"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OrderDataDateRangeLoadsTheOrdersCheckedOutInARangeWithTheirTotals()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            Dim adapter As IOrderDataDateRangeDataAdapter = Factory.GetOrderDataDateRangeDataAdapter()
+            Dim ds As New OrderDataDateRangeDataSet()
+            adapter.Fill(ds, March5, March6)
+            Assert.Equal("N1|N2", Values(ds.Orders, "OrderNo"))
+            Assert.Equal("19.5|5", Values(ds.Orders, "OrderTotalCost"))
+            ds = New OrderDataDateRangeDataSet()
+            adapter.FillPage(ds, March5, March7, 1, 1)
+            Assert.Equal("N2", Values(ds.Orders, "OrderNo"))
+            Assert.Equal(3, adapter.GetRecordCount(March5, March7))
+            ds = New OrderDataDateRangeDataSet()
+            Params(adapter, March7, March7)
+            adapter.Fill(ds)
+            Assert.Equal("N3", Values(ds.Orders, "OrderNo"))
+            Using reader As New OrderDataDateRangeDataReader()
+                Assert.Equal("N2|N3", Read(reader.Open(March6, March7), "OrderNo"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OrderCompanyDataDateRangeLoadsACompanysOrdersCheckedOutInARange()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            Dim adapter As IOrderCompanyDataDateRangeDataAdapter = Factory.GetOrderCompanyDataDateRangeDataAdapter()
+            Dim ds As New OrderCompanyDataDateRangeDataSet()
+            adapter.Fill(ds, March5, March7, s.Cafe)
+            Assert.Equal("N1|N3", Values(ds.Orders, "OrderNo"))
+            Assert.Equal("19.5|0", Values(ds.Orders, "OrderTotalCost"))
+            ds = New OrderCompanyDataDateRangeDataSet()
+            adapter.FillPage(ds, March5, March7, s.Cafe, 1, 1)
+            Assert.Equal("N3", Values(ds.Orders, "OrderNo"))
+            Assert.Equal(1, adapter.GetRecordCount(March5, March7, s.Deli))
+            ds = New OrderCompanyDataDateRangeDataSet()
+            Params(adapter, March5, March7, s.Deli)
+            adapter.Fill(ds)
+            Assert.Equal("N2", Values(ds.Orders, "OrderNo"))
+            Using reader As New OrderCompanyDataDateRangeDataReader()
+                Assert.Equal("N1|N3", Read(reader.Open(March5, March7, s.Cafe), "OrderNo"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OrderDataDetailsDateRangeLoadsTheLinesOfOrdersCheckedOutInARange()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            Dim adapter As IOrderDataDetailsDateRangeDataAdapter = Factory.GetOrderDataDetailsDateRangeDataAdapter()
+            Dim ds As New OrderDataDetailsDateRangeDataSet()
+            adapter.Fill(ds, March5, March6)
+            Assert.Equal("Bread|Ham|Bread", Values(ds.OrdersDetails, "ProductDescription"))
+            Assert.Equal("Bakery", ds.OrdersDetails(0).ProductType)
+            ds = New OrderDataDetailsDateRangeDataSet()
+            adapter.FillPage(ds, March5, March7, 2, 5)
+            Assert.Equal(s.Order2 & "|" & s.Order3, Values(ds.OrdersDetails, "OrderID"))
+            Assert.Equal(4, adapter.GetRecordCount(March5, March7))
+            ds = New OrderDataDetailsDateRangeDataSet()
+            Params(adapter, March7, March7)
+            adapter.Fill(ds)
+            Assert.Equal("Ham", Values(ds.OrdersDetails, "ProductDescription"))
+            Using reader As New OrderDataDetailsDateRangeDataReader()
+                Assert.Equal("Bread|Ham", Read(reader.Open(March6, March7), "ProductDescription"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OrderShortagesLoadTheLinesGivenShortOfWhatWasAsked()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            db.Execute("UPDATE [OrdersDetails] SET [OrderItemQuantity] = 0 WHERE [OrderID] = @p0 AND [ProductID] = @p1", s.Order1, s.Ham)
+            Dim adapter As IOrderShortagesDataAdapter = Factory.GetOrderShortagesDataAdapter()
+            Dim ds As New OrderShortagesDataSet()
+            adapter.Fill(ds, March5, March7, 0, "")
+            Assert.Equal("N1|N2", Values(ds.OrdersDetails, "OrderNo"))
+            Assert.Equal("Ham|Bread", Values(ds.OrdersDetails, "ProductDescription"))
+            ds = New OrderShortagesDataSet()
+            adapter.FillPage(ds, March5, March7, 0, "", 1, 1)
+            Assert.Equal("N2", Values(ds.OrdersDetails, "OrderNo"))
+            Assert.Equal(1, adapter.GetRecordCount(March5, March7, s.Deli, ""))
+            Assert.Equal(1, adapter.GetRecordCount(March5, March7, 0, "N1"))
+            ds = New OrderShortagesDataSet()
+            Params(adapter, March5, March7, s.Cafe, "")
+            adapter.Fill(ds)
+            Assert.Equal("N1", Values(ds.OrdersDetails, "OrderNo"))
+            Using reader As New OrderShortagesDataReader()
+                Assert.Equal("N2", Read(reader.Open(March6, March7, 0, "N2"), "OrderNo"))
+            End Using
+
+            Dim byCompany As IOrderShortagesByCompanyDataAdapter = Factory.GetOrderShortagesByCompanyDataAdapter()
+            Dim shortages As New OrderShortagesByCompanyDataSet()
+            byCompany.Fill(shortages, March5, March7)
+            Assert.Equal("Cafe Uno|Deli Duo", Values(shortages.OrdersDetails, "CompanyName"))
+            shortages = New OrderShortagesByCompanyDataSet()
+            byCompany.FillPage(shortages, March5, March7, 1, 1)
+            Assert.Equal("Deli Duo", Values(shortages.OrdersDetails, "CompanyName"))
+            Assert.Equal(1, byCompany.GetRecordCount(March6, March7))
+            shortages = New OrderShortagesByCompanyDataSet()
+            Params(byCompany, March6, March7)
+            byCompany.Fill(shortages)
+            Assert.Equal("N2", Values(shortages.OrdersDetails, "OrderNo"))
+            Using reader As New OrderShortagesByCompanyDataReader()
+                Assert.Equal("N1|N2", Read(reader.Open(March5, March7), "OrderNo"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ZeroProductsAndZeroValueOrdersAreFound()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            db.Execute("UPDATE [OrdersDetails] SET [OrderItemNote] = 'N/A: Not Available' WHERE [OrderID] = @p0", s.Order3)
+            Dim order4 As Integer = Put(db, "Orders", "OrderNo", "N4", "EmployeeID", s.Bob, "CompanyID", s.Deli, "OrderCheckoutDate", "2024-03-07 00:00:00")
+            OrdersTests.Shop.PutLine(db, order4, s.Bread, 2, 0, 2.5, 0, False)
+
+            Dim zero As IOrderZeroProductsDataAdapter = Factory.GetOrderZeroProductsDataAdapter()
+            Dim lines As New OrderZeroProductsDataSet()
+            zero.Fill(lines, March5, March7)
+            Assert.Equal("N3|N4", Values(lines.OrdersDetails, "OrderNo"))
+            lines = New OrderZeroProductsDataSet()
+            zero.FillPage(lines, March5, March7, 1, 1)
+            Assert.Equal("N4", Values(lines.OrdersDetails, "OrderNo"))
+            Assert.Equal(2, zero.GetRecordCount(March5, March7))
+            lines = New OrderZeroProductsDataSet()
+            Params(zero, March5, March6)
+            zero.Fill(lines)
+            Assert.Equal(0, lines.OrdersDetails.Count)
+            Using reader As New OrderZeroProductsDataReader()
+                Assert.Equal("N3|N4", Read(reader.Open(March5, March7), "OrderNo"))
+            End Using
+
+            Dim noNA As IOrderZeroProductsNoNADataAdapter = Factory.GetOrderZeroProductsNoNADataAdapter()
+            Dim marked As New OrderZeroProductsNoNADataSet()
+            noNA.Fill(marked, March5, March7)
+            Assert.Equal("N3", Values(marked.OrdersDetails, "OrderNo"))
+            marked = New OrderZeroProductsNoNADataSet()
+            noNA.FillPage(marked, March5, March7, 1, 5)
+            Assert.Equal(0, marked.OrdersDetails.Count)
+            Assert.Equal(1, noNA.GetRecordCount(March5, March7))
+            marked = New OrderZeroProductsNoNADataSet()
+            Params(noNA, March7, March7)
+            noNA.Fill(marked)
+            Assert.Equal("Ham", Values(marked.OrdersDetails, "ProductDescription"))
+            Using reader As New OrderZeroProductsNoNADataReader()
+                Assert.Equal("N3", Read(reader.Open(March5, March7), "OrderNo"))
+            End Using
+
+            Dim zeroValue As IOrdersZeroValueDataAdapter = Factory.GetOrdersZeroValueDataAdapter()
+            Dim orders As New OrdersZeroValueDataSet()
+            zeroValue.Fill(orders, March5, March7)
+            Assert.Equal("N3|N4", Values(orders.Orders, "OrderNo"))
+            orders = New OrdersZeroValueDataSet()
+            zeroValue.FillPage(orders, March5, March7, 2, 1)
+            Assert.Equal("N3", Values(orders.Orders, "OrderNo"))
+            Assert.Equal(4, zeroValue.GetRecordCount(March5, March7))
+            orders = New OrdersZeroValueDataSet()
+            Params(zeroValue, March5, March6)
+            zeroValue.Fill(orders)
+            Assert.Equal(0, orders.Orders.Count)
+            Using reader As New OrdersZeroValueDataReader()
+                Assert.Equal("N3|N4", Read(reader.Open(March7, March7), "OrderNo"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SearchOrderItemsFindsLinesByNoteAndProductCode()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            db.Execute("UPDATE [OrdersDetails] SET [OrderItemNote] = 'sliced thin' WHERE [ProductID] = @p0", s.Bread)
+            Dim adapter As ISearchOrderItemsDataAdapter = Factory.GetSearchOrderItemsDataAdapter()
+            Dim ds As New SearchOrderItemsDataSet()
+            adapter.Fill(ds, "sliced", "", March5, March7)
+            Assert.Equal("N1|N2", Values(ds.OrdersDetails, "OrderNo"))
+            ds = New SearchOrderItemsDataSet()
+            adapter.FillPage(ds, "", "H1", March5, March7, 1, 1)
+            Assert.Equal("N3", Values(ds.OrdersDetails, "OrderNo"))
+            Assert.Equal(1, adapter.GetRecordCount("thin", "B", March6, March7))
+            ds = New SearchOrderItemsDataSet()
+            Params(adapter, "", "H", March7, March7)
+            adapter.Fill(ds)
+            Assert.Equal("Ham", Values(ds.OrdersDetails, "ProductDescription"))
+            Using reader As New SearchOrderItemsDataReader()
+                Assert.Equal("N1|N3", Read(reader.Open("", "H1", March5, March7), "OrderNo"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PickingSlipViewLoadsAnOrdersLinesOrACompanysForADay()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            db.Execute("UPDATE [OrdersDetails] SET [InPickingList] = 1 WHERE [OrderID] = @p0 AND [ProductID] = @p1", s.Order1, s.Bread)
+            Dim adapter As IPickingSlipViewDataAdapter = Factory.GetPickingSlipViewDataAdapter()
+            Dim ds As New PickingSlipViewDataSet()
+            adapter.Fill(ds, s.Cafe, #3/4/2024#, False, s.Order1)
+            Assert.Equal("Bread|Ham", Values(ds.OrdersDetails, "ProductDescription"))
+            Assert.Equal("7.5|12", Values(ds.OrdersDetails, "ItemTotalPrice"))
+            Assert.Equal(9300001L, ds.OrdersDetails(0).ProductEANBarcode)
+            ds = New PickingSlipViewDataSet()
+            adapter.FillPage(ds, s.Cafe, #3/4/2024#, True, s.Order1, 0, 5)
+            Assert.Equal("Ham", Values(ds.OrdersDetails, "ProductDescription"))
+            Assert.Equal(1, adapter.GetRecordCount(s.Cafe, #3/4/2024#, True, s.Order1))
+            ds = New PickingSlipViewDataSet()
+            Params(adapter, s.Deli, #3/5/2024#, False, s.Order2)
+            adapter.Fill(ds)
+            Assert.Equal("N2", Values(ds.OrdersDetails, "OrderNo"))
+            Using reader As New PickingSlipViewDataReader()
+                Assert.Equal("Bread|Ham", Read(reader.Open(s.Cafe, #3/4/2024#, False, s.Order1), "ProductDescription"))
+            End Using
+        End Using
+    End Sub
+
+End Class
