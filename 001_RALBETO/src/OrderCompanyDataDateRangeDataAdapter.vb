@@ -246,9 +246,7 @@ Public Class OrderCompanyDataDateRangeDataAdapter
 #End Region
 
     Public Overridable Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IOrderCompanyDataDateRangeDataAdapter.Fill
-        ' The assignment converts the DataSet to the typed set, so a DataSet of another type
-        ' throws InvalidCastException here.
-        OrderCompanyDataDateRangeSet = dataSet
+        OrderCompanyDataDateRangeSet = TryCast(dataSet, OrderCompanyDataDateRangeDataSet)
         If Not OrderCompanyDataDateRangeSet Is Nothing Then
             Return Fill(OrderCompanyDataDateRangeSet)
         Else
@@ -262,7 +260,7 @@ Public Class OrderCompanyDataDateRangeDataAdapter
 
     Public Overridable Function FillPage(ByVal dataSet As System.Data.DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IOrderCompanyDataDateRangeDataAdapter.FillPage
 
-        OrderCompanyDataDateRangeSet = dataSet
+        OrderCompanyDataDateRangeSet = TryCast(dataSet, OrderCompanyDataDateRangeDataSet)
         If Not OrderCompanyDataDateRangeSet Is Nothing Then
             Return FillPage(OrderCompanyDataDateRangeSet, startRow, maxRows)
         Else

@@ -203,7 +203,7 @@ Public Class OrderDataDateRangeDataAdapter
     ''' Delegates to the overload that reads its date bounds from GetFillParameters.
     ''' </summary>
     Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Fill, IOrderDataDateRangeDataAdapter.Fill
-        Me.OrderDataDateRangeSet = CType(dataSet, OrderDataDateRangeDataSet)
+        Me.OrderDataDateRangeSet = TryCast(dataSet, OrderDataDateRangeDataSet)
         If Me.OrderDataDateRangeSet Is Nothing Then
             Me.OrderDataDateRangeSet = New OrderDataDateRangeDataSet()
             Me.Fill(Me.OrderDataDateRangeSet)
@@ -214,7 +214,7 @@ Public Class OrderDataDateRangeDataAdapter
         End If
     End Function
     Public Overridable Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IOrderDataDateRangeDataAdapter.FillPage
-        Me.OrderDataDateRangeSet = CType(dataSet, OrderDataDateRangeDataSet)
+        Me.OrderDataDateRangeSet = TryCast(dataSet, OrderDataDateRangeDataSet)
         If Me.OrderDataDateRangeSet Is Nothing Then
             Me.OrderDataDateRangeSet = New OrderDataDateRangeDataSet()
             Me.FillPage(Me.OrderDataDateRangeSet, startRow, maxRows)

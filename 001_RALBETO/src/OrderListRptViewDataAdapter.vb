@@ -301,12 +301,9 @@ Public Class OrderListRptViewDataAdapter
     ''' <param name="dataSet">The DataSet to be filled.</param>
     ''' <returns>Returns the number of rows that were filled into the DataSet.</returns>
     ''' <remarks>Apparently, the function actually returns 0 in all cases.</remarks>
-    ''' <exception cref="System.InvalidCastException">
-    '''    If the DataSet does not contain a table which matches the table (ignoring case).
-    ''' </exception>
     ''' <exception cref="System.ArgumentException">The parameter is not a valid parameter for this method.</exception>
     Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Fill, IOrderListRptViewDataAdapter.Fill
-        Me.OrderListRptViewSet = dataSet
+        Me.OrderListRptViewSet = TryCast(dataSet, OrderListRptViewDataSet)
         If (Not Me.OrderListRptViewSet Is Nothing) Then
             Return Fill(Me.OrderListRptViewSet)
         End If
@@ -323,12 +320,9 @@ Public Class OrderListRptViewDataAdapter
     ''' <param name="startRow">The row to start returning records from.</param>
     ''' <param name="maxRows">The maximum number of records to return.</param>
     ''' <returns>Returns the number of Rows that were filled into the DataSet.</returns>
-    ''' <exception cref="System.InvalidCastException">
-    '''   If the DataSet does not contain a table which matches the table (ignoring case).
-    ''' </exception>
     ''' <exception cref="System.ArgumentException">The parameter is not a valid parameter for this method.</exception>
     Public Overridable Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IOrderListRptViewDataAdapter.FillPage
-        Me.OrderListRptViewSet = dataSet
+        Me.OrderListRptViewSet = TryCast(dataSet, OrderListRptViewDataSet)
         If (Not Me.OrderListRptViewSet Is Nothing) Then
             Return FillPage(Me.OrderListRptViewSet, startRow, maxRows)
         End If

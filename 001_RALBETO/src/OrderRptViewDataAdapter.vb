@@ -249,9 +249,8 @@ Public Class OrderRptViewDataAdapter
 	'-------------------
 
 	Public Overridable Overloads Function Fill(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Fill, IOrderRptViewDataAdapter.Fill
-		' CType throws InvalidCastException when the set is not an OrderRptViewDataSet. The typed
-		' overload then reads its keys from fillDataParameters.
-		Me.OrderRptViewSet = CType(dataSet, OrderRptViewDataSet)
+		' The typed overload reads its keys from fillDataParameters.
+		Me.OrderRptViewSet = TryCast(dataSet, OrderRptViewDataSet)
 		If (Not (Me.OrderRptViewSet) Is Nothing) Then
 			Return Fill(Me.OrderRptViewSet)
 		End If
@@ -263,7 +262,7 @@ Public Class OrderRptViewDataAdapter
 	'-------------------
 
 	Public Overridable Overloads Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IOrderRptViewDataAdapter.FillPage
-		Me.OrderRptViewSet = CType(dataSet, OrderRptViewDataSet)
+		Me.OrderRptViewSet = TryCast(dataSet, OrderRptViewDataSet)
 		If (Not (Me.OrderRptViewSet) Is Nothing) Then
 			Return FillPage(Me.OrderRptViewSet, startRow, maxRows)
 		End If

@@ -283,9 +283,7 @@ Public Class OrderShortagesDataAdapter
 
 	Public Overridable Overloads Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements  IOrderShortagesDataAdapter.Fill, System.Data.IDataAdapter.Fill
 
-		' Under Option Strict Off this is a run-time conversion; a DataSet that is not an
-		' OrderShortagesDataSet fails here.
-		Me.OrderShortagesSet = dataSet
+		Me.OrderShortagesSet = TryCast(dataSet, OrderShortagesDataSet)
 		If (Not (Me.OrderShortagesSet) Is Nothing) Then
 			Return Me.Fill(Me.OrderShortagesSet)
 		Else
@@ -298,7 +296,7 @@ Public Class OrderShortagesDataAdapter
 
 	Public Overridable Overloads Function FillPage(ByVal dataSet As System.Data.DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IOrderShortagesDataAdapter.FillPage
 
-		Me.OrderShortagesSet = dataSet
+		Me.OrderShortagesSet = TryCast(dataSet, OrderShortagesDataSet)
 		If (Not (Me.OrderShortagesSet) Is Nothing) Then
 			Return Me.FillPage(Me.OrderShortagesSet, startRow, maxRows)
 		Else

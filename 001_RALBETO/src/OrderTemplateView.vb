@@ -227,9 +227,8 @@ Private m_CompanyName As String
  End Function
 
  Public Overridable Overloads Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IOrderTemplateViewDataAdapter.Fill
-     ' CType throws if dataSet is some other DataSet type. The company filter comes from
-     ' GetFillParameters.
-     OrderTemplateViewSet = CType(dataSet, OrderTemplateViewDataSet)
+     ' The company filter comes from GetFillParameters.
+     OrderTemplateViewSet = TryCast(dataSet, OrderTemplateViewDataSet)
      If OrderTemplateViewSet Is Nothing Then
          OrderTemplateViewSet = New OrderTemplateViewDataSet
          Fill(OrderTemplateViewSet)
@@ -241,7 +240,7 @@ Private m_CompanyName As String
  End Function
 
  Public Overridable Overloads Function FillPage(ByVal dataSet As System.Data.DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IOrderTemplateViewDataAdapter.FillPage
-     OrderTemplateViewSet = CType(dataSet, OrderTemplateViewDataSet)
+     OrderTemplateViewSet = TryCast(dataSet, OrderTemplateViewDataSet)
      If OrderTemplateViewSet Is Nothing Then
          OrderTemplateViewSet = New OrderTemplateViewDataSet
          FillPage(OrderTemplateViewSet, startRow, maxRows)

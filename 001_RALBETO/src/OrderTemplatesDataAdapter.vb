@@ -255,10 +255,10 @@ Public Class OrderTemplatesDataAdapter
   End Function
 
   ''' <summary>
-  ''' A DataSet that converts to OrderTemplatesDataSet is filled directly.
+  ''' An OrderTemplatesDataSet is filled directly.
   ''' </summary>
   Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer
-    OrderTemplatesSet = dataSet
+    OrderTemplatesSet = TryCast(dataSet, OrderTemplatesDataSet)
     If Not OrderTemplatesSet Is Nothing Then
       Return Fill(OrderTemplatesSet)
     Else

@@ -271,7 +271,7 @@ Public Class OrderViewDataAdapter
 	End Sub
 	
 	Public Overridable Overloads Function Fill(ByVal dataSet As DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IOrderViewDataAdapter.Fill
-		OrderViewSet = CType(dataSet, OrderViewDataSet)
+		OrderViewSet = TryCast(dataSet, OrderViewDataSet)
 		If Not(OrderViewSet Is Nothing) Then
 			Return Fill(OrderViewSet)
 		Else
@@ -283,7 +283,7 @@ Public Class OrderViewDataAdapter
 	End Function
 	
 	Public Overridable Overloads Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IOrderViewDataAdapter.FillPage
-		OrderViewSet = CType(dataSet, OrderViewDataSet)
+		OrderViewSet = TryCast(dataSet, OrderViewDataSet)
 		If Not(OrderViewSet Is Nothing) Then
 			Return FillPage(OrderViewSet, startRow, maxRows)
 		Else

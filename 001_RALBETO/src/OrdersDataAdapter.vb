@@ -570,7 +570,7 @@ Partial Public Class OrdersDataAdapter
     ''' returns.
     ''' </summary>
     Public Overridable Overloads Function Fill(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Fill, IOrdersDataAdapter.Fill
-        OrdersSet = CType(dataSet, OrdersDataSet)
+        OrdersSet = TryCast(dataSet, OrdersDataSet)
         If Not (OrdersSet Is Nothing) Then
             Return Fill(OrdersSet)
         Else
@@ -635,7 +635,7 @@ Partial Public Class OrdersDataAdapter
         ' The connection is obtained before the null check. When Transaction was set, the
         ' connection is tied to it.
         connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-        OrdersSet = CType(dataSet, OrdersDataSet)
+        OrdersSet = TryCast(dataSet, OrdersDataSet)
         Dim recOrders As OrdersDataSet.OrdersRow
         ' Only a null argument reaches the Else branch, since CType throws for any object that
         ' is not an OrdersDataSet.

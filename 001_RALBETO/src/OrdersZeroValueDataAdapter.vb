@@ -271,9 +271,7 @@ Public Class OrdersZeroValueDataAdapter
     ' IDataAdapter related method (the original don't have parameter for the 'tablename' value ...
     Public Overridable Overloads Function Fill(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Fill, IOrdersZeroValueDataAdapter.Fill
 
-        ' The plain DataSet is assigned to a typed field, so it must be an
-        ' OrdersZeroValueDataSet instance.
-        Me.OrdersZeroValueSet = dataSet
+        Me.OrdersZeroValueSet = TryCast(dataSet, OrdersZeroValueDataSet)
         If (Not Me.OrdersZeroValueSet Is Nothing) Then
             Return Fill(Me.OrdersZeroValueSet)
         Else
@@ -287,7 +285,7 @@ Public Class OrdersZeroValueDataAdapter
 
     ' IDataAdapter related method (the original don't have parameter for the 'tablename' value ...
     Public Overridable Overloads Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IOrdersZeroValueDataAdapter.FillPage
-        Me.OrdersZeroValueSet = dataSet
+        Me.OrdersZeroValueSet = TryCast(dataSet, OrdersZeroValueDataSet)
         If (Not Me.OrdersZeroValueSet Is Nothing) Then
             Return FillPage(Me.OrdersZeroValueSet, startRow, maxRows)
         Else

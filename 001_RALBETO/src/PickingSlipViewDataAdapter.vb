@@ -242,14 +242,12 @@ Public Class PickingSlipViewDataAdapter
 
 	''' <summary>
 	''' IDataAdapter interface: Executes the SQL statement and loads the result set into the given
-	''' DataSet, which must be a PickingSlipViewDataSet. Use GetFillParameters to set the parameters.
+	''' DataSet; another DataSet gets them merged from a new PickingSlipViewDataSet. Use GetFillParameters to set the parameters.
 	''' </summary>
 	''' <param name="dataSet">PickingSlipViewDataSet to load with data.</param>
 	''' <returns>Zero.</returns>
 	Public Overridable Function Fill(ByVal dataSet As DataSet) As Integer Implements System.Data.IDataAdapter.Fill, IPickingSlipViewDataAdapter.Fill
-		' Assigning to the typed field converts the argument, so a non-null DataSet must be a
-		' PickingSlipViewDataSet.
-		Me.PickingSlipViewSet = dataSet
+		Me.PickingSlipViewSet = TryCast(dataSet, PickingSlipViewDataSet)
 		If (Not (Me.PickingSlipViewSet) Is Nothing) Then
 			Return Me.Fill(Me.PickingSlipViewSet)
 		Else
@@ -264,7 +262,7 @@ Public Class PickingSlipViewDataAdapter
 	''' Follows the same rules as Fill(DataSet), applied to one page.
 	''' </summary>
 	Public Overridable Function FillPage(ByVal dataSet As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer Implements IPickingSlipViewDataAdapter.FillPage
-		Me.PickingSlipViewSet = dataSet
+		Me.PickingSlipViewSet = TryCast(dataSet, PickingSlipViewDataSet)
 		If (Not (Me.PickingSlipViewSet) Is Nothing) Then
 			Return Me.FillPage(Me.PickingSlipViewSet, startRow, maxRows)
 		Else

@@ -43,6 +43,10 @@ Public Class OrderTemplatesTests
             Assert.Equal("Cafe Uno", weekly.CompanyName)
             Assert.Equal({"B1", "H1"}, weekly.GetOrderTemplatesDetailsRows().Select(Function(l) l.ProductPLUCode).ToArray())
 
+            Dim plain As New DataSet()
+            adapter.Fill(plain)
+            Assert.Equal("3/2", plain.Tables("OrderTemplates").Rows.Count & "/" & plain.Tables("OrderTemplatesDetails").Rows.Count)
+
             Dim one As New OrderTemplatesDataSet()
             adapter.Fill(one, t.Weekly)
             Assert.Equal(2, one.OrderTemplatesDetails.Count)
@@ -151,10 +155,13 @@ Public Class OrderTemplatesTests
             adapter.FillPage(ds, 0, 1, 5)
             Assert.Equal({"Friday", "Daily"}, Values(ds.OrderTemplates, "OrderTemplateDescription"))
             Assert.Equal(3, adapter.GetRecordCount(0))
-            ds = New OrderTemplateViewDataSet()
             CType(adapter, IDataAdapter).GetFillParameters()(0).Value = t.Shop.Deli
-            adapter.Fill(ds)
-            Assert.Equal("Daily", ds.OrderTemplates(0).OrderTemplateDescription)
+            Dim plain As New DataSet()
+            adapter.Fill(plain)
+            Assert.Equal({"Daily"}, Values(plain.Tables(0), "OrderTemplateDescription"))
+            plain = New DataSet()
+            adapter.FillPage(plain, 0, 1)
+            Assert.Equal({"Daily"}, Values(plain.Tables(0), "OrderTemplateDescription"))
             Using reader As New OrderTemplateViewDataReader()
                 Assert.Equal({"Daily"}, Column(reader.Open(t.Shop.Deli), "OrderTemplateDescription"))
             End Using
@@ -176,6 +183,9 @@ Public Class OrderTemplatesTests
             Assert.Equal("Shelf", ds.OrdersLocation(0).OrdersLocationDescription)
             Assert.False(adapter.FillByOrdersLocationID(New OrdersLocationDataSet(), 99))
             Assert.Throws(Of OrdersLocationDataAdapter.OrdersLocationNotFoundException)(Sub() adapter.Fill(New OrdersLocationDataSet(), 99))
+            Dim plain As New DataSet()
+            adapter.Fill(plain)
+            Assert.Equal({"Fridge", "Shelf"}, Values(plain.Tables(0), "OrdersLocationDescription"))
             ds = New OrdersLocationDataSet()
             adapter.FillPage(ds, 1, 5)
             Assert.Equal("Shelf", ds.OrdersLocation(0).OrdersLocationDescription)

@@ -1,8 +1,8 @@
 Imports Xunit
 
 ''' <summary>
-''' The order views and reports: each adapter's load by its arguments, by page and by the fill
-''' parameters, its count, and its reader, on the orders of OrdersTests.Shop.
+''' The order views and reports: each adapter's load by its arguments, by page, and into a plain
+''' DataSet by the fill parameters, its count, and its reader, on the orders of OrdersTests.Shop.
 ''' </summary>
 Public Class OrderViewsTests
 
@@ -24,6 +24,16 @@ Public Class OrderViewsTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' Fills a plain DataSet, which the adapter fills through its own typed set and the fill
+    ''' parameters, and gives one column of the table merged into it.
+    ''' </summary>
+    Private Shared Function Plain(ByVal fill As Action(Of DataSet), ByVal column As String) As String
+        Dim ds As New DataSet()
+        fill(ds)
+        Return Values(ds.Tables(0), column)
+    End Function
+
     Private Shared Function Read(ByVal reader As IDataReader, ByVal name As String) As String
         Return String.Join("|", Column(reader, name))
     End Function
@@ -41,10 +51,9 @@ Public Class OrderViewsTests
             adapter.FillPage(ds, 0, "N%", "Cafe", March5, March7, False, False, False, False, False, False, 3, "", s.Fridge, 1, 1)
             Assert.Equal("N3", Values(ds.Orders, "OrderNo"))
             Assert.Equal(1, adapter.GetRecordCount(s.Order2, "", "", March5, March7, False, False, False, False, False, False, 0, "", 0))
-            ds = New OrderViewDataSet()
             Params(adapter, s.Order3, "", "", March5, March7, False, False, False, False, False, False, 0, "", 0)
-            adapter.Fill(ds)
-            Assert.Equal("N3", Values(ds.Orders, "OrderNo"))
+            Assert.Equal("N3", Plain(Sub(p) adapter.Fill(p), "OrderNo"))
+            Assert.Equal("N3", Plain(Sub(p) adapter.FillPage(p, 0, 1), "OrderNo"))
             Using reader As New OrderViewDataReader()
                 Assert.Equal("N1|N3", Read(reader.Open(0, "", "Cafe", March5, March7, False, False, False, False, False, False, 0, "", 0), "OrderNo"))
             End Using
@@ -65,10 +74,9 @@ Public Class OrderViewsTests
             adapter.FillPage(ds, s.Order1, 1, 1)
             Assert.Equal("Ham", Values(ds.OrdersDetails, "ProductDescription"))
             Assert.Equal(2, adapter.GetRecordCount(s.Order1))
-            ds = New OrderReportDataSet()
             Params(adapter, s.Order2)
-            adapter.Fill(ds)
-            Assert.Equal("N2", Values(ds.OrdersDetails, "OrderNo"))
+            Assert.Equal("N2", Plain(Sub(p) adapter.Fill(p), "OrderNo"))
+            Assert.Equal("N2", Plain(Sub(p) adapter.FillPage(p, 0, 1), "OrderNo"))
             Using reader As New OrderReportDataReader()
                 Assert.Equal("Bread|Ham", Read(reader.Open(s.Order1), "ProductDescription"))
             End Using
@@ -88,10 +96,9 @@ Public Class OrderViewsTests
             adapter.FillPage(ds, s.Cafe, #3/4/2024#, 1, 1)
             Assert.Equal("Ham", Values(ds.OrdersDetails, "ProductDescription"))
             Assert.Equal(1, adapter.GetRecordCount(s.Cafe, #3/6/2024#))
-            ds = New OrderRptViewDataSet()
             Params(adapter, s.Deli, #3/5/2024#)
-            adapter.Fill(ds)
-            Assert.Equal("N2", Values(ds.OrdersDetails, "OrderNo"))
+            Assert.Equal("N2", Plain(Sub(p) adapter.Fill(p), "OrderNo"))
+            Assert.Equal("N2", Plain(Sub(p) adapter.FillPage(p, 0, 1), "OrderNo"))
             Using reader As New OrderRptViewDataReader()
                 Assert.Equal("Bread|Ham", Read(reader.Open(s.Cafe, #3/4/2024#), "ProductDescription"))
             End Using
@@ -112,10 +119,9 @@ Public Class OrderViewsTests
             adapter.FillPage(ds, #3/4/2024#, #3/6/2024#, 2, 5)
             Assert.Equal("N3", Values(ds.OrdersDetails, "OrderNo"))
             Assert.Equal(3, adapter.GetRecordCount(#3/4/2024#, #3/6/2024#))
-            ds = New OrderListRptViewDataSet()
             Params(adapter, #3/6/2024#, #3/6/2024#)
-            adapter.Fill(ds)
-            Assert.Equal("N3", Values(ds.OrdersDetails, "OrderNo"))
+            Assert.Equal("N3", Plain(Sub(p) adapter.Fill(p), "OrderNo"))
+            Assert.Equal("N3", Plain(Sub(p) adapter.FillPage(p, 0, 1), "OrderNo"))
             Using reader As New OrderListRptViewDataReader()
                 Assert.Equal("N1|N1|N3", Read(reader.Open(#3/4/2024#, #3/6/2024#), "OrderNo"))
             End Using
@@ -135,10 +141,9 @@ Public Class OrderViewsTests
             adapter.FillPage(ds, March5, March7, 1, 1)
             Assert.Equal("N2", Values(ds.Orders, "OrderNo"))
             Assert.Equal(3, adapter.GetRecordCount(March5, March7))
-            ds = New OrderDataDateRangeDataSet()
             Params(adapter, March7, March7)
-            adapter.Fill(ds)
-            Assert.Equal("N3", Values(ds.Orders, "OrderNo"))
+            Assert.Equal("N3", Plain(Sub(p) adapter.Fill(p), "OrderNo"))
+            Assert.Equal("N3", Plain(Sub(p) adapter.FillPage(p, 0, 1), "OrderNo"))
             Using reader As New OrderDataDateRangeDataReader()
                 Assert.Equal("N2|N3", Read(reader.Open(March6, March7), "OrderNo"))
             End Using
@@ -158,10 +163,9 @@ Public Class OrderViewsTests
             adapter.FillPage(ds, March5, March7, s.Cafe, 1, 1)
             Assert.Equal("N3", Values(ds.Orders, "OrderNo"))
             Assert.Equal(1, adapter.GetRecordCount(March5, March7, s.Deli))
-            ds = New OrderCompanyDataDateRangeDataSet()
             Params(adapter, March5, March7, s.Deli)
-            adapter.Fill(ds)
-            Assert.Equal("N2", Values(ds.Orders, "OrderNo"))
+            Assert.Equal("N2", Plain(Sub(p) adapter.Fill(p), "OrderNo"))
+            Assert.Equal("N2", Plain(Sub(p) adapter.FillPage(p, 0, 1), "OrderNo"))
             Using reader As New OrderCompanyDataDateRangeDataReader()
                 Assert.Equal("N1|N3", Read(reader.Open(March5, March7, s.Cafe), "OrderNo"))
             End Using
@@ -181,10 +185,9 @@ Public Class OrderViewsTests
             adapter.FillPage(ds, March5, March7, 2, 5)
             Assert.Equal(s.Order2 & "|" & s.Order3, Values(ds.OrdersDetails, "OrderID"))
             Assert.Equal(4, adapter.GetRecordCount(March5, March7))
-            ds = New OrderDataDetailsDateRangeDataSet()
             Params(adapter, March7, March7)
-            adapter.Fill(ds)
-            Assert.Equal("Ham", Values(ds.OrdersDetails, "ProductDescription"))
+            Assert.Equal("Ham", Plain(Sub(p) adapter.Fill(p), "ProductDescription"))
+            Assert.Equal("Ham", Plain(Sub(p) adapter.FillPage(p, 0, 1), "ProductDescription"))
             Using reader As New OrderDataDetailsDateRangeDataReader()
                 Assert.Equal("Bread|Ham", Read(reader.Open(March6, March7), "ProductDescription"))
             End Using
@@ -206,10 +209,9 @@ Public Class OrderViewsTests
             Assert.Equal("N2", Values(ds.OrdersDetails, "OrderNo"))
             Assert.Equal(1, adapter.GetRecordCount(March5, March7, s.Deli, ""))
             Assert.Equal(1, adapter.GetRecordCount(March5, March7, 0, "N1"))
-            ds = New OrderShortagesDataSet()
             Params(adapter, March5, March7, s.Cafe, "")
-            adapter.Fill(ds)
-            Assert.Equal("N1", Values(ds.OrdersDetails, "OrderNo"))
+            Assert.Equal("N1", Plain(Sub(p) adapter.Fill(p), "OrderNo"))
+            Assert.Equal("N1", Plain(Sub(p) adapter.FillPage(p, 0, 1), "OrderNo"))
             Using reader As New OrderShortagesDataReader()
                 Assert.Equal("N2", Read(reader.Open(March6, March7, 0, "N2"), "OrderNo"))
             End Using
@@ -222,10 +224,9 @@ Public Class OrderViewsTests
             byCompany.FillPage(shortages, March5, March7, 1, 1)
             Assert.Equal("Deli Duo", Values(shortages.OrdersDetails, "CompanyName"))
             Assert.Equal(1, byCompany.GetRecordCount(March6, March7))
-            shortages = New OrderShortagesByCompanyDataSet()
             Params(byCompany, March6, March7)
-            byCompany.Fill(shortages)
-            Assert.Equal("N2", Values(shortages.OrdersDetails, "OrderNo"))
+            Assert.Equal("N2", Plain(Sub(p) byCompany.Fill(p), "OrderNo"))
+            Assert.Equal("N2", Plain(Sub(p) byCompany.FillPage(p, 0, 1), "OrderNo"))
             Using reader As New OrderShortagesByCompanyDataReader()
                 Assert.Equal("N1|N2", Read(reader.Open(March5, March7), "OrderNo"))
             End Using
@@ -248,10 +249,9 @@ Public Class OrderViewsTests
             zero.FillPage(lines, March5, March7, 1, 1)
             Assert.Equal("N4", Values(lines.OrdersDetails, "OrderNo"))
             Assert.Equal(2, zero.GetRecordCount(March5, March7))
-            lines = New OrderZeroProductsDataSet()
-            Params(zero, March5, March6)
-            zero.Fill(lines)
-            Assert.Equal(0, lines.OrdersDetails.Count)
+            Params(zero, March7, March7)
+            Assert.Equal("N3|N4", Plain(Sub(p) zero.Fill(p), "OrderNo"))
+            Assert.Equal("N4", Plain(Sub(p) zero.FillPage(p, 1, 1), "OrderNo"))
             Using reader As New OrderZeroProductsDataReader()
                 Assert.Equal("N3|N4", Read(reader.Open(March5, March7), "OrderNo"))
             End Using
@@ -264,10 +264,9 @@ Public Class OrderViewsTests
             noNA.FillPage(marked, March5, March7, 1, 5)
             Assert.Equal(0, marked.OrdersDetails.Count)
             Assert.Equal(1, noNA.GetRecordCount(March5, March7))
-            marked = New OrderZeroProductsNoNADataSet()
             Params(noNA, March7, March7)
-            noNA.Fill(marked)
-            Assert.Equal("Ham", Values(marked.OrdersDetails, "ProductDescription"))
+            Assert.Equal("Ham", Plain(Sub(p) noNA.Fill(p), "ProductDescription"))
+            Assert.Equal("Ham", Plain(Sub(p) noNA.FillPage(p, 0, 1), "ProductDescription"))
             Using reader As New OrderZeroProductsNoNADataReader()
                 Assert.Equal("N3", Read(reader.Open(March5, March7), "OrderNo"))
             End Using
@@ -280,10 +279,9 @@ Public Class OrderViewsTests
             zeroValue.FillPage(orders, March5, March7, 2, 1)
             Assert.Equal("N3", Values(orders.Orders, "OrderNo"))
             Assert.Equal(4, zeroValue.GetRecordCount(March5, March7))
-            orders = New OrdersZeroValueDataSet()
-            Params(zeroValue, March5, March6)
-            zeroValue.Fill(orders)
-            Assert.Equal(0, orders.Orders.Count)
+            Params(zeroValue, March7, March7)
+            Assert.Equal("N3|N4", Plain(Sub(p) zeroValue.Fill(p), "OrderNo"))
+            Assert.Equal("N4", Plain(Sub(p) zeroValue.FillPage(p, 1, 1), "OrderNo"))
             Using reader As New OrdersZeroValueDataReader()
                 Assert.Equal("N3|N4", Read(reader.Open(March7, March7), "OrderNo"))
             End Using
@@ -303,10 +301,9 @@ Public Class OrderViewsTests
             adapter.FillPage(ds, "", "H1", March5, March7, 1, 1)
             Assert.Equal("N3", Values(ds.OrdersDetails, "OrderNo"))
             Assert.Equal(1, adapter.GetRecordCount("thin", "B", March6, March7))
-            ds = New SearchOrderItemsDataSet()
             Params(adapter, "", "H", March7, March7)
-            adapter.Fill(ds)
-            Assert.Equal("Ham", Values(ds.OrdersDetails, "ProductDescription"))
+            Assert.Equal("Ham", Plain(Sub(p) adapter.Fill(p), "ProductDescription"))
+            Assert.Equal("Ham", Plain(Sub(p) adapter.FillPage(p, 0, 1), "ProductDescription"))
             Using reader As New SearchOrderItemsDataReader()
                 Assert.Equal("N1|N3", Read(reader.Open("", "H1", March5, March7), "OrderNo"))
             End Using
@@ -328,10 +325,9 @@ Public Class OrderViewsTests
             adapter.FillPage(ds, s.Cafe, #3/4/2024#, True, s.Order1, 0, 5)
             Assert.Equal("Ham", Values(ds.OrdersDetails, "ProductDescription"))
             Assert.Equal(1, adapter.GetRecordCount(s.Cafe, #3/4/2024#, True, s.Order1))
-            ds = New PickingSlipViewDataSet()
             Params(adapter, s.Deli, #3/5/2024#, False, s.Order2)
-            adapter.Fill(ds)
-            Assert.Equal("N2", Values(ds.OrdersDetails, "OrderNo"))
+            Assert.Equal("N2", Plain(Sub(p) adapter.Fill(p), "OrderNo"))
+            Assert.Equal("N2", Plain(Sub(p) adapter.FillPage(p, 0, 1), "OrderNo"))
             Using reader As New PickingSlipViewDataReader()
                 Assert.Equal("Bread|Ham", Read(reader.Open(s.Cafe, #3/4/2024#, False, s.Order1), "ProductDescription"))
             End Using

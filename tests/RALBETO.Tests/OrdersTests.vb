@@ -81,6 +81,10 @@ Public Class OrdersTests
             Assert.False(adapter.FillByOrderID(New OrdersDataSet(), 99))
             Assert.Throws(Of OrdersDataAdapter.OrdersNotFoundException)(Sub() adapter.Fill(New OrdersDataSet(), 99))
 
+            Dim plain As New DataSet()
+            adapter.Fill(plain)
+            Assert.Equal("3/4", plain.Tables("Orders").Rows.Count & "/" & plain.Tables("OrdersDetails").Rows.Count)
+
             Dim page As New OrdersDataSet()
             adapter.FillPage(page, 1, 1)
             Assert.Equal("N2", OrderNos(page))
