@@ -127,6 +127,7 @@ Public Class OrderTemplatesTests
             ds = New OrderTemplatesDataSet()
             adapter.Fill(ds, t.Daily)
             Put(db, "OrderTemplatesDetails", "OrderTemplateID", t.Daily, "ProductID", t.Shop.Bread, "OrderTemplateQty", 1, "OrderTemplatePrice", 1)
+            ds.OrderTemplates(0).OrderTemplateDescription = "Every day"
             NewLine(ds, ds.OrderTemplates(0), t.Shop.Bread, 3)
             Assert.Throws(Of OrderTemplatesDataAdapter.OrderTemplatesDetailsDuplicateKeyException)(Sub() adapter.Update(ds))
 

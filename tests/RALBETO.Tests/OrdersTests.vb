@@ -187,6 +187,7 @@ Public Class OrdersTests
 
             ds = New OrdersDataSet()
             adapter.Fill(ds, s.Order2)
+            ds.Orders(0).OrderNote = "More ham"
             NewLine(ds, ds.Orders(0), s.Ham, 1, 10)
             adapter.Update(ds)
             Assert.Equal(s.Bread & "|" & s.Ham, Texts(db, "SELECT [ProductID] FROM [OrdersDetails] WHERE [OrderID] = @p0 ORDER BY [ProductID]", s.Order2))
@@ -219,6 +220,7 @@ Public Class OrdersTests
             ds = New OrdersDataSet()
             adapter.Fill(ds, s.Order2)
             Shop.PutLine(db, s.Order2, s.Ham, 1, 1, 1, 0, False)
+            ds.Orders(0).OrderNote = "More ham"
             NewLine(ds, ds.Orders(0), s.Ham, 1, 10)
             Assert.Throws(Of OrdersDataAdapter.OrdersDetailsDuplicateKeyException)(Sub() adapter.Update(ds))
         End Using
@@ -239,6 +241,7 @@ Public Class OrdersTests
             ds = New OrdersDataSet()
             adapter.Fill(ds, s.Order1)
             db.Execute("UPDATE [OrdersDetails] SET [ItemUnitPrice] = 3 WHERE [OrderID] = @p0 AND [ProductID] = @p1", s.Order1, s.Bread)
+            ds.Orders(0).OrderNote = "Six"
             ds.OrdersDetails.FindByOrderIDProductID(s.Order1, s.Bread).ItemQuantity = 6
             Assert.Throws(Of OrdersDataAdapter.OrdersDetailsDataChangedException)(Sub() adapter.Update(ds))
 

@@ -6,25 +6,10 @@ namespace Deklarit.Data
 {
     public static class Helpers
     {
-        /// <summary>
-        /// The row is to be inserted, updated or deleted, or one of its child rows (through the
-        /// relations of its table) is: a master-detail save visits a parent whose lines alone changed.
-        /// </summary>
+        /// <summary>The row is to be inserted, updated or deleted.</summary>
         public static bool IsRowChanged(DataRow row)
         {
-            if (row.RowState == DataRowState.Added || row.RowState == DataRowState.Modified || row.RowState == DataRowState.Deleted)
-                return true;
-            foreach (DataRelation relation in row.Table.ChildRelations)
-            {
-                // Current finds the added and kept children, Original the deleted ones.
-                foreach (DataRow child in row.GetChildRows(relation, DataRowVersion.Current))
-                    if (IsRowChanged(child))
-                        return true;
-                foreach (DataRow child in row.GetChildRows(relation, DataRowVersion.Original))
-                    if (IsRowChanged(child))
-                        return true;
-            }
-            return false;
+            return row.RowState == DataRowState.Added || row.RowState == DataRowState.Modified || row.RowState == DataRowState.Deleted;
         }
     }
 
