@@ -318,14 +318,54 @@ CREATE TABLE [Product] (
     [UnitOfMeasureID] INT,
     FOREIGN KEY ([ProductTypeID]) REFERENCES [ProductType] ([ProductTypeID]),
     FOREIGN KEY ([ProductPackagingID]) REFERENCES [ProductPackaging] ([ProductPackagingID]),
-    FOREIGN KEY ([CompanyTypeID]) REFERENCES [CompanyType] ([CompanyTypeID]),
-    FOREIGN KEY ([CyhperType]) REFERENCES [Cypher] ([CyhperType]),
-    FOREIGN KEY ([ProductLocationID]) REFERENCES [ProductLocation] ([ProductLocationID]),
-    FOREIGN KEY ([ProductAreaID]) REFERENCES [ProductArea] ([ProductAreaID]),
-    FOREIGN KEY ([SpecieCode]) REFERENCES [Specie] ([SpecieCode]),
-    FOREIGN KEY ([ProductGroupID]) REFERENCES [ProductGroup] ([ProductGroupID]),
-    FOREIGN KEY ([UnitOfMeasureID]) REFERENCES [UnitOfMeasure] ([UnitOfMeasureID])
+    FOREIGN KEY ([CyhperType]) REFERENCES [Cypher] ([CyhperType])
 );
+
+-- A product's company type, location, area, species, group and unit of measure may be left empty,
+-- which the Product adapter writes as 0 (it accepts a zero key with no row, and reads NULL back as
+-- 0): these keys are checked by triggers that let 0 and NULL through, with the foreign-key error the
+-- adapters look for.
+CREATE TRIGGER [ProductParentsOnInsert] BEFORE INSERT ON [Product]
+WHEN (NEW.[CompanyTypeID] <> 0 AND NOT EXISTS (SELECT 1 FROM [CompanyType] WHERE [CompanyTypeID] = NEW.[CompanyTypeID]))
+  OR (NEW.[ProductLocationID] <> 0 AND NOT EXISTS (SELECT 1 FROM [ProductLocation] WHERE [ProductLocationID] = NEW.[ProductLocationID]))
+  OR (NEW.[ProductAreaID] <> 0 AND NOT EXISTS (SELECT 1 FROM [ProductArea] WHERE [ProductAreaID] = NEW.[ProductAreaID]))
+  OR (NEW.[SpecieCode] <> 0 AND NOT EXISTS (SELECT 1 FROM [Specie] WHERE [SpecieCode] = NEW.[SpecieCode]))
+  OR (NEW.[ProductGroupID] <> 0 AND NOT EXISTS (SELECT 1 FROM [ProductGroup] WHERE [ProductGroupID] = NEW.[ProductGroupID]))
+  OR (NEW.[UnitOfMeasureID] <> 0 AND NOT EXISTS (SELECT 1 FROM [UnitOfMeasure] WHERE [UnitOfMeasureID] = NEW.[UnitOfMeasureID]))
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [ProductParentsOnUpdate] BEFORE UPDATE OF [CompanyTypeID], [ProductLocationID], [ProductAreaID], [SpecieCode], [ProductGroupID], [UnitOfMeasureID] ON [Product]
+WHEN (NEW.[CompanyTypeID] <> 0 AND NOT EXISTS (SELECT 1 FROM [CompanyType] WHERE [CompanyTypeID] = NEW.[CompanyTypeID]))
+  OR (NEW.[ProductLocationID] <> 0 AND NOT EXISTS (SELECT 1 FROM [ProductLocation] WHERE [ProductLocationID] = NEW.[ProductLocationID]))
+  OR (NEW.[ProductAreaID] <> 0 AND NOT EXISTS (SELECT 1 FROM [ProductArea] WHERE [ProductAreaID] = NEW.[ProductAreaID]))
+  OR (NEW.[SpecieCode] <> 0 AND NOT EXISTS (SELECT 1 FROM [Specie] WHERE [SpecieCode] = NEW.[SpecieCode]))
+  OR (NEW.[ProductGroupID] <> 0 AND NOT EXISTS (SELECT 1 FROM [ProductGroup] WHERE [ProductGroupID] = NEW.[ProductGroupID]))
+  OR (NEW.[UnitOfMeasureID] <> 0 AND NOT EXISTS (SELECT 1 FROM [UnitOfMeasure] WHERE [UnitOfMeasureID] = NEW.[UnitOfMeasureID]))
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [CompanyTypeProductsInUse] BEFORE DELETE ON [CompanyType]
+WHEN EXISTS (SELECT 1 FROM [Product] WHERE [CompanyTypeID] = OLD.[CompanyTypeID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [ProductLocationProductsInUse] BEFORE DELETE ON [ProductLocation]
+WHEN EXISTS (SELECT 1 FROM [Product] WHERE [ProductLocationID] = OLD.[ProductLocationID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [ProductAreaProductsInUse] BEFORE DELETE ON [ProductArea]
+WHEN EXISTS (SELECT 1 FROM [Product] WHERE [ProductAreaID] = OLD.[ProductAreaID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [SpecieProductsInUse] BEFORE DELETE ON [Specie]
+WHEN EXISTS (SELECT 1 FROM [Product] WHERE [SpecieCode] = OLD.[SpecieCode])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [ProductGroupProductsInUse] BEFORE DELETE ON [ProductGroup]
+WHEN EXISTS (SELECT 1 FROM [Product] WHERE [ProductGroupID] = OLD.[ProductGroupID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
+
+CREATE TRIGGER [UnitOfMeasureProductsInUse] BEFORE DELETE ON [UnitOfMeasure]
+WHEN EXISTS (SELECT 1 FROM [Product] WHERE [UnitOfMeasureID] = OLD.[UnitOfMeasureID])
+BEGIN SELECT RAISE(ABORT, 'FOREIGN KEY constraint failed'); END;
 
 CREATE TABLE [ProductException] (
     [ProductID] INT NOT NULL,

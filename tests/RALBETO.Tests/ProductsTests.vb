@@ -328,6 +328,23 @@ Public Class ProductsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ProductWithNoOptionalLookupsIsSavedAgainAfterALoad()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Dim adapter As IProductDataAdapter = Factory.GetProductDataAdapter()
+            Dim ds As New ProductDataSet()
+            Dim row As ProductDataSet.ProductRow = NewProduct(ds, c, "400", "Scotch")
+            adapter.Update(ds)
+            Dim id As Integer = row.ProductID
+            ds = New ProductDataSet()
+            adapter.Fill(ds, id)
+            ds.Product(0).ProductPrice = 6D
+            adapter.Update(ds)
+            Assert.Equal(6.0, db.Execute("SELECT [ProductPrice] FROM [Product] WHERE [ProductID] = @p0", id))
+        End Using
+    End Sub
+
     ''' <summary>A new product of the catalog's first look-ups, priced 5.</summary>
     Private Shared Function NewProduct(ByVal ds As ProductDataSet, ByVal c As Catalog, ByVal plu As String, ByVal description As String) As ProductDataSet.ProductRow
         Dim row As ProductDataSet.ProductRow = ds.Product.NewProductRow()
