@@ -59,16 +59,6 @@ Public Class CompanySalesTests
         Return Convert.ToString(value, Globalization.CultureInfo.InvariantCulture)
     End Function
 
-    Private Shared Function FillPlain(ByVal adapter As Object, ByVal ParamArray values() As Object) As DataSet
-        Dim parameters() As IDataParameter = DirectCast(adapter, IDataAdapter).GetFillParameters()
-        For i As Integer = 0 To values.Length - 1
-            parameters(i).Value = values(i)
-        Next
-        Dim plain As New DataSet()
-        DirectCast(adapter, IDataAdapter).Fill(plain)
-        Return plain
-    End Function
-
     <Fact>
     Public Sub CompanyGroupSalesLoads()
         Using db As New FreshDatabase()

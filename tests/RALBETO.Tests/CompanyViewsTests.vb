@@ -11,17 +11,6 @@ Public Class CompanyViewsTests
         Return String.Join("|", table.Rows.Cast(Of DataRow)().Select(Function(r) Convert.ToString(r(name), Globalization.CultureInfo.InvariantCulture)))
     End Function
 
-    ''' <summary>Sets the adapter's fill parameters, in order, then fills a plain DataSet from them.</summary>
-    Private Shared Function FillPlain(ByVal adapter As Object, ByVal ParamArray values() As Object) As DataSet
-        Dim parameters() As IDataParameter = DirectCast(adapter, IDataAdapter).GetFillParameters()
-        For i As Integer = 0 To values.Length - 1
-            parameters(i).Value = values(i)
-        Next
-        Dim plain As New DataSet()
-        DirectCast(adapter, IDataAdapter).Fill(plain)
-        Return plain
-    End Function
-
     ''' <summary>Companies in two suburbs: three active (two on truck run 3) and one inactive.</summary>
     Private Shared Sub PutCompanies(ByVal db As FreshDatabase)
         Dim footscray As Integer = Put(db, "Suburb", "SuburbName", "Footscray", "SuburbPostcode", "3011")

@@ -2,7 +2,8 @@ Imports System.Collections.Generic
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' Rows the tests of deliveries, staff, credits, logs and settings put in place.
+''' Rows the tests of deliveries, staff, credits, logs and settings put in place, and the helpers
+''' the other RALBETO tests share.
 ''' </summary>
 Friend Module DeliveryRows
 
@@ -71,6 +72,22 @@ Friend Module DeliveryRows
             action()
         End Using
     End Sub
+
+    ''' <summary>Sets the adapter's fill parameters, in their order, for its Fill and FillPage without arguments.</summary>
+    Sub SetFillParameters(ByVal adapter As Object, ByVal ParamArray values() As Object)
+        Dim parameters As IDataParameter() = CType(adapter, IDataAdapter).GetFillParameters()
+        For i As Integer = 0 To values.Length - 1
+            parameters(i).Value = values(i)
+        Next
+    End Sub
+
+    ''' <summary>Sets the adapter's fill parameters, in order, then fills a plain DataSet from them.</summary>
+    Function FillPlain(ByVal adapter As Object, ByVal ParamArray values() As Object) As DataSet
+        SetFillParameters(adapter, values)
+        Dim plain As New DataSet()
+        CType(adapter, IDataAdapter).Fill(plain)
+        Return plain
+    End Function
 
     ''' <summary>The values of one column of every row the reader returns, as text; the reader is closed.</summary>
     Function Column(ByVal reader As IDataReader, ByVal name As String) As String()

@@ -619,15 +619,8 @@ Public Class ProductsTests
 
     ''' <summary>Fills a page of a plain data set, the adapter's fill parameters taking the values.</summary>
     Private Shared Sub PageWith(ByVal adapter As Object, ByVal ds As DataSet, ByVal startRow As Integer, ByVal maxRows As Integer, ByVal ParamArray values() As Object)
-        SetFillParameters(CType(adapter, IDataAdapter), values)
+        SetFillParameters(adapter, values)
         adapter.FillPage(ds, startRow, maxRows)
-    End Sub
-
-    Private Shared Sub SetFillParameters(ByVal adapter As IDataAdapter, ByVal values() As Object)
-        Dim parameters As IDataParameter() = adapter.GetFillParameters()
-        For i As Integer = 0 To values.Length - 1
-            parameters(i).Value = values(i)
-        Next
     End Sub
 
     ''' <summary>The values of one column of a table's rows, sorted and joined with commas.</summary>
