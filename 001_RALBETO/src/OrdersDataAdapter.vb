@@ -635,7 +635,7 @@ Partial Public Class OrdersDataAdapter
         ' The connection is obtained before the null check. When Transaction was set, the
         ' connection is tied to it.
         connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-        OrdersSet = TryCast(dataSet, OrdersDataSet)
+        OrdersSet = CType(dataSet, OrdersDataSet)
         Dim recOrders As OrdersDataSet.OrdersRow
         ' Only a null argument reaches the Else branch, since CType throws for any object that
         ' is not an OrdersDataSet.

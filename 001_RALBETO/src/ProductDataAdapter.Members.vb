@@ -4,8 +4,7 @@ Imports System.Threading
 ''' <summary>
 ''' The members of ProductDataAdapter that its pieces call but none of them holds: the per-call
 ''' reset and clean-up, the event raisers and their handler types and arguments, and the
-''' exceptions the pieces throw. Written for the build from those callers, in the form the other
-''' adapters of this project give the same members.
+''' exceptions the pieces throw, in the form the other adapters of this project give them.
 ''' </summary>
 Partial Public Class ProductDataAdapter
 

@@ -23,15 +23,15 @@ namespace PivotGridExample
 				new Catalog("Sales", "Sales",
 					new Cube("Orders", "Orders",
 						Measures(Measure("Amount"), Measure("Quantity")),
-						Dimension("Product", Hierarchy("Product", "Category"), Hierarchy("Product", "Name")),
-						Dimension("Date", Hierarchy("Date", "Year"), Hierarchy("Date", "Month"))),
+						Dimension("Product", Hierarchy("Category"), Hierarchy("Name")),
+						Dimension("Date", Hierarchy("Year"), Hierarchy("Month"))),
 					new Cube("Returns", "Returns",
 						Measures(Measure("Returned Quantity")),
-						Dimension("Reason", Hierarchy("Reason", "Reason")))),
+						Dimension("Reason", Hierarchy("Reason")))),
 				new Catalog("Stock", "Stock",
 					new Cube("Inventory", "Inventory",
 						Measures(Measure("On Hand"), Measure("Reorder Level")),
-						Dimension("Warehouse", Hierarchy("Warehouse", "City")))));
+						Dimension("Warehouse", Hierarchy("City")))));
 
 			Form form = new Form { Text = "Pivot grid data selector", ClientSize = new Size(460, 320) };
 			MdxDataSelector selector = new MdxDataSelector { Dock = DockStyle.Left, DataSource = dataSource };
@@ -57,17 +57,17 @@ namespace PivotGridExample
 
 		static MetadataTreeItem Measure(string caption)
 		{
-			return new MetadataTreeItem(MetadataTreeItemType.Measure, caption, new Measure("[Measures].[" + caption + "]", caption));
+			return new MetadataTreeItem(MetadataTreeItemType.Measure, caption, new Measure(caption));
 		}
 
 		static MetadataTreeItem Dimension(string caption, params MetadataTreeItem[] hierarchies)
 		{
-			return new MetadataTreeItem(MetadataTreeItemType.Dimension, caption, new Dimension("[" + caption + "]", caption), hierarchies);
+			return new MetadataTreeItem(MetadataTreeItemType.Dimension, caption, new Dimension(caption), hierarchies);
 		}
 
-		static MetadataTreeItem Hierarchy(string dimension, string caption)
+		static MetadataTreeItem Hierarchy(string caption)
 		{
-			return new MetadataTreeItem(MetadataTreeItemType.Hierarchy, caption, new Hierarchy("[" + dimension + "].[" + caption + "]", caption));
+			return new MetadataTreeItem(MetadataTreeItemType.Hierarchy, caption, new Hierarchy(caption));
 		}
 	}
 }

@@ -11,11 +11,11 @@ Module Program
         Dim contact As New Contact With {.Name = "Harbour Bakery"}
 
         xero.ImportInvoices(New List(Of Invoice) From {
-            New Invoice With {.Number = "INV-0001", .Contact = contact, .Date = New Date(2024, 3, 6)},
-            New Invoice With {.Number = "INV-0002", .Contact = contact, .Date = New Date(2024, 3, 14)}})
+            New Invoice With {.Contact = contact, .Date = New Date(2024, 3, 6)},
+            New Invoice With {.Contact = contact, .Date = New Date(2024, 3, 14)}})
 
         For Each objInvoice In xero.GetInvoicesByDateRange(New Date(2024, 3, 1), New Date(2024, 3, 31))
-            Console.WriteLine(objInvoice.Number & "  " & objInvoice.Date.ToString("yyyy-MM-dd") & "  " & objInvoice.Contact.Name)
+            Console.WriteLine(objInvoice.Date.ToString("yyyy-MM-dd") & "  " & objInvoice.Contact.Name)
         Next
     End Sub
 End Module

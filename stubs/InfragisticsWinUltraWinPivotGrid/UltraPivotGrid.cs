@@ -1,8 +1,8 @@
 // Stand-in: the pivot grid control itself, which no file of the part holds (the part has only its
 // data selector and appearance manager). Compiled into the part's own assembly, since
-// AppearanceManager and MdxDataSelector.Initialize are internal. It is not a pivot grid: it keeps
-// the settings and appearances that those two read, makes the appearance manager and attaches data
-// selectors. Its stock images are blank placeholders.
+// AppearanceManager is internal. It is not a pivot grid: it keeps the settings and appearances
+// that the appearance manager and the data selector read, and makes the appearance manager. Its
+// stock images are blank placeholders.
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -11,7 +11,6 @@ using Infragistics.Olap;
 using Infragistics.Olap.Mdx;
 using Infragistics.Win.AppStyling;
 using Infragistics.Win.UltraWinPivotGrid.Data;
-using Infragistics.Win.UltraWinPivotGrid.DataSelector;
 using Infragistics.Win.UltraWinPivotGrid.Internal;
 
 namespace Infragistics.Win.UltraWinPivotGrid
@@ -97,12 +96,6 @@ namespace Infragistics.Win.UltraWinPivotGrid
 		public bool ShouldSerializeDropAreaAppearance() { return AppearanceSetBase.IsSet(this.dropAreaAppearance); }
 		public bool ShouldSerializeDropAreaItemAppearance() { return AppearanceSetBase.IsSet(this.dropAreaItemAppearance); }
 		public bool ShouldSerializeFilterSelectorButtonAppearance() { return AppearanceSetBase.IsSet(this.filterSelectorButtonAppearance); }
-
-		/// <summary>Connects a data selector to this grid and to the grid's MDX data source.</summary>
-		public void AttachDataSelector(MdxDataSelector selector, bool showDimensions = true, bool showMeasures = true)
-		{
-			selector.Initialize(this, this.DataSource as MdxDataSource, showDimensions, showMeasures);
-		}
 
 		protected override void Dispose(bool disposing)
 		{

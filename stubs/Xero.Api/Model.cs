@@ -22,7 +22,6 @@ namespace Xero.Api.Core.Model
     public class Account : XeroItem
     {
         public string Code { get; set; }
-        public string Name { get; set; }
         /// <summary>REVENUE and EXPENSE accounts make the profit and loss.</summary>
         public string Type { get; set; }
     }
@@ -36,7 +35,6 @@ namespace Xero.Api.Core.Model
     {
         public string CreditNoteNumber { get; set; }
         public Contact Contact { get; set; }
-        public decimal Total { get; set; }
     }
 
     public class Item : XeroItem
@@ -64,14 +62,12 @@ namespace Xero.Api.Core.Model
 
     public class Invoice : XeroItem
     {
-        public string Number { get; set; }
         public Contact Contact { get; set; }
         public DateTime Date { get; set; }
     }
 
     public class PurchaseOrder : XeroItem
     {
-        public string Number { get; set; }
         public Contact Contact { get; set; }
         public DateTime Date { get; set; }
     }
@@ -81,8 +77,6 @@ namespace Xero.Api.Core.Model.Reports
 {
     public class Report
     {
-        public string Name { get; set; }
-        public DateTime Date { get; set; }
         public List<ReportRow> Rows { get; set; } = new List<ReportRow>();
     }
 

@@ -117,15 +117,13 @@ namespace Xero.Api.Service
             var rows = Find<Journal>().Where(j => j.CreatedDateUTC < date.Date.AddDays(1))
                 .GroupBy(j => j.Code).OrderBy(g => g.Key)
                 .Select(g => new ReportRow { Title = g.Key, Value = g.Sum(j => j.Amount) });
-            return new Report { Name = "Trial Balance", Date = date, Rows = rows.ToList() };
+            return new Report { Rows = rows.ToList() };
         }
 
         /// <summary>Income, expenses and net profit from the first of the month to the end of the day.</summary>
         internal Report ExecutiveSummary(DateTime date)
         {
-            var report = ProfitAndLoss(date, new DateTime(date.Year, date.Month, 1), date);
-            report.Name = "Executive Summary";
-            return report;
+            return ProfitAndLoss(date, new DateTime(date.Year, date.Month, 1), date);
         }
 
         /// <summary>Income (REVENUE accounts), expenses (EXPENSE accounts) and net profit, from the first day to the end of the last.</summary>
@@ -135,8 +133,6 @@ namespace Xero.Api.Service
             var expenses = Total("EXPENSE", from, to);
             return new Report
             {
-                Name = "Profit and Loss",
-                Date = date,
                 Rows = new List<ReportRow>
                 {
                     new ReportRow { Title = "Income", Value = income },

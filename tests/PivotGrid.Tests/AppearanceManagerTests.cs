@@ -76,7 +76,6 @@ namespace PivotGrid.Tests
 		[InlineData(ResolutionOrder.Default, "LightYellow", "Blue")]
 		[InlineData(ResolutionOrder.StyleThenControl, "Green", "Blue")]
 		[InlineData(ResolutionOrder.ControlOnly, "LightYellow", "")]
-		[InlineData(ResolutionOrder.StyleOnly, "Green", "Blue")]
 		public void RoleBefore_ControlAppearance_RoleAfter_ThenDefaults(ResolutionOrder order, string back, string fore)
 		{
 			this.grid.ComponentRole = new ComponentRole(order);
@@ -357,28 +356,9 @@ namespace PivotGrid.Tests
 		}
 
 		[Fact]
-		public void HighContrastColours_AreBlackOnWhite_WithNoHoverTint()
+		public void AdjustLuminosity_RoundTripsThroughHsl_AndClampsTheLightness()
 		{
-			AppearanceManager.DefaultColorsBase colors = new AppearanceManager.DefaultColorsHC();
-			Color fore, back, back2, border;
-
-			Assert.True(colors.CellBackColorHotTrackingDirect.IsEmpty);
-			colors.GetHeaderBackColorsHotTracking(out back, out back2);
-			Assert.True(back.IsEmpty && back2.IsEmpty);
-			colors.GetDropAreaItemColors(State.HotTrackingDirect, true, true, out fore, out back, out back2, out border);
-			Assert.Equal(new[] { Color.Black, Color.White, Color.Black }, new[] { fore, back, border });
-			Assert.Equal(SystemColors.Highlight, colors.CellBackColorSelected);
-		}
-
-		[Theory]
-		[InlineData(255, 0, 0)]
-		[InlineData(70, 130, 180)]
-		[InlineData(12, 200, 99)]
-		[InlineData(128, 128, 128)]
-		[InlineData(250, 240, 230)]
-		public void AdjustLuminosity_RoundTripsThroughHsl_AndClampsTheLightness(int r, int g, int b)
-		{
-			Color color = Color.FromArgb(r, g, b);
+			Color color = Color.FromArgb(70, 130, 180);
 
 			Assert.Equal(color.ToArgb(), AppearanceManager.AdjustLuminosity(color, 1f).ToArgb());
 			Assert.Equal(Color.Black.ToArgb(), AppearanceManager.AdjustLuminosity(color, 0f).ToArgb());

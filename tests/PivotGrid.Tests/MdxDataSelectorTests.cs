@@ -74,13 +74,13 @@ namespace PivotGrid.Tests
 		}
 
 		[Fact]
-		public void AttachedByTheGrid_TheFirstTreeAlreadyFollowsTheShowFlags()
+		public void InitializedByTheGrid_TheFirstTreeAlreadyFollowsTheShowFlags()
 		{
 			MdxDataSource dataSource = Ui.Model(out sales, out orders, out category);
 			using (SelectorHost host = new SelectorHost())
 			using (UltraPivotGrid grid = new UltraPivotGrid { DataSource = dataSource })
 			{
-				grid.AttachDataSelector(host.Selector, showDimensions: false);
+				host.Selector.Initialize(grid, dataSource, showDimensions: false);
 				Ui.PumpUntil(() => host.Cubes.Enabled);
 				host.ChooseCube(0);
 

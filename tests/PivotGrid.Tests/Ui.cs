@@ -93,19 +93,19 @@ namespace PivotGrid.Tests
 		/// </summary>
 		public static MdxDataSource Model(out Catalog sales, out Cube orders, out Hierarchy category)
 		{
-			category = new Hierarchy("[Product].[Category]", "Category");
+			category = new Hierarchy("Category");
 			orders = new Cube("Orders", "Orders",
-				new MetadataTreeItem(MetadataTreeItemType.Dimension, "Product", new Dimension("[Product]", "Product"),
-					new MetadataTreeItem(MetadataTreeItemType.Hierarchy, "Product Name", new Hierarchy("[Product].[Name]", "Product Name")),
+				new MetadataTreeItem(MetadataTreeItemType.Dimension, "Product", new Dimension("Product"),
+					new MetadataTreeItem(MetadataTreeItemType.Hierarchy, "Product Name", new Hierarchy("Product Name")),
 					new MetadataTreeItem(MetadataTreeItemType.Folder, "Groups", null,
 						new MetadataTreeItem(MetadataTreeItemType.Hierarchy, "Category", category))),
-				new MetadataTreeItem(MetadataTreeItemType.Dimension, "Date", new Dimension("[Date]", "Date"),
-					new MetadataTreeItem(MetadataTreeItemType.Hierarchy, "Year", new Hierarchy("[Date].[Year]", "Year"))),
+				new MetadataTreeItem(MetadataTreeItemType.Dimension, "Date", new Dimension("Date"),
+					new MetadataTreeItem(MetadataTreeItemType.Hierarchy, "Year", new Hierarchy("Year"))),
 				new MetadataTreeItem(MetadataTreeItemType.Measure, "Measures", null,
-					new MetadataTreeItem(MetadataTreeItemType.Measure, "Quantity", new Measure("[Measures].[Quantity]", "Quantity")),
+					new MetadataTreeItem(MetadataTreeItemType.Measure, "Quantity", new Measure("Quantity")),
 					new MetadataTreeItem(MetadataTreeItemType.Folder, "Money", null,
-						new MetadataTreeItem(MetadataTreeItemType.Measure, "Amount", new Measure("[Measures].[Amount]", "Amount"))),
-					new MetadataTreeItem(MetadataTreeItemType.Measure, "Cost", new Measure("[Measures].[Cost]", "Cost")),
+						new MetadataTreeItem(MetadataTreeItemType.Measure, "Amount", new Measure("Amount"))),
+					new MetadataTreeItem(MetadataTreeItemType.Measure, "Cost", new Measure("Cost")),
 					new MetadataTreeItem(MetadataTreeItemType.KpiValue, "Margin", null)));
 			sales = new Catalog("Sales", "Sales", orders, new Cube("Returns", "Returns"));
 			return new MdxDataSource(sales, new Catalog("Stock", "Stock", new Cube("Inventory", "Inventory")));

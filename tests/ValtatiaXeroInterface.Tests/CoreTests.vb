@@ -52,33 +52,31 @@ Public Class CoreTests
 
     <Fact>
     Public Sub CreditNote_ImportOne_FoundByNumber()
-        Assert.Equal("", m_xero.ImportCreditNote(New CreditNote With {.CreditNoteNumber = "CN-1", .Contact = New Contact With {.Name = "Bob"}, .Total = 10D}))
+        Assert.Equal("", m_xero.ImportCreditNote(New CreditNote With {.CreditNoteNumber = "CN-1", .Contact = New Contact With {.Name = "Bob"}}))
 
-        Dim note = m_xero.GetCreditNotesByNumber("cn-1")
-        Assert.Equal(10D, note.Total)
-        Assert.Equal("Bob", note.Contact.Name)
+        Assert.Equal("Bob", m_xero.GetCreditNotesByNumber("cn-1").Contact.Name)
     End Sub
 
     <Fact>
     Public Sub CreditNotes_ImportList()
         Dim bob As New Contact With {.Name = "Bob"}
         m_xero.ImportCreditNotes(New List(Of CreditNote) From {
-            New CreditNote With {.CreditNoteNumber = "CN-2", .Contact = bob, .Total = 2D},
-            New CreditNote With {.CreditNoteNumber = "CN-3", .Contact = bob, .Total = 3D}})
+            New CreditNote With {.CreditNoteNumber = "CN-2", .Contact = bob},
+            New CreditNote With {.CreditNoteNumber = "CN-3", .Contact = bob}})
 
-        Assert.Equal(2D, m_xero.GetCreditNotesByNumber("CN-2").Total)
-        Assert.Equal(3D, m_xero.GetCreditNotesByNumber("CN-3").Total)
+        Assert.Equal("CN-2", m_xero.GetCreditNotesByNumber("CN-2").CreditNoteNumber)
+        Assert.Equal("CN-3", m_xero.GetCreditNotesByNumber("CN-3").CreditNoteNumber)
     End Sub
 
     <Fact>
     Public Sub CreditNote_Update_KeepsTheChange()
-        m_xero.ImportCreditNote(New CreditNote With {.CreditNoteNumber = "CN-4", .Contact = New Contact With {.Name = "Bob"}, .Total = 10D})
+        m_xero.ImportCreditNote(New CreditNote With {.CreditNoteNumber = "CN-4", .Contact = New Contact With {.Name = "Bob"}})
         Dim note = m_xero.GetCreditNotesByNumber("CN-4")
-        note.Total = 25D
+        note.Contact = New Contact With {.Name = "Ann"}
 
         Assert.Equal("", m_xero.UpdateCreditNote(note))
 
-        Assert.Equal(25D, m_xero.GetCreditNotesByNumber("CN-4").Total)
+        Assert.Equal("Ann", m_xero.GetCreditNotesByNumber("CN-4").Contact.Name)
     End Sub
 
     <Fact>
@@ -169,29 +167,29 @@ Public Class CoreTests
     <Fact>
     Public Sub Invoices_ImportOneAndList_ReadBackByDateRange()
         Dim bob As New Contact With {.Name = "Bob"}
-        m_xero.ImportInvoice(New Invoice With {.Number = "INV-1", .Contact = bob, .Date = New Date(2024, 3, 6)})
+        m_xero.ImportInvoice(New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 6)})
         Assert.Equal("", m_xero.ImportInvoices(New List(Of Invoice) From {
-            New Invoice With {.Number = "INV-2", .Contact = bob, .Date = New Date(2024, 3, 7)},
-            New Invoice With {.Number = "INV-3", .Contact = bob, .Date = New Date(2024, 3, 8)}}))
+            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 7)},
+            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 8)}}))
 
-        Assert.Equal("INV-1,INV-2,INV-3", Joined(m_xero.GetInvoicesByDateRange(New Date(2024, 3, 1), New Date(2024, 3, 31)), Function(i) i.Number))
+        Assert.Equal("6,7,8", Joined(m_xero.GetInvoicesByDateRange(New Date(2024, 3, 1), New Date(2024, 3, 31)), Function(i) i.Date.Day))
     End Sub
 
     <Fact>
     Public Sub Invoices_ByDateRange_BoundsAreStrict()
         Dim bob As New Contact With {.Name = "Bob"}
         m_core.Invoices.Create(New List(Of Invoice) From {
-            New Invoice With {.Number = "on start", .Contact = bob, .Date = New Date(2024, 3, 5)},
-            New Invoice With {.Number = "start noon", .Contact = bob, .Date = New Date(2024, 3, 5, 12, 0, 0)},
-            New Invoice With {.Number = "before end", .Contact = bob, .Date = New Date(2024, 3, 19)},
-            New Invoice With {.Number = "on end", .Contact = bob, .Date = New Date(2024, 3, 20)}})
+            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 5)},
+            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 5, 12, 0, 0)},
+            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 19)},
+            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 20)}})
 
-        Assert.Equal("start noon,before end", Joined(m_xero.GetInvoicesByDateRange(New Date(2024, 3, 5, 9, 0, 0), New Date(2024, 3, 20, 17, 0, 0)), Function(i) i.Number))
+        Assert.Equal("05 12:00,19 00:00", Joined(m_xero.GetInvoicesByDateRange(New Date(2024, 3, 5, 9, 0, 0), New Date(2024, 3, 20, 17, 0, 0)), Function(i) i.Date.ToString("dd HH:mm")))
     End Sub
 
     <Fact>
     Public Sub ImportInvoice_WithoutContact_ValidationExceptionReachesCaller()
-        Dim ex = Assert.Throws(Of ValidationException)(Sub() m_xero.ImportInvoice(New Invoice With {.Number = "INV-9", .Date = New Date(2024, 3, 6)}))
+        Dim ex = Assert.Throws(Of ValidationException)(Sub() m_xero.ImportInvoice(New Invoice With {.Date = New Date(2024, 3, 6)}))
 
         Assert.Contains("contact", ex.Message)
         Assert.Empty(m_core.Invoices.Find())
@@ -200,11 +198,11 @@ Public Class CoreTests
     <Fact>
     Public Sub PurchaseOrders_ImportOneAndList_ByDateRange()
         Dim bob As New Contact With {.Name = "Bob"}
-        Assert.Equal("", m_xero.ImportPurchaseOrder(New PurchaseOrder With {.Number = "PO-1", .Contact = bob, .Date = New Date(2024, 3, 1)}))
+        Assert.Equal("", m_xero.ImportPurchaseOrder(New PurchaseOrder With {.Contact = bob, .Date = New Date(2024, 3, 1)}))
         Assert.Equal("", m_xero.ImportPurchaseOrders(New List(Of PurchaseOrder) From {
-            New PurchaseOrder With {.Number = "PO-2", .Contact = bob, .Date = New Date(2024, 3, 10)},
-            New PurchaseOrder With {.Number = "PO-3", .Contact = bob, .Date = New Date(2024, 3, 11)}}))
+            New PurchaseOrder With {.Contact = bob, .Date = New Date(2024, 3, 10)},
+            New PurchaseOrder With {.Contact = bob, .Date = New Date(2024, 3, 11)}}))
 
-        Assert.Equal("PO-1,PO-2", Joined(m_xero.GetPurchaseOrdersByDateRange(New Date(2024, 3, 1), New Date(2024, 3, 10)), Function(o) o.Number))
+        Assert.Equal("1,10", Joined(m_xero.GetPurchaseOrdersByDateRange(New Date(2024, 3, 1), New Date(2024, 3, 10)), Function(o) o.Date.Day))
     End Sub
 End Class

@@ -16,7 +16,6 @@ namespace Deklarit.Data
     {
         internal readonly SqliteConnection Sqlite;
         private StoreTransaction transaction;
-        private int savepoints;
 
         public StoreConnection(string connectionString)
         {

@@ -140,37 +140,31 @@ namespace Infragistics.Olap.Core.Data
 
 	public class Measure : ICoreOlapElement
 	{
-		public Measure(string uniqueName, string caption)
+		public Measure(string caption)
 		{
-			this.UniqueName = uniqueName;
 			this.Caption = caption;
 		}
 
-		public string UniqueName { get; private set; }
 		public string Caption { get; private set; }
 	}
 
 	public class Dimension : ICoreOlapElement
 	{
-		public Dimension(string uniqueName, string caption)
+		public Dimension(string caption)
 		{
-			this.UniqueName = uniqueName;
 			this.Caption = caption;
 		}
 
-		public string UniqueName { get; private set; }
 		public string Caption { get; private set; }
 	}
 
 	public class Hierarchy : ICoreOlapElement
 	{
-		public Hierarchy(string uniqueName, string caption)
+		public Hierarchy(string caption)
 		{
-			this.UniqueName = uniqueName;
 			this.Caption = caption;
 		}
 
-		public string UniqueName { get; private set; }
 		public string Caption { get; private set; }
 	}
 
