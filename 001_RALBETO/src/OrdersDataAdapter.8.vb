@@ -272,6 +272,7 @@ Partial Public Class OrdersDataAdapter
 
     Private Sub AddRowOrders()
 
+        rowOrders.OrderTotalCostWithDiscount = m_OrderTotalCostWithDiscount
         OrdersSet.Orders.AddOrdersRow(rowOrders)
 
     End Sub

@@ -851,6 +851,10 @@ Partial Public Class OrdersDataSet
 
         Protected Overrides Sub OnRowDeleted(ByVal e As DataRowChangeEventArgs)
             MyBase.OnRowDeleted(e)
+            Dim parentRow As DataRow = e.Row.GetParentRow("Orders_OrdersDetails", DataRowVersion.Original)
+            If (Not (parentRow) Is Nothing AndAlso parentRow.RowState = DataRowState.Unchanged) Then
+                parentRow(0) = parentRow(0)
+            End If
             If (Not Me.OrdersDetailsRowDeletedEvent Is Nothing) Then
                 RaiseEvent OrdersDetailsRowDeleted(Me, New OrdersDetailsRowChangeEvent(CType(e.Row, OrdersDetailsRow), e.Action))
             End If

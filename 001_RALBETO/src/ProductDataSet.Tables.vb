@@ -3,7 +3,7 @@
 ''' tables and the Product_ProductException relation that ProductRow.GetProductExceptionRows and
 ''' ProductExceptionRow.GetProductRow name), the Product table's constructor and the column
 ''' properties the pieces read but do not declare, and the ProductException table that
-''' ProductDataAdapter loads and saves with each product. Written for the build from those callers.
+''' ProductDataAdapter loads and saves with each product.
 ''' </summary>
 Partial Public Class ProductDataSet
     Inherits Global.System.Data.DataSet
@@ -687,6 +687,10 @@ Partial Public Class ProductDataSet
 
         Protected Overrides Sub OnRowDeleted(ByVal e As DataRowChangeEventArgs)
             MyBase.OnRowDeleted(e)
+            Dim parentRow As DataRow = e.Row.GetParentRow("Product_ProductException", DataRowVersion.Original)
+            If (Not (parentRow) Is Nothing AndAlso parentRow.RowState = DataRowState.Unchanged) Then
+                parentRow(0) = parentRow(0)
+            End If
             RaiseEvent ProductExceptionRowDeleted(Me, New ProductExceptionRowChangeEvent(CType(e.Row, ProductExceptionRow), e.Action))
         End Sub
 

@@ -356,6 +356,10 @@ Public Class SecurityLevelDataSet
 
         Protected Overrides Sub OnRowDeleted(ByVal e As DataRowChangeEventArgs)
             MyBase.OnRowDeleted(e)
+            Dim parentRow As DataRow = e.Row.GetParentRow("SecurityLevel_SecurityLevelDetails", DataRowVersion.Original)
+            If (Not (parentRow) Is Nothing AndAlso parentRow.RowState = DataRowState.Unchanged) Then
+                parentRow(0) = parentRow(0)
+            End If
             If (Not Me.SecurityLevelDetailsRowDeletedEvent Is Nothing) Then
                 RaiseEvent SecurityLevelDetailsRowDeleted(Me, New SecurityLevelDetailsRowChangeEvent(CType(e.Row, SecurityLevelDetailsRow), e.Action))
             End If

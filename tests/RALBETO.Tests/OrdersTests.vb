@@ -124,6 +124,26 @@ Public Class OrdersTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub OrdersLoadTheirCostAfterDiscount()
+        Using db As New FreshDatabase()
+            Dim s As New Shop(db)
+            Dim adapter As IOrdersDataAdapter = Factory.GetOrdersDataAdapter()
+            Dim ds As New OrdersDataSet()
+            Dim order As OrdersDataSet.OrdersRow = NewOrder(ds, "N4", s.Ann)
+            order.OrderDiscount = 5
+            NewLine(ds, order, s.Bread, 2, 10)
+            adapter.Update(ds)
+
+            Dim byKey As New OrdersDataSet()
+            adapter.Fill(byKey, order.OrderID)
+            Dim byEmployee As New OrdersDataSet()
+            adapter.FillByEmployeeID(byEmployee, s.Ann)
+            Assert.Equal(15D, byKey.Orders(0).OrderTotalCostWithDiscount)
+            Assert.Equal({19.5D, 0D, 15D}, byEmployee.Orders.Select("", "OrderID").Select(Function(r) CDec(r("OrderTotalCostWithDiscount"))).ToArray())
+        End Using
+    End Sub
+
     Private Shared Function NewLine(ByVal ds As OrdersDataSet, ByVal order As OrdersDataSet.OrdersRow, ByVal product As Integer, ByVal quantity As Decimal, ByVal price As Decimal) As OrdersDataSet.OrdersDetailsRow
         Dim line As OrdersDataSet.OrdersDetailsRow = ds.OrdersDetails.NewOrdersDetailsRow()
         line.OrderID = order.OrderID
@@ -191,6 +211,12 @@ Public Class OrdersTests
             NewLine(ds, ds.Orders(0), s.Ham, 1, 10)
             adapter.Update(ds)
             Assert.Equal(s.Bread & "|" & s.Ham, Texts(db, "SELECT [ProductID] FROM [OrdersDetails] WHERE [OrderID] = @p0 ORDER BY [ProductID]", s.Order2))
+
+            ds = New OrdersDataSet()
+            adapter.Fill(ds, s.Order2)
+            ds.OrdersDetails.FindByOrderIDProductID(s.Order2, s.Ham).Delete()
+            adapter.Update(ds)
+            Assert.Equal(CStr(s.Bread), Texts(db, "SELECT [ProductID] FROM [OrdersDetails] WHERE [OrderID] = @p0", s.Order2))
 
             ds = New OrdersDataSet()
             adapter.Fill(ds, id)
