@@ -272,6 +272,10 @@ Partial Public Class OrdersDataAdapter
 
     Private Sub AddRowOrders()
 
+        ' A loaded order carries its cost after discount, worked out from the totals just read.
+        If Not rowOrders.IsOrderTotalCostNull() AndAlso Not rowOrders.IsOrderDiscountNull() Then
+            m_OrderTotalCostWithDiscount = rowOrders.OrderTotalCost - rowOrders.OrderDiscount
+        End If
         rowOrders.OrderTotalCostWithDiscount = m_OrderTotalCostWithDiscount
         OrdersSet.Orders.AddOrdersRow(rowOrders)
 

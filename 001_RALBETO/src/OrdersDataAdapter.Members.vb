@@ -26,16 +26,12 @@ Partial Public Class OrdersDataAdapter
     End Sub
 
     ''' <summary>
-    ''' Adds the order the scan has just read, with its totals and its cost after discount, then
-    ''' loads its lines.
+    ''' Adds the order the scan has just read, with its totals, then loads its lines.
     ''' </summary>
     Private Sub LoadRowOrders()
         GetOrderTotalWeight(rowOrders.OrderID)
         GetOrderTotalItemOrdered(rowOrders.OrderID)
         GetOrderTotalItemPickedWeight(rowOrders.OrderID)
-        If Not rowOrders.IsOrderTotalCostNull() AndAlso Not rowOrders.IsOrderDiscountNull() Then
-            m_OrderTotalCostWithDiscount = rowOrders.OrderTotalCost - rowOrders.OrderDiscount
-        End If
         AddRowOrders()
         LoadChildOrdersdetails()
     End Sub
@@ -63,9 +59,6 @@ Partial Public Class OrdersDataAdapter
         End If
         reader.Close()
         dsDefault.CloseConnection(roConnection)
-        If Not rowOrders.IsOrderTotalCostNull() AndAlso Not rowOrders.IsOrderDiscountNull() Then
-            m_OrderTotalCostWithDiscount = rowOrders.OrderTotalCost - rowOrders.OrderDiscount
-        End If
     End Sub
 
     ''' <summary>
