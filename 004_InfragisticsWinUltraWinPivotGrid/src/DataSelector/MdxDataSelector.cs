@@ -269,8 +269,8 @@ namespace Infragistics.Win.UltraWinPivotGrid.DataSelector
 
 		/// <summary>
 		/// Old combo items and tree nodes are cleared first, so nothing from the previous source
-		/// stays visible. A source that is still initializing gets no request; its later completion
-		/// events reach the hooked handlers.
+		/// stays visible. A source that is still initializing gets no new request, but is marked as
+		/// initializing so that its later completion event, which reaches the hooked handlers, is handled.
 		/// </summary>
 		private void OnDataSourceChanged(MdxDataSource oldValue, MdxDataSource newValue)
 		{
@@ -288,6 +288,11 @@ namespace Infragistics.Win.UltraWinPivotGrid.DataSelector
 			else if (newValue != null && newValue.IsInitialized)
 			{
 				this.StartAsyncMethod(AsyncMethod.GetCatalogs);
+			}
+			else if (newValue != null && newValue.IsInitializing)
+			{
+				this.inProgress = AsyncMethod.Initialize;
+				this.Cursor = Cursors.AppStarting;
 			}
 		}
 		#endregion //Properties
@@ -722,7 +727,7 @@ namespace Infragistics.Win.UltraWinPivotGrid.DataSelector
 			this.PopulateCatalogs(e.Catalogs);
 			this.EndAsyncMethod(AsyncMethod.GetCatalogs);
 
-			if (e.Catalogs.Count > 0)
+			if (e.Catalogs.Count > 0 && this.inProgress == AsyncMethod.None)
 				this.cboCatalog.SelectedIndex = 0;
 		}
 
