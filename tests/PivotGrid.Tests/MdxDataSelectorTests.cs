@@ -35,6 +35,38 @@ namespace PivotGrid.Tests
 		}
 
 		[Fact]
+		public void GivenASourceTheGridIsStillInitializing_ListsTheCatalogsOnceItIsDone()
+		{
+			MdxDataSource dataSource = Ui.Model(out sales, out orders, out category);
+			using (SelectorHost host = new SelectorHost())
+			{
+				dataSource.InitializeAsync(null);
+				host.Connect(dataSource);
+
+				Assert.Equal(new[] { "Sales", "Stock" }, host.Catalogs.Items.Select(i => i.DisplayText));
+				Assert.Same(sales, dataSource.Catalog);
+			}
+		}
+
+		[Fact]
+		public void GivenASourceOnItsSecondCatalog_KeepsThatCatalog_AndListsItsCubes()
+		{
+			MdxDataSource dataSource = Ui.Model(out sales, out orders, out category);
+			using (SelectorHost host = new SelectorHost())
+			{
+				dataSource.InitializeAsync(null);
+				Ui.PumpUntil(() => dataSource.IsInitialized);
+				dataSource.SetCatalogAsync("Stock", false, null);
+				Ui.PumpUntil(() => dataSource.Catalog != null);
+
+				host.Connect(dataSource);
+
+				Assert.Equal("Stock", ((Catalog)host.Catalogs.Value).Name);
+				Assert.Equal(new[] { "Inventory" }, host.Cubes.Items.Select(i => i.DisplayText));
+			}
+		}
+
+		[Fact]
 		public void ChoosingACube_ShowsItsTree_MeasuresFirst_FoldersFirst_ThenByCaption_WithoutKpis()
 		{
 			MdxDataSource dataSource = Ui.Model(out sales, out orders, out category);
