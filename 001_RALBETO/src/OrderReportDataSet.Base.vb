@@ -9,7 +9,7 @@ Imports System.Xml
 ''' <summary>
 ''' The members of OrderReportDataSet that its other pieces lack: the data set itself with its
 ''' OrdersDetails table, and the table's constructors and column accessors. Fields and InitVars are in
-''' OrderReportDataSet.designer.vb, InitClass in .2, rows and events in .3 to .5.
+''' OrderReportDataSet.designer.vb, InitClass in .DetailsTableInit, rows and events in the other pieces.
 ''' </summary>
 <Serializable(), System.ComponentModel.Designer("Deklarit.Designer.BCDesigner, DKDesigner")> _
 Partial Public Class OrderReportDataSet

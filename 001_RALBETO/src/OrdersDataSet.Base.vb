@@ -10,7 +10,7 @@ Imports System.Xml
 ''' The members of OrdersDataSet that its other pieces lack: the data set itself with the Orders and
 ''' OrdersDetails tables and the relation between them, and each table's columns, accessors, Find
 ''' and constructors. The columns are built by InitClass in OrdersDataSet.Designer.vb (Orders) and
-''' OrdersDataSet.vb (OrdersDetails); rows, events and the rest are in OrdersDataSet.2 to .4.
+''' OrdersDataSet.vb (OrdersDetails); rows, events and the rest are in the other pieces.
 ''' </summary>
 <Serializable(), System.ComponentModel.Designer("Deklarit.Designer.BCDesigner, DKDesigner")> _
 Partial Public Class OrdersDataSet

@@ -13,7 +13,7 @@ Partial Public Class ProductDataAdapter
 	Implements IDataAdapter, IProductDataAdapter
 
 	' rowProduct, RcdFound1, scmdbuf, dsDefault and the Select5 connection, command and reader that
-	' both scans use are declared once, in ProductDataAdapter.vb and ProductDataAdapter.13.vb.
+	' both scans use are declared once, in ProductDataAdapter.vb and ProductDataAdapter.Loads.vb.
 	''' <summary>
 	''' Opens a reader over the products whose CyhperType equals rowProduct's CyhperType, ordered by
 	''' ProductID, and hands it to ScanLoadProduct. A negative maxRows returns every match.
