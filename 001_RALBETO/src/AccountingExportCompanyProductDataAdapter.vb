@@ -200,7 +200,7 @@ Public Class AccountingExportCompanyProductDataAdapter
 
 
 	Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-		Dim dataTables As DataTable() = New DataTable(dataSet.Tables.Count) {}
+		Dim dataTables As DataTable() = New DataTable(dataSet.Tables.Count - 1) {}
 		dataSet.Tables.CopyTo(dataTables, 0)
 		Return dataTables
 	End Function
@@ -274,6 +274,8 @@ Public Class AccountingExportCompanyProductDataAdapter
 	''' </summary>
 	Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As Date, ByVal dteEndCheckoutDate As Date, ByVal lngProductID As Integer) As Integer
 		connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+		OrdersDetailsSelect1 = Nothing
+		Try
 
 		' The inner joins drop detail lines that have no matching product or order. The left joins
 		' keep lines with no specie or company, and those columns then come back null.
@@ -297,8 +299,12 @@ Public Class AccountingExportCompanyProductDataAdapter
 		Else
 			m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
 		End If	
-		OrdersDetailsSelect1.Close()
-		dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		Finally
+			If OrdersDetailsSelect1 IsNot Nothing Then
+				OrdersDetailsSelect1.Close()
+			End If
+			dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		End Try
 		Return m_RecordCount
 	End Function ' GetRecordCount	
 
@@ -498,6 +504,7 @@ Public Class AccountingExportCompanyProductDataAdapter
 
 	Protected Sub Cleanup()
 		dsDefault.Dispose()
+		dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 	End Sub ' Cleanup	
 
 	Private Sub AddRowOrdersdetails()		
@@ -577,8 +584,8 @@ Public Class AccountingExportCompanyProductDataAdapter
 		m_ItemUnitPrice = Nothing
 		m_ItemTotalPrice = Nothing
 		' The thread's named slot is used only when no transaction was set. Once picked up, it
-		' stays on the adapter for later fills.
-		If (Transaction Is Nothing) Then
+		' stays on the adapter for later fills until it has completed.
+		If (Transaction Is Nothing OrElse Transaction.Connection Is Nothing) Then
 			Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 		End If
 	End Sub
