@@ -26,6 +26,9 @@ Public Class AccountingExportCompanyProductDataReader
 	End Sub
 
 	Private Sub init_reader()
+		If Not dsDefault Is Nothing Then
+			Dispose()
+		End If
 		'Remove Initialize if you don't use Deklarit to update
 		'this tables
 		Initialize()
@@ -82,12 +85,16 @@ Public Class AccountingExportCompanyProductDataReader
 			'and writers
 
 			Try
-				OrdersDetailsSelect3.Close()
+				If Not OrdersDetailsSelect3 Is Nothing Then
+					OrdersDetailsSelect3.Close()
+				End If
 			Finally
 				' The nested Finally blocks close the connection and dispose the store even if
 				' closing the reader throws.
 				Try
-					connDefault.Close()
+					If Not connDefault Is Nothing Then
+						connDefault.Close()
+					End If
 				Finally
 					Cleanup()
 				End Try
@@ -238,7 +245,9 @@ Public Class AccountingExportCompanyProductDataReader
 #Region "Cleanup"
 	Protected Sub Cleanup()
 		' Put extra code here if you need to cleanup your object
-		dsDefault.Dispose()
+		If Not dsDefault Is Nothing Then
+			dsDefault.Dispose()
+		End If
 	End Sub
 #End Region
 
