@@ -25,6 +25,7 @@ orderString = GetOrderString(Me.Order)
     End Sub
     
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize
         orderString = GetOrderString(Me.Order)
         dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
@@ -50,10 +51,10 @@ Public Sub Dispose() Implements IDisposable.Dispose
 If Not m_Disposed Then
 m_Disposed = True
 Try
-	OrdersSelect3.Close()
+	If OrdersSelect3 IsNot Nothing Then OrdersSelect3.Close()
 Finally
 	Try
-connDefault.Close()
+If connDefault IsNot Nothing Then connDefault.Close()
 	Finally
 		Cleanup
 	End Try
@@ -110,7 +111,7 @@ Return attributeNames(attribute)
 End Function 'GetAttributeName
 
 protected Sub Cleanup()
-dsDefault.Dispose()
+If dsDefault IsNot Nothing Then dsDefault.Dispose()
 End Sub
 
 Private Sub Initialize()
