@@ -281,14 +281,20 @@ Private Function GetInternalRecordCount(dteStartCheckoutDate As Date, dteEndChec
    cmOrdersSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)                     
    cmOrdersSelect1.SetParameter(2, lngGroupID)                   
    cmOrdersSelect1.ErrorMask = ErrorMask.FAIL_ON_FIRST_ERROR
+   OrdersSelect1 = Nothing
+   Try
    OrdersSelect1 = cmOrdersSelect1.FetchData()
    If OrdersSelect1.IsDBNull(0) Then                     
        m_RecordCount = 0               
    Else                  
        m_RecordCount = OrdersSelect1.GetInt32(0)               
    End If
-   OrdersSelect1.Close()                  
-   dsDefault.CloseConnection(connOrdersSelect1)                  
+   Finally
+       If OrdersSelect1 IsNot Nothing Then
+           OrdersSelect1.Close()
+       End If
+       dsDefault.CloseConnection(connOrdersSelect1)
+   End Try
    Return m_RecordCount                     
 End Function
  
@@ -530,6 +536,7 @@ End Sub
 Protected Sub Cleanup()
 ' Clean up datastore, dispose Provider Connection, Commands and parameters 
    dsDefault.Dispose()
+   dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 End Sub
 
 Private Sub AddRowOrders()
@@ -647,7 +654,7 @@ Private Sub Initialize()
    Me.m_ItemTotalPrice = 0
    ' A transaction already set on the adapter takes precedence. Otherwise the one stored in the
    ' thread's "_Deklarit_Transaction" data slot is used, if any.
-   If Transaction Is Nothing Then
+   If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
        Transaction = Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction"))
    End If
 End Sub
