@@ -23,6 +23,7 @@ Public Class AccountingExportGroupDataReader
     End Sub
 
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize()
         ' Recomputed here so that entries added to Order after construction still take effect at
         ' Open.
@@ -65,10 +66,10 @@ Public Class AccountingExportGroupDataReader
             ' The nested Finally blocks make sure the connection close and Cleanup still run if
             ' closing the reader throws.
             Try
-                OrdersSelect3.Close()
+                If OrdersSelect3 IsNot Nothing Then OrdersSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -190,7 +191,7 @@ Public Class AccountingExportGroupDataReader
     ' Cleanup
     Protected Sub Cleanup()
         ' The data store is created anew by each Open in init_reader.
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     ' Initialize
