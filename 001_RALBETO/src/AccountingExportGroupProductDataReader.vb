@@ -22,6 +22,7 @@ Public Class AccountingExportGroupProductDataReader
     End Sub
 
     Private Sub init_reader()
+        If Not dsDefault Is Nothing Then Dispose()
 
         'Initialize objects and variables
         Initialize()
@@ -66,10 +67,10 @@ Public Class AccountingExportGroupProductDataReader
             m_Disposed = True       ' Prevent repeated calls
 
             Try
-                OrdersDetailsSelect3.Close()
+                If Not OrdersDetailsSelect3 Is Nothing Then OrdersDetailsSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If Not connDefault Is Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -209,7 +210,7 @@ Public Class AccountingExportGroupProductDataReader
 
     Protected Sub Cleanup()
 
-        dsDefault.Dispose()
+        If Not dsDefault Is Nothing Then dsDefault.Dispose()
 
 
     End Sub
