@@ -69,7 +69,7 @@ Public Class AccountingExportProduct2DataAdapter
     Private OrdersDetailsSelect2 As System.Data.IDataReader
     Public Sub New()
         MyBase.New()
-        ' dsDefault is created only here. Cleanup disposes it after each Fill or FillPage.
+        ' dsDefault is created here. Cleanup disposes it after each Fill or FillPage and creates a new one.
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
         Init_order_Ordersdetails()
         orderString = GetOrderString(Order)
@@ -143,9 +143,9 @@ Public Class AccountingExportProduct2DataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-        Dim t(dataSet.Tables.Count) As DataTable
+        Dim t(dataSet.Tables.Count - 1) As DataTable
 
-        dataSet.Tables.CopyTo(t, dataSet.Tables.Count)
+        dataSet.Tables.CopyTo(t, 0)
 
         ' Return the new DataTable.
         Return t
@@ -226,9 +226,9 @@ Public Class AccountingExportProduct2DataAdapter
     ''' </summary>
     Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As DateTime, ByVal dteEndCheckoutDate As DateTime) As Integer
         connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
-        ' The LEFT JOIN to Company is cancelled out by this test. An order with no company, or
-        ' with a NULL CompanyCustomText5, gives a comparison that is not true and is left out.
-        cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) INNER JOIN [Orders] T4 ON T4.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T4.[CompanyID]) WHERE (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T5.[CompanyCustomText5] <> 'Y') ", False)
+        ' Company is LEFT JOINed, so an order with no company, or with a NULL CompanyCustomText5,
+        ' is counted too.
+        cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) INNER JOIN [Orders] T4 ON T4.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T4.[CompanyID]) WHERE (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T5.[CompanyCustomText5] IS NULL OR T5.[CompanyCustomText5] <> 'Y') ", False)
         ' Parameter 0 is the start date and parameter 1 the end date. The positional setters below
         ' depend on this order.
         If (cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0) Then
@@ -239,15 +239,21 @@ Public Class AccountingExportProduct2DataAdapter
         cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
 
         cmOrdersDetailsSelect1.ErrorMask = 1
-        OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
+        OrdersDetailsSelect1 = Nothing
+        Try
+            OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
 
-        If (OrdersDetailsSelect1.IsDBNull(0)) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
-        End If
-        OrdersDetailsSelect1.Close()
-        dsDefault.CloseConnection(connOrdersDetailsSelect1)
+            If (OrdersDetailsSelect1.IsDBNull(0)) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
+            End If
+        Finally
+            If (Not OrdersDetailsSelect1 Is Nothing) Then
+                OrdersDetailsSelect1.Close()
+            End If
+            dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        End Try
 
         Return m_RecordCount
     End Function
@@ -316,15 +322,15 @@ Public Class AccountingExportProduct2DataAdapter
         ' Example: startRow 20 and maxRows 10 ask for TOP 30, drop 20 and keep 10.
         If (maxRows >= 0) Then
             If (startRow = 0) Then
-                scmdbuf = ("SELECT TOP " & maxRows.ToString() & "  T1.[OrderID], T4.[OrderAccountID], T4.[OrderNo], T4.[OrderedDate], T4.[OrderCheckoutDate], T5.[CompanyName], T5.[CompanyTruckRunNo], T3.[SpecieDescription], T2.[ProductPLUCode], T2.[ProductDescription], T1.[ItemUnitPrice], T1.[OrderItemWeight], T1.[OrderItemQuantity], T2.[ProductWeightBased], T4.[CompanyID], T1.[ProductID], T2.[SpecieCode], T5.[CompanyCustomText5], T1.[OrderItemWeightBased] FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) INNER JOIN [Orders] T4 ON T4.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T4.[CompanyID]) WHERE " & Me.filterString & " (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T5.[CompanyCustomText5] <> 'Y')" & Me.orderString)
+                scmdbuf = ("SELECT TOP " & maxRows.ToString() & "  T1.[OrderID], T4.[OrderAccountID], T4.[OrderNo], T4.[OrderedDate], T4.[OrderCheckoutDate], T5.[CompanyName], T5.[CompanyTruckRunNo], T3.[SpecieDescription], T2.[ProductPLUCode], T2.[ProductDescription], T1.[ItemUnitPrice], T1.[OrderItemWeight], T1.[OrderItemQuantity], T2.[ProductWeightBased], T4.[CompanyID], T1.[ProductID], T2.[SpecieCode], T5.[CompanyCustomText5], T1.[OrderItemWeightBased] FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) INNER JOIN [Orders] T4 ON T4.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T4.[CompanyID]) WHERE " & Me.filterString & " (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T5.[CompanyCustomText5] IS NULL OR T5.[CompanyCustomText5] <> 'Y')" & Me.orderString)
             Else
 
-                scmdbuf = ("SELECT TOP " & (startRow + maxRows).ToString() & "  T1.[OrderID], T4.[OrderAccountID], T4.[OrderNo], T4.[OrderedDate], T4.[OrderCheckoutDate], T5.[CompanyName], T5.[CompanyTruckRunNo], T3.[SpecieDescription], T2.[ProductPLUCode], T2.[ProductDescription], T1.[ItemUnitPrice], T1.[OrderItemWeight], T1.[OrderItemQuantity], T2.[ProductWeightBased], T4.[CompanyID], T1.[ProductID], T2.[SpecieCode], T5.[CompanyCustomText5], T1.[OrderItemWeightBased] FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) INNER JOIN [Orders] T4 ON T4.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T4.[CompanyID]) WHERE " & Me.filterString & " (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T5.[CompanyCustomText5] <> 'Y')" & Me.orderString)
+                scmdbuf = ("SELECT TOP " & (startRow + maxRows).ToString() & "  T1.[OrderID], T4.[OrderAccountID], T4.[OrderNo], T4.[OrderedDate], T4.[OrderCheckoutDate], T5.[CompanyName], T5.[CompanyTruckRunNo], T3.[SpecieDescription], T2.[ProductPLUCode], T2.[ProductDescription], T1.[ItemUnitPrice], T1.[OrderItemWeight], T1.[OrderItemQuantity], T2.[ProductWeightBased], T4.[CompanyID], T1.[ProductID], T2.[SpecieCode], T5.[CompanyCustomText5], T1.[OrderItemWeightBased] FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) INNER JOIN [Orders] T4 ON T4.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T4.[CompanyID]) WHERE " & Me.filterString & " (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T5.[CompanyCustomText5] IS NULL OR T5.[CompanyCustomText5] <> 'Y')" & Me.orderString)
             End If
         Else
             ' filterString goes straight in front of the date test. It must be empty or a
             ' condition that ends in a connector for the WHERE clause to parse.
-            scmdbuf = ("SELECT T1.[OrderID], T4.[OrderAccountID], T4.[OrderNo], T4.[OrderedDate], T4.[OrderCheckoutDate], T5.[CompanyName], T5.[CompanyTruckRunNo], T3.[SpecieDescription], T2.[ProductPLUCode], T2.[ProductDescription], T1.[ItemUnitPrice], T1.[OrderItemWeight], T1.[OrderItemQuantity], T2.[ProductWeightBased], T4.[CompanyID], T1.[ProductID], T2.[SpecieCode], T5.[CompanyCustomText5], T1.[OrderItemWeightBased] FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) INNER JOIN [Orders] T4 ON T4.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T4.[CompanyID]) WHERE " & Me.filterString & " (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T5.[CompanyCustomText5] <> 'Y')" & Me.orderString & " ")
+            scmdbuf = ("SELECT T1.[OrderID], T4.[OrderAccountID], T4.[OrderNo], T4.[OrderedDate], T4.[OrderCheckoutDate], T5.[CompanyName], T5.[CompanyTruckRunNo], T3.[SpecieDescription], T2.[ProductPLUCode], T2.[ProductDescription], T1.[ItemUnitPrice], T1.[OrderItemWeight], T1.[OrderItemQuantity], T2.[ProductWeightBased], T4.[CompanyID], T1.[ProductID], T2.[SpecieCode], T5.[CompanyCustomText5], T1.[OrderItemWeightBased] FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) INNER JOIN [Orders] T4 ON T4.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T4.[CompanyID]) WHERE " & Me.filterString & " (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T5.[CompanyCustomText5] IS NULL OR T5.[CompanyCustomText5] <> 'Y')" & Me.orderString & " ")
         End If
         cmOrdersDetailsSelect2 = connOrdersDetailsSelect2.GetCommand(scmdbuf, False)
         If (cmOrdersDetailsSelect2.IDbCommand.Parameters.Count = 0) Then
@@ -422,6 +428,7 @@ Public Class AccountingExportProduct2DataAdapter
 
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowOrdersdetails()
@@ -529,8 +536,8 @@ Public Class AccountingExportProduct2DataAdapter
 
         ' An explicit Transaction takes precedence. Otherwise the adapter joins any transaction
         ' stored in the "_Deklarit_Transaction" thread slot, and once set it stays for later
-        ' fills.
-        If (Me.Transaction Is Nothing) Then
+        ' fills until it has completed.
+        If (Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing) Then
             Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
         End If
 
