@@ -78,6 +78,7 @@ End Function
 
 ' METHODS
 Private Sub init_reader()
+  If dsDefault IsNot Nothing Then Dispose()
   Initialize()
   orderString = GetOrderString(Me.Order)
   dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
@@ -115,7 +116,7 @@ connDefault = dsDefault.GetReadWriteConnection()
    "WHERE " & Me.filterString & " " & _
      " (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate)" & _
      " AND" & _
-     " (T5.[CompanyCustomText5] <> 'Y')" & Me.orderString & "  ", _
+     " (T5.[CompanyCustomText5] IS NULL OR T5.[CompanyCustomText5] <> 'Y')" & Me.orderString & "  ", _
    False _
   )
 
@@ -142,12 +143,12 @@ Public Sub Dispose() Implements IDisposable.Dispose
     m_Disposed = True
 
     Try
-      OrdersDetailsSelect3.Close()
+      If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
     Finally
       Try
-        connDefault.Close()
+        If connDefault IsNot Nothing Then connDefault.Close()
       Finally
-        Cleanup()
+        If dsDefault IsNot Nothing Then Cleanup()
       End Try
     End Try
   End If
