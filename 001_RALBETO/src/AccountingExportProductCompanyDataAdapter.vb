@@ -229,7 +229,7 @@ Public Class AccountingExportProductCompanyDataAdapter
 	End Property
 
 	Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-		Dim asa(0 To dataSet.Tables.Count) As DataTable
+		Dim asa(dataSet.Tables.Count - 1) As DataTable
 		dataSet.Tables.CopyTo(asa, 0)
 		Return asa
 	End Function
@@ -304,6 +304,8 @@ Public Class AccountingExportProductCompanyDataAdapter
 	Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As Date, ByVal dteEndCheckoutDate As Date, ByVal lngCompanyID As Integer) As Integer
 		' Connections
 		connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection
+		OrdersDetailsSelect1 = Nothing
+		Try
 
 		' The count uses the date range and company only. It ignores Filter, and it uses the
 		' dates exactly as passed rather than with milliseconds reset, so it can differ from
@@ -333,9 +335,13 @@ Public Class AccountingExportProductCompanyDataAdapter
 			m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
 		End If
 
-		OrdersDetailsSelect1.Close()
+		Finally
+			If OrdersDetailsSelect1 IsNot Nothing Then
+				OrdersDetailsSelect1.Close()
+			End If
 
-		dsDefault.CloseConnection(connOrdersDetailsSelect1)
+			dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		End Try
 
 		Return m_RecordCount
 	End Function
@@ -558,6 +564,7 @@ Public Class AccountingExportProductCompanyDataAdapter
 
 	Protected Sub Cleanup()
 		dsDefault.Dispose()
+		dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 	End Sub
 
 	Private Sub AddRowOrdersdetails()
@@ -662,7 +669,7 @@ Public Class AccountingExportProductCompanyDataAdapter
 		' An explicitly set Transaction wins. Otherwise the transaction stored in the thread's
 		' "_Deklarit_Transaction" data slot is picked up. Once one is set, executePrivate
 		' reads on that transaction's connection.
-		If Me.Transaction Is Nothing Then
+		If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
 			Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 		End If
 
