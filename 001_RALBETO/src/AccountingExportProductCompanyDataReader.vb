@@ -29,6 +29,7 @@ Public Class AccountingExportProductCompanyDataReader
     ''' Reads Order again at Open, so sort changes made after construction are used.
     ''' </summary>
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Call Initialize()
         orderString = GetOrderString(Order)
         dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
@@ -67,10 +68,10 @@ Public Class AccountingExportProductCompanyDataReader
             ' The nested Finally blocks close the reader, then the connection, then the DataStore.
             ' Each step still runs if an earlier one throws.
             Try
-                OrdersDetailsSelect3.Close()
+                If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Call Cleanup()
                 End Try
@@ -176,7 +177,7 @@ Public Class AccountingExportProductCompanyDataReader
     End Function
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
