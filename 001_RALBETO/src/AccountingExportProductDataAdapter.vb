@@ -257,6 +257,8 @@ Public Class AccountingExportProductDataAdapter
     Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As DateTime, ByVal dteEndCheckoutDate As DateTime) As Integer
 
         connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+        OrdersDetailsSelect1 = Nothing
+        Try
 
         ' Counts within the checkout-date range only. Filter, Order and paging are not applied,
         ' and the dates are used as passed, without ResetMilliseconds.
@@ -283,9 +285,13 @@ Public Class AccountingExportProductDataAdapter
         Else
             m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
         End If
-        OrdersDetailsSelect1.Close()
+        Finally
+            If Not OrdersDetailsSelect1 Is Nothing Then
+                OrdersDetailsSelect1.Close()
+            End If
 
-        dsDefault.CloseConnection(connOrdersDetailsSelect1)
+            dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        End Try
 
         Return m_RecordCount
     End Function
@@ -496,6 +502,7 @@ Public Class AccountingExportProductDataAdapter
 
 	Protected Sub Cleanup()
 		dsDefault.Dispose()
+		dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 	End Sub
 
 	Private Sub AddRowOrdersdetails()
@@ -584,8 +591,8 @@ Public Class AccountingExportProductDataAdapter
 
 		' A transaction set through the property takes precedence. Otherwise the one in the
 		' thread's "_Deklarit_Transaction" slot is taken and kept for later fills of this
-		' instance.
-		If Transaction Is Nothing Then
+		' instance until it has completed.
+		If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
 			Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
 		End If
 
