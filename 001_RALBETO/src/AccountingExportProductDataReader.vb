@@ -86,6 +86,7 @@ Public Class AccountingExportProductDataReader
 	End Sub
 
 	Private Sub init_reader()
+		If Not dsDefault Is Nothing Then Dispose()
 		Initialize()
 		' The sort is rebuilt on each Open, so changes to Order apply to the next Open.
 		orderString = GetOrderString(Me.Order)
@@ -130,10 +131,10 @@ Public Class AccountingExportProductDataReader
 			' throws.
 			m_Disposed = True
 			Try
-				OrdersDetailsSelect3.Close()
+				If Not OrdersDetailsSelect3 Is Nothing Then OrdersDetailsSelect3.Close()
 			Finally
 				Try
-					connDefault.Close()
+					If Not connDefault Is Nothing Then connDefault.Close()
 				Finally
 					Cleanup()
 				End Try
@@ -202,7 +203,7 @@ Public Class AccountingExportProductDataReader
 	End Function
 
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If Not dsDefault Is Nothing Then dsDefault.Dispose()
 	End Sub
 
 	Private Sub Initialize()
