@@ -83,6 +83,7 @@ Public Class AccountingExportProductGroupDataReader
 
 
 	Private Sub init_reader ()
+		If dsDefault IsNot Nothing Then Dispose()
 		Initialize()
 		' The order string is rebuilt here, so changes to Order made after construction still
 		' reach the query.
@@ -155,10 +156,10 @@ Public Class AccountingExportProductGroupDataReader
 			' The nested Finally blocks ensure the connection close and Cleanup still run if an
 			' earlier close throws.
 			Try
-				OrdersDetailsSelect3.Close()
+				If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
 			Finally
 				Try
-					connDefault.Close()
+					If connDefault IsNot Nothing Then connDefault.Close()
 				Finally
 					Cleanup()
 				End Try
@@ -192,7 +193,7 @@ Public Class AccountingExportProductGroupDataReader
 		return attributeNames(attributeValue)
 	End Function
 	Protected Sub Cleanup ()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 	Private Sub Initialize ()
 		m_Disposed = false
