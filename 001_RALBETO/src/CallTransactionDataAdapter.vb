@@ -133,8 +133,8 @@ Implements IDataAdapter, ICallTransactionDataAdapter
 	End Property
 
 	Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-		Dim Table(0 To dataSet.Tables.Count) As DataTable
-		dataSet.Tables.CopyTo(Table, dataSet.Tables.Count)
+		Dim Table(0 To dataSet.Tables.Count - 1) As DataTable
+		dataSet.Tables.CopyTo(Table, 0)
 		Return Table
 	End Function
 
@@ -237,7 +237,11 @@ Implements IDataAdapter, ICallTransactionDataAdapter
 
 	Public Overridable Function GetRecordCountByEmployeeID(ByVal employeeID As Integer) As Integer Implements ICallTransactionDataAdapter.GetRecordCountByEmployeeID
 		InitializeMembers()
-		Return GetInternalRecordCountByEmployeeID(employeeID)
+		Try
+			Return GetInternalRecordCountByEmployeeID(employeeID)
+		Finally
+			Cleanup()
+		End Try
 	End Function
 
 	Private Function GetInternalRecordCountByEmployeeID(ByVal employeeID As Integer) As Integer
@@ -308,7 +312,11 @@ Implements IDataAdapter, ICallTransactionDataAdapter
 
 	Public Overridable Function GetRecordCountByCompanyContactID(ByVal companyContactID As Integer) As Integer Implements ICallTransactionDataAdapter.GetRecordCountByCompanyContactID
 		InitializeMembers()
-		Return GetInternalRecordCountByCompanyContactID(companyContactID)
+		Try
+			Return GetInternalRecordCountByCompanyContactID(companyContactID)
+		Finally
+			Cleanup()
+		End Try
 	End Function
 
 	Private Function GetInternalRecordCountByCompanyContactID(ByVal companyContactID As Integer) As Integer
@@ -372,7 +380,11 @@ Implements IDataAdapter, ICallTransactionDataAdapter
 
 	Public Overridable Function GetRecordCount() As Integer Implements ICallTransactionDataAdapter.GetRecordCount
 		InitializeMembers()
-		Return GetInternalRecordCount()
+		Try
+			Return GetInternalRecordCount()
+		Finally
+			Cleanup()
+		End Try
 	End Function
 
 	Private Function GetInternalRecordCount() As Integer
@@ -419,10 +431,15 @@ Implements IDataAdapter, ICallTransactionDataAdapter
 	''' </summary>
 	Public Overridable Function Update(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Update, ICallTransactionDataAdapter.Update
 		InitializeMembers()
-		connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-		' A DataSet of another type makes CType throw InvalidCastException. Nothing passes the
-		' cast and reaches the ArgumentException below.
-		CallTransactionSet = CType(dataSet, CallTransactionDataSet)
+		Try
+			connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+			' A DataSet of another type makes CType throw InvalidCastException. Nothing passes the
+			' cast and reaches the ArgumentException below.
+			CallTransactionSet = CType(dataSet, CallTransactionDataSet)
+		Catch
+			Cleanup()
+			Throw
+		End Try
 		If Not (CallTransactionSet Is Nothing) Then
 			Try
 				connDefault.BeginTransaction()
@@ -446,18 +463,19 @@ Implements IDataAdapter, ICallTransactionDataAdapter
 						End If
 					Next
 
-					' This is reached only when every row has been saved. On failure
-					' AcceptChanges is not called, so the rows keep their pending states.
-					dataSet.AcceptChanges()
+					' This is reached only when every row has been saved and committed. On
+					' failure AcceptChanges is not called, so the rows keep their pending states.
 					connDefault.Commit()
+					dataSet.AcceptChanges()
 				Catch ex As System.Exception
 					connDefault.Rollback()
-					Throw ex
+					Throw
 				End Try
 			Finally
 				Cleanup()
 			End Try
 		Else
+			Cleanup()
 			Throw new ArgumentException(resourceManager.GetString("nulldset"))
 		End If
 		Return 0 
@@ -670,8 +688,8 @@ Implements IDataAdapter, ICallTransactionDataAdapter
 			' the caller and the Updated event see it. This happens only when no foreign-key
 			' or duplicate-key error was reported.
 			rowCallTransaction.CallTransactionID = Convert.ToInt32(identity.GetDecimal(0))
-			identity.Close()
 		End If
+		identity.Close()
 		' A foreign-key error ends in an exception from CheckIntegrityErrorsCalltransaction,
 		' so the Updated event is not raised for this row.
 		If cmCallTransactionInsert.ForeignKeyError Then
@@ -928,7 +946,7 @@ Implements IDataAdapter, ICallTransactionDataAdapter
 		scmdbuf = ""
 		' The transaction is taken from the calling thread's named data slot only when none
 		' was set through Transaction.
-		If Me.Transaction Is Nothing Then
+		If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
 			 Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), Idbtransaction)
 		End If
 	End Sub
