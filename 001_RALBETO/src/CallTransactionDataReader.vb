@@ -19,6 +19,7 @@ Public Class CallTransactionDataReader
     Private dsDefault As Deklarit.Data.DataStore
 
     Private Sub init_reader()
+        Dispose()
         Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
         m_Disposed = False
@@ -27,8 +28,8 @@ Public Class CallTransactionDataReader
     Private connDefault As Deklarit.Data.ReadWriteConnection
 
     Public Function Open() As IDataReader
-        ' Each Open call builds a new data store and connection in the shared fields, so Dispose
-        ' releases the ones from the most recent call.
+        ' Each Open call releases the reader, connection and data store of an earlier call, then
+        ' builds new ones in the shared fields, which Dispose releases.
         init_reader()
 
         connDefault = dsDefault.GetReadWriteConnection()
@@ -123,10 +124,10 @@ Public Class CallTransactionDataReader
             ' The nested Try/Finally blocks make the connection close and the data store disposal
             ' run even when an earlier step throws.
             Try
-                CallTransactionSelect6.Close()
+                If CallTransactionSelect6 IsNot Nothing Then CallTransactionSelect6.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -144,7 +145,7 @@ Public Class CallTransactionDataReader
 
     Protected Sub Cleanup()
         '############## Dispose Table Adapters and Connections ##############
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
         '####################################################################
     End Sub
 
