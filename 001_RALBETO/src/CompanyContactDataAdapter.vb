@@ -94,9 +94,9 @@ End Property
 '==============================================================================
 ' method -> IDataAdapter.FillSchema
 Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-Dim result As DataTable() = New DataTable(dataSet.Tables.Count) {}
+Dim result As DataTable() = New DataTable(dataSet.Tables.Count - 1) {}
 ' default action since we ignore the table mappings
-dataSet.Tables.CopyTo(result, dataSet.Tables.Count)
+dataSet.Tables.CopyTo(result, 0)
 Return result
 End Function
 
@@ -201,7 +201,11 @@ End Function
 
 Public Overridable Function GetRecordCountByCompanyID( ByVal companyID As Integer ) As Integer Implements ICompanyContactDataAdapter.GetRecordCountByCompanyID
 InitializeMembers()
-Return GetInternalRecordCountByCompanyID(companyID) 
+Try
+	Return GetInternalRecordCountByCompanyID(companyID) 
+Finally
+	Cleanup()
+End Try
 End Function
 
 Private Function GetInternalRecordCountByCompanyID( ByVal companyID As Integer ) As Integer 
@@ -265,7 +269,11 @@ End Function
 
 Public Overridable Function GetRecordCount() As Integer Implements ICompanyContactDataAdapter.GetRecordCount
 InitializeMembers()
-Return GetInternalRecordCount() 
+Try
+	Return GetInternalRecordCount() 
+Finally
+	Cleanup()
+End Try
 End Function
 
 Private Function GetInternalRecordCount() As Integer 
@@ -299,11 +307,16 @@ End Function
 
 Public Overridable Function Update(ByVal dataSet As DataSet) As Integer Implements System.Data.IDataAdapter.Update, ICompanyContactDataAdapter.Update
 InitializeMembers()
-' The read-write connection is bound to daCurrentTransaction when one is set.
-connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-' A Nothing data set reaches the ArgumentException below. Any other DataSet type fails at this
-' cast with InvalidCastException.
-CompanyContactSet = CType(dataSet, CompanyContactDataSet)
+Try
+	' The read-write connection is bound to daCurrentTransaction when one is set.
+	connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+	' A Nothing data set reaches the ArgumentException below. Any other DataSet type fails at
+	' this cast with InvalidCastException.
+	CompanyContactSet = CType(dataSet, CompanyContactDataSet)
+Catch
+	Cleanup()
+	Throw
+End Try
 	If Not CompanyContactSet Is Nothing Then
 
 		Try
@@ -331,16 +344,17 @@ CompanyContactSet = CType(dataSet, CompanyContactDataSet)
 					End If
 				End If 
 			Next
-			dataSet.AcceptChanges()
 			connDefault.Commit()
+			dataSet.AcceptChanges()
 
 		Catch e As Exception
 			connDefault.Rollback()
-			Throw e
+			Throw
 		Finally
 			Cleanup()
 		End Try
 	Else
+		Cleanup()
 		Throw New System.ArgumentException(resourceManager.GetString("nulldset"))
 	End If	
 Return 0 
@@ -694,8 +708,8 @@ If Not (cmCompanyContact.ForeignKeyError OR cmCompanyContact.DupKey) Then
 	' Integer. The generated key is written back into the row before the Updated event, so
 	' handlers see it.
 	rowCompanyContact.CompanyContactID = Convert.ToInt32(rdrCompanyContact.GetDecimal(0))
-	rdrCompanyContact.Close()
 End If
+rdrCompanyContact.Close()
 
 If cmCompanyContact.DupKey Then
 End If
@@ -1293,7 +1307,7 @@ Private Sub Initialize()
 	' When no transaction was assigned, the one stored in the thread's "_Deklarit_Transaction"
 	' named data slot is picked up. This lets code on the same thread share a transaction with
 	' this adapter.
-	If Transaction Is Nothing Then
+	If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
 		Transaction = DirectCast(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 	End If
 
