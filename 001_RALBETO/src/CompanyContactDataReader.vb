@@ -23,6 +23,9 @@ Public Class CompanyContactDataReader
 	''' Resets m_Disposed so the object can be opened again after Dispose.
 	''' </summary>
 	Private Sub init_reader()
+		If dsDefault IsNot Nothing Then Dispose()
+		CompanyContactSelect6 = Nothing
+		connDefault = Nothing
 		Initialize()
 		dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 
@@ -95,10 +98,10 @@ Public Class CompanyContactDataReader
 			' The nested Finally blocks still close the connection and dispose the DataStore if
 			' closing the reader throws.
 			Try
-				CompanyContactSelect6.Close()
+				If CompanyContactSelect6 IsNot Nothing Then CompanyContactSelect6.Close()
 			Finally
 				Try
-					connDefault.Close()
+					If connDefault IsNot Nothing Then connDefault.Close()
 				Finally
 					Cleanup()
 				End Try
@@ -111,7 +114,7 @@ Public Class CompanyContactDataReader
 	End Sub
 
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 
 	Private Sub Initialize()
