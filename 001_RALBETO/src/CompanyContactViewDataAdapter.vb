@@ -20,7 +20,7 @@ Public Class CompanyContactViewDataAdapter
     ''' <summary>
     ''' When set, Fill and FillPage run inside this transaction's connection. When unset,
     ''' Initialize takes it from the thread's "_Deklarit_Transaction" data slot, and that value
-    ''' then stays for later calls.
+    ''' then stays for later calls until that transaction has completed.
     ''' </summary>
     Public Property Transaction() As IDbTransaction
         Get
@@ -70,14 +70,14 @@ Public Class CompanyContactViewDataAdapter
     Private m_CompanyEmail As String
     Private m_CompanyContactInactive As Boolean
     ''' <summary>
-    ''' One DataStore serves every call on this instance and uses the shared configured
-    ''' connection string.
+    ''' The DataStore of this instance uses the shared configured connection string. Cleanup
+    ''' disposes it and puts a new one in its place for the next call.
     ''' </summary>
     Private dsDefault As DataStore = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As System.Data.SchemaType) As DataTable() Implements System.Data.IDataAdapter.FillSchema
-        Dim DataTables(dataSet.Tables().Count) As DataTable
-        dataSet.Tables().CopyTo(DataTables, dataSet.Tables().Count)
+        Dim DataTables(dataSet.Tables().Count - 1) As DataTable
+        dataSet.Tables().CopyTo(DataTables, 0)
         Return DataTables
     End Function
 
@@ -192,15 +192,19 @@ Public Class CompanyContactViewDataAdapter
         Me.connCompanyContactSelect1 = Me.dsDefault.GetReadOnlyConnection
         Me.cmCompanyContactSelect1 = connCompanyContactSelect1.GetCommand(scmdbuf, false)
         Me.cmCompanyContactSelect1.ErrorMask = 1
-        Me.CompanyContactSelect1 = cmCompanyContactSelect1.FetchData
-        ' A NULL first column gives a count of zero.
-        If CompanyContactSelect1.IsDBNull(0) Then
-            Me.m_RecordCount = 0
-        Else
-            Me.m_RecordCount = Me.CompanyContactSelect1.GetInt32(0)
-        End If
-        Me.CompanyContactSelect1.Close
-        Me.dsDefault.CloseConnection(connCompanyContactSelect1)
+        Me.CompanyContactSelect1 = Nothing
+        Try
+            Me.CompanyContactSelect1 = cmCompanyContactSelect1.FetchData
+            ' A NULL first column gives a count of zero.
+            If CompanyContactSelect1.IsDBNull(0) Then
+                Me.m_RecordCount = 0
+            Else
+                Me.m_RecordCount = Me.CompanyContactSelect1.GetInt32(0)
+            End If
+        Finally
+            If Me.CompanyContactSelect1 IsNot Nothing Then Me.CompanyContactSelect1.Close
+            Me.dsDefault.CloseConnection(connCompanyContactSelect1)
+        End Try
         Return Me.m_RecordCount
     End Function
 
@@ -365,11 +369,12 @@ Public Class CompanyContactViewDataAdapter
     End Sub
 
     ''' <summary>
-    ''' Disposes the shared DataStore. Fill and FillPage call this in a Finally block, so it
-    ''' also runs when the query throws.
+    ''' Disposes the DataStore and puts a new one in its place. Fill and FillPage call this in a
+    ''' Finally block, so it also runs when the query throws.
     ''' </summary>
     Protected Sub Cleanup()
         Me.dsDefault.Dispose
+        Me.dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowCompanycontact()
@@ -412,7 +417,7 @@ Public Class CompanyContactViewDataAdapter
         Me.m_CompanyEmail = ""
         Me.m__CompanyContactInactiveIsNull = False
         Me.m_CompanyContactInactive = False
-        If (Me.Transaction Is Nothing) Then
+        If (Me.Transaction Is Nothing) OrElse (Me.Transaction.Connection Is Nothing) Then
             ' A transaction set explicitly on the property takes precedence over the thread
             ' slot.
             Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")),IDbTransaction)
@@ -436,6 +441,7 @@ Public Class CompanyContactViewDataReader
     Private dsDefault As DataStore
 
     Private Sub init_reader()
+        Me.Dispose
         Me.Initialize
         ' Each Open creates a new DataStore, which Dispose releases.
         Me.dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
@@ -480,10 +486,10 @@ Public Class CompanyContactViewDataReader
             ' The nested Finally blocks make sure the connection close and DataStore cleanup
             ' run even if closing the reader throws.
             Try
-                Me.CompanyContactSelect3.Close
+                If Me.CompanyContactSelect3 IsNot Nothing Then Me.CompanyContactSelect3.Close
             Finally
                 Try
-                    Me.connDefault.Close
+                    If Me.connDefault IsNot Nothing Then Me.connDefault.Close
                 Finally
                     Me.Cleanup
                 End Try
@@ -497,7 +503,7 @@ Public Class CompanyContactViewDataReader
     End Sub
 
     Protected Sub Cleanup()
-        Me.dsDefault.Dispose
+        If Me.dsDefault IsNot Nothing Then Me.dsDefault.Dispose
     End Sub
 
     Private Sub Initialize()
