@@ -162,8 +162,8 @@ Public Class CompanyDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-        Dim Tables(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(Tables, dataSet.Tables.Count)
+        Dim Tables(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(Tables, 0)
         Return Tables
     End Function
 
@@ -280,7 +280,11 @@ Public Class CompanyDataAdapter
 
     Public Overridable Function GetRecordCountByStateID(ByVal stateID As Integer) As Integer Implements ICompanyDataAdapter.GetRecordCountByStateID
         InitializeMembers()
-        Return GetInternalRecordCountByStateID(stateID)
+        Try
+            Return GetInternalRecordCountByStateID(stateID)
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     ''' <summary>
@@ -344,7 +348,11 @@ Public Class CompanyDataAdapter
 
     Public Overridable Function GetRecordCountByGroupID(ByVal groupID As Integer) As Integer Implements ICompanyDataAdapter.GetRecordCountByGroupID
         InitializeMembers()
-        Return GetInternalRecordCountByGroupID(groupID)
+        Try
+            Return GetInternalRecordCountByGroupID(groupID)
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByGroupID(ByVal groupID As Integer) As Integer
@@ -400,7 +408,11 @@ Public Class CompanyDataAdapter
 
     Public Overridable Function GetRecordCountByCompanyTypeID(ByVal companyTypeID As Short) As Integer Implements ICompanyDataAdapter.GetRecordCountByCompanyTypeID
         InitializeMembers()
-        Return GetInternalRecordCountByCompanyTypeID(companyTypeID)
+        Try
+            Return GetInternalRecordCountByCompanyTypeID(companyTypeID)
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByCompanyTypeID(ByVal companyTypeID As Short) As Integer
@@ -456,7 +468,11 @@ Public Class CompanyDataAdapter
 
     Public Overridable Function GetRecordCountBySuburbID(ByVal suburbID As Integer) As Integer Implements ICompanyDataAdapter.GetRecordCountBySuburbID
         InitializeMembers()
-        Return GetInternalRecordCountBySuburbID(suburbID)
+        Try
+            Return GetInternalRecordCountBySuburbID(suburbID)
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountBySuburbID(ByVal suburbID As Integer) As Integer
@@ -512,7 +528,11 @@ Public Class CompanyDataAdapter
 
     Public Overridable Function GetRecordCount() As Integer Implements ICompanyDataAdapter.GetRecordCount
         InitializeMembers()
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCount() As Integer
@@ -553,13 +573,14 @@ Public Class CompanyDataAdapter
     ''' rethrown, including one thrown by a CompanyUpdating or CompanyUpdated handler.
     ''' </summary>
     Public Overridable Function Update(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Update, ICompanyDataAdapter.Update
+        ' CType throws InvalidCastException for a DataSet of another type, so only a null dataSet
+        ' reaches the ArgumentException below.
+        Dim typedSet As CompanyDataSet = CType(dataSet, CompanyDataSet)
         InitializeMembers()
         ' The connection is given the adapter's Transaction, which Initialize may have taken from
         ' the thread's named slot.
         connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-        ' CType throws InvalidCastException for a DataSet of another type, so only a null dataSet
-        ' reaches the ArgumentException below.
-        CompanySet = CType(dataSet, CompanyDataSet)
+        CompanySet = typedSet
         If Not CompanySet Is Nothing Then
             Try
                 ' Every INSERT, UPDATE, DELETE and locking read in the loop runs in this
@@ -585,15 +606,16 @@ Public Class CompanyDataAdapter
                 Next
                 ' On success every row becomes Unchanged, and the CompanyID values InsertCompany
                 ' wrote into new rows are kept.
-                dataSet.AcceptChanges()
                 connDefault.Commit()
+                dataSet.AcceptChanges()
             Catch e As System.Exception
                 connDefault.Rollback()
-                Throw e
+                Throw
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New System.ArgumentException(resourceManager.GetString("nulldset"))
         End If
 
