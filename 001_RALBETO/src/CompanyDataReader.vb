@@ -7,8 +7,8 @@ Imports System
 
 ''' <summary>
 ''' Opens one forward-only reader over Company rows joined to their lookup names. Each instance
-''' tracks only the most recent reader, connection and DataStore. Call Close before opening again,
-''' because each Open replaces the fields that Dispose closes.
+''' tracks only the most recent reader, connection and DataStore. Each Open first closes the ones
+''' of an earlier Open, so only one reader is open at a time.
 ''' </summary>
 Public Class CompanyDataReader
 	Implements IDisposable
@@ -29,6 +29,7 @@ Public Class CompanyDataReader
 	''' change to that setting therefore applies to the next Open.
 	''' </summary>
 	Private Sub init_reader()
+		Dispose()
 		Initialize()
 		dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 		' Clearing the flag lets an instance that was closed be opened and disposed again.
@@ -126,12 +127,12 @@ Public Class CompanyDataReader
 		If Not m_Disposed Then
 			m_Disposed = True
 			Try
-						CompanySelect6.Close()
+						If CompanySelect6 IsNot Nothing Then CompanySelect6.Close()
 			Finally
 				Try
 						' The connection is closed here as well as through the reader, so it is
 						' released even if the reader close failed.
-						CType(connDefault, Connection).Close()
+						If connDefault IsNot Nothing Then CType(connDefault, Connection).Close()
 				Finally
 					' The DataStore is disposed last, after the reader and connection that came
 					' from it are closed.
@@ -149,7 +150,7 @@ Public Class CompanyDataReader
 	End Sub
 
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 
 
