@@ -26,7 +26,7 @@ Public Class CompanyExceptionsDataAdapter
     Private daCurrentTransaction As IDbTransaction
 
     ''' <summary>
-    ''' Each instance keeps one data store, and Cleanup disposes it at the end of every fill.
+    ''' Each instance keeps one data store, and Cleanup disposes it at the end of every fill and creates a new one.
     ''' </summary>
     Public Sub New()
         dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
@@ -80,7 +80,7 @@ Public Class CompanyExceptionsDataAdapter
 
     '-----[ FillSchema method ]-----------------------------------------------
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim dt(dataSet.Tables.Count) As DataTable
+        Dim dt(dataSet.Tables.Count - 1) As DataTable
         dataSet.Tables.CopyTo(dt, 0)
         Return (dt)
     End Function
@@ -186,30 +186,34 @@ Public Class CompanyExceptionsDataAdapter
         scmdbuf = "SELECT COUNT(*) FROM ([ProductException] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID])"
 
         ' The IDs are written into the SQL text rather than bound as parameters.
-        scmdbuf = scmdbuf & " WHERE (T1.[CompanyID] = " & Deklarit.Utils.StringUtil.Str(lngCompanyID, 5, 0) & ")"
+        scmdbuf = scmdbuf & " WHERE (T1.[CompanyID] = " & lngCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         sWhereString = ""
         ' An Integer used as a condition is true when nonzero, so a product ID of 0 counts all of
         ' the company's products.
         If (lngProductID) Then
-            sWhereString = sWhereString & " and (T1.[ProductID] = " & Deklarit.Utils.StringUtil.Str(lngProductID, 5, 0) & ")"
+            sWhereString = sWhereString & " and (T1.[ProductID] = " & lngProductID.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         End If
         scmdbuf = scmdbuf & sWhereString
 
         ' Replace null with empty-string to avoid command building errors
         scmdbuf = If(scmdbuf, "")
         connProductExceptionSelect1 = dsDefault.GetReadOnlyConnection()
-        cmProductExceptionSelect1 = connProductExceptionSelect1.GetCommand(scmdbuf, false)
-        cmProductExceptionSelect1.ErrorMask = Deklarit.Data.ErrorMask.AllowBindNulls
-        ProductExceptionSelect1 = cmProductExceptionSelect1.FetchData()
+        ProductExceptionSelect1 = Nothing
+        Try
+            cmProductExceptionSelect1 = connProductExceptionSelect1.GetCommand(scmdbuf, false)
+            cmProductExceptionSelect1.ErrorMask = Deklarit.Data.ErrorMask.AllowBindNulls
+            ProductExceptionSelect1 = cmProductExceptionSelect1.FetchData()
 
-        If (ProductExceptionSelect1.IsDBNull(0)) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = ProductExceptionSelect1.GetInt32(0)
-        End If
-        ' The reader is closed before its connection is handed back.
-        ProductExceptionSelect1.Close()
-        dsDefault.CloseConnection(connProductExceptionSelect1)
+            If (ProductExceptionSelect1.IsDBNull(0)) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = ProductExceptionSelect1.GetInt32(0)
+            End If
+        Finally
+            ' The reader is closed before its connection is handed back.
+            If ProductExceptionSelect1 IsNot Nothing Then ProductExceptionSelect1.Close()
+            dsDefault.CloseConnection(connProductExceptionSelect1)
+        End Try
 
         Return m_RecordCount
     End Function
@@ -300,10 +304,10 @@ Public Class CompanyExceptionsDataAdapter
 
         ' Build the WHERE clause
         sDynWhereString = ""
-        sDynWhereString = sDynWhereString & " WHERE (T1.[CompanyID] = " & Deklarit.Utils.StringUtil.Str(AV8lngComp, 5, 0) & ")"
+        sDynWhereString = sDynWhereString & " WHERE (T1.[CompanyID] = " & AV8lngComp.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         sWhereString = ""
         If (AV9lngProd) Then
-            sWhereString = sWhereString & " and (T1.[ProductID] = " & Deklarit.Utils.StringUtil.Str(AV9lngProd, 5, 0) & ")"
+            sWhereString = sWhereString & " and (T1.[ProductID] = " & AV9lngProd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         End If
         sDynWhereString = sDynWhereString & sWhereString
         ' Both order strings stay empty, so the query has no ORDER BY and SQL Server returns rows
@@ -402,6 +406,7 @@ Public Class CompanyExceptionsDataAdapter
     ' ----------------------------------------------------------------------------
     Protected Sub Cleanup()
             dsDefault.Dispose()
+            dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
 
@@ -464,8 +469,8 @@ Public Class CompanyExceptionsDataAdapter
         m__ExceptionActiveIsNull = False
         m_ExceptionActive = False
         ' Transaction is not reset between fills, so once one is found, it stays in use on this
-        ' instance. The thread slot may also leave it Nothing.
-        If Transaction Is Nothing Then
+        ' instance until it has completed. The thread slot may also leave it Nothing.
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub
