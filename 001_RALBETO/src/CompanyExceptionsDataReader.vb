@@ -23,6 +23,7 @@ Public Class CompanyExceptionsDataReader
     ' Init Reader
     '----------------------------------------------------------------------------
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize()
         ' Each Open creates a new data store, which Cleanup disposes.
         dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
@@ -49,12 +50,12 @@ Public Class CompanyExceptionsDataReader
                                "T1.[ExceptionPrice], T1.[ExceptionStartDate], " &
                                "T1.[ExceptionEndDate], T1.[ExceptionDateRequired], T1.[ExceptionActive] " &
                                "FROM ([ProductException] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID])"
-        scmdbuf = scmdbuf & " WHERE (T1.[CompanyID] = " & Deklarit.Utils.StringUtil.Str(lngCompanyID, 5, 0) & ")"
+        scmdbuf = scmdbuf & " WHERE (T1.[CompanyID] = " & lngCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         sWhereString = ""
         ' A nonzero product ID limits the rows to one product. A value of 0 returns all of the
         ' company's products.
         If (lngProductID) Then
-            sWhereString = sWhereString & " and (T1.[ProductID] = " & Deklarit.Utils.StringUtil.Str(lngProductID, 5, 0) & ")"
+            sWhereString = sWhereString & " and (T1.[ProductID] = " & lngProductID.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         End If
         scmdbuf = scmdbuf & sWhereString
 
@@ -77,12 +78,12 @@ Public Class CompanyExceptionsDataReader
         If Not m_Disposed Then
             m_Disposed = True
             Try
-                ProductExceptionSelect3.Close()
+                ProductExceptionSelect3?.Close()
             Finally
                 ' Nested Finally blocks let the connection close and the data store dispose even
                 ' when an earlier step throws.
                 Try
-                    connDefault.Close()
+                    connDefault?.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -99,7 +100,7 @@ Public Class CompanyExceptionsDataReader
     ' Cleanup
     '----------------------------------------------------------------------------
     Protected Sub Cleanup()
-            dsDefault.Dispose()
+            dsDefault?.Dispose()
     End Sub
     ' ----------------------------------------------------------------------------
     ' Initialize
