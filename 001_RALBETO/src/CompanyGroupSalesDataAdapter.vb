@@ -309,8 +309,8 @@ Public Class CompanyGroupSalesDataAdapter
   ''' <param name="schemaType">One of the SchemaType values that specifies how to insert the schema of the DataSet.</param>
   ''' <returns>A DataTable object.</returns>
   public overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-    dim tables(dataSet.Tables.Count) as DataTable
-    dataSet.Tables.CopyTo(tables, dataSet.Tables.Count)
+    dim tables(dataSet.Tables.Count - 1) as DataTable
+    dataSet.Tables.CopyTo(tables, 0)
     return tables
   End Function
 
@@ -411,11 +411,13 @@ Public Class CompanyGroupSalesDataAdapter
 
   Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As Date , ByVal dteEndCheckoutDate As Date , ByVal lngGroupID As Integer ) As Integer
     connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
-    ' The count query carries no filter or order text, so it counts every line in the date range
-    ' and group whatever Filter holds. The LEFT JOIN to Company is narrowed by the GroupID test,
-    ' because a null GroupID never equals the parameter. Lines whose order has no company are
-    ' therefore left out, and the same holds in executePrivate.
-    cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) INNER JOIN [Orders] T4 ON T4.[OrderID] = T1.[OrderID]) INNER JOIN [Employee] T5 ON T5.[EmployeeID] = T4.[EmployeeID]) LEFT JOIN [Company] T6 ON T6.[CompanyID] = T4.[CompanyID]) LEFT JOIN [Group] T7 ON T7.[GroupID] = T6.[GroupID]) LEFT JOIN [OrdersLocation] T8 ON T8.[OrdersLocationID] = T4.[OrdersLocationID]) LEFT JOIN [FreightCompany] T9 ON T9.[FreightCompanyID] = T4.[FreightCompanyID]) WHERE (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T6.[GroupID] = @lngGroupID) ", false)
+    OrdersDetailsSelect1 = Nothing
+    Try
+    ' The count query carries the filter text of the fills but no order text, so it counts the
+    ' lines in the date range and group that a fill loads. The LEFT JOIN to Company is narrowed by
+    ' the GroupID test, because a null GroupID never equals the parameter. Lines whose order has
+    ' no company are therefore left out, and the same holds in executePrivate.
+    cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) INNER JOIN [Orders] T4 ON T4.[OrderID] = T1.[OrderID]) INNER JOIN [Employee] T5 ON T5.[EmployeeID] = T4.[EmployeeID]) LEFT JOIN [Company] T6 ON T6.[CompanyID] = T4.[CompanyID]) LEFT JOIN [Group] T7 ON T7.[GroupID] = T6.[GroupID]) LEFT JOIN [OrdersLocation] T8 ON T8.[OrdersLocationID] = T4.[OrdersLocationID]) LEFT JOIN [FreightCompany] T9 ON T9.[FreightCompanyID] = T4.[FreightCompanyID]) WHERE " & filterString & " (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T6.[GroupID] = @lngGroupID) ", false)
     If cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0 Then
       ' The order of these three must match the indexes 0, 1 and 2 used by the SetParameter calls
       ' below.
@@ -423,10 +425,9 @@ Public Class CompanyGroupSalesDataAdapter
       cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New Data.SqlClient.SqlParameter("@dteEndCheckoutDate", SqlDbType.DateTime))
       cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New Data.SqlClient.SqlParameter("@lngGroupID", SqlDbType.Int))
     End If
-    ' The dates are bound as given, without the ResetMilliseconds step that the Fill overloads
-    ' apply.
-    cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dteStartCheckoutDate)
-    cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
+    ' The dates go through the same ResetMilliseconds step that the Fill overloads apply.
+    cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+    cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
     cmOrdersDetailsSelect1.SetParameter(2, lngGroupID)
     cmOrdersDetailsSelect1.ErrorMask = Deklarit.Data.ErrorMask.Lock
 
@@ -439,8 +440,10 @@ Public Class CompanyGroupSalesDataAdapter
 
     End If
 
-    OrdersDetailsSelect1.Close()
-    dsDefault.CloseConnection(connOrdersDetailsSelect1)
+    Finally
+      If Not OrdersDetailsSelect1 Is Nothing Then OrdersDetailsSelect1.Close()
+      dsDefault.CloseConnection(connOrdersDetailsSelect1)
+    End Try
     return m_RecordCount
   End Function
 
@@ -708,8 +711,10 @@ Public Class CompanyGroupSalesDataAdapter
 
 ''' <summary>Release allocated resources.</summary>  
   Protected Sub Cleanup()
-    ' This disposes the DataStore that every query in this class goes through.
+    ' This disposes the DataStore that every query in this class goes through and puts a new one
+    ' in its place.
     dsDefault.Dispose()
+    dsDefault = new Deklarit.Data.DataStore(new Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
   End Sub
 
 ''' <summary>Add a row with the values read to the DataSet</summary>
@@ -895,10 +900,10 @@ Public Class CompanyGroupSalesDataAdapter
   m_ItemtotalCost = 0
   m_ItemTotalPrice = 0
 
-    ' A transaction set through the property takes precedence. Otherwise the one stored in the
-    ' thread's named data slot is used. An empty slot leaves Transaction as Nothing, so
-    ' executePrivate opens its own connection.
-    if Transaction is Nothing Then
+    ' A transaction set through the property takes precedence while it is still open. Otherwise
+    ' the one stored in the thread's named data slot is used. An empty slot leaves Transaction as
+    ' Nothing, so executePrivate opens its own connection.
+    if Transaction is Nothing OrElse Transaction.Connection is Nothing Then
       Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
     End If
 
