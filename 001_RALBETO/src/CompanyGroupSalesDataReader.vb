@@ -100,6 +100,7 @@ Public Class CompanyGroupSalesDataReader
         "T1.[ItemUnitPrice]", "T1.[OrderItemWeight]", "T1.[OrderItemQuantity]"}
 
     Private Sub init_reader
+        Dispose()
         Initialize()
         ' The sort is rebuilt from Order on every Open, so changes to Order made after
         ' construction still take effect.
@@ -194,10 +195,10 @@ Public Class CompanyGroupSalesDataReader
             ' The nested finally blocks make each later release step run even when an earlier one
             ' throws.
             try
-                OrdersDetailsSelect3.Close
+                If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close
             finally
                 try
-                    connDefault.Close
+                    If connDefault IsNot Nothing Then connDefault.Close
                 finally
                     Cleanup
                 end try
@@ -269,7 +270,7 @@ Public Class CompanyGroupSalesDataReader
     End Function
 
     Protected Overloads Sub Cleanup()
-        dsDefault.Dispose
+        If dsDefault IsNot Nothing Then dsDefault.Dispose
     End Sub
 
     Private Overloads Sub Initialize()
