@@ -115,7 +115,7 @@ Public Class CompanyStatusDataAdapter
 	''' and schemaType is not used.
 	''' </summary>
 	Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements System.Data.IDataAdapter.FillSchema
-		Dim dataTables(dataSet.Tables.Count) As DataTable
+		Dim dataTables(dataSet.Tables.Count - 1) As DataTable
 		dataSet.Tables.CopyTo(dataTables, 0)
 		Return dataTables
 	End Function
@@ -205,7 +205,11 @@ Public Class CompanyStatusDataAdapter
 
 	Public Overridable Function GetRecordCount() As Integer Implements ICompanyStatusDataAdapter.GetRecordCount
 		InitializeMembers()
-		Return GetInternalRecordCount()
+		Try
+			Return GetInternalRecordCount()
+		Finally
+			Cleanup()
+		End Try
 	End Function
 
 	Private Function GetInternalRecordCount() As integer
@@ -236,10 +240,15 @@ Public Class CompanyStatusDataAdapter
 
 	Public Overridable Overloads Function Update(ByVal dataSet as DataSet) As Integer Implements System.Data.IDataAdapter.Update, ICompanyStatusDataAdapter.Update
 		InitializeMembers()
-		' Uses the transaction set on this adapter, or the one taken from the thread slot in
-		' Initialize.
-		connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-		CompanyStatusSet = dataSet
+		Try
+			' Uses the transaction set on this adapter, or the one taken from the thread slot in
+			' Initialize.
+			connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+			CompanyStatusSet = dataSet
+		Catch
+			Cleanup()
+			Throw
+		End Try
 		If Not CompanyStatusSet Is Nothing Then
 			Dim i As CompanyStatusDataSet.CompanyStatusRow
 			Try
@@ -262,16 +271,17 @@ Public Class CompanyStatusDataAdapter
 						End If
 					End If
 				Next
-				' AcceptChanges runs only after every changed row has been written.
-				dataSet.AcceptChanges()
+				' AcceptChanges runs only after every changed row has been written and committed.
 				connDefault.Commit()
+				dataSet.AcceptChanges()
 			Catch e As Exception
 				connDefault.Rollback()
-				Throw e
+				Throw
 			Finally
 				Cleanup()
 			End Try
 		Else
+			Cleanup()
 			Throw New ArgumentException(resourceManager.GetString("nulldset"))
 		End If
 		Return 0
@@ -557,7 +567,7 @@ Public Class CompanyStatusDataAdapter
 		m__CompanyStatusActiveOriginal = New Object
 		scmdbuf = ""
 
-		If Transaction Is Nothing Then
+		If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
 			' Fallback: a transaction stored for this thread under "_Deklarit_Transaction" is
 			' used only when none was set explicitly.
 			Transaction = Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction"))
