@@ -75,7 +75,7 @@ Public Class CompanyTypeDataAdapter
     #Region "Core FillSchema methods"
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
       ' Returns the tables already in the DataSet. No schema is read from the database.
-      Dim loArrDataTables(dataSet.Tables.Count) As DataTable
+      Dim loArrDataTables(dataSet.Tables.Count - 1) As DataTable
       dataSet.Tables.CopyTo(loArrDataTables, 0)
       Return loArrDataTables
     End Function
@@ -182,7 +182,11 @@ Public Class CompanyTypeDataAdapter
     #Region "Core GetRecordCount method"
     Public Overridable Function GetRecordCount() As Integer Implements ICompanyTypeDataAdapter.GetRecordCount
         Me.InitializeMembers()
-        Return Me.GetInternalRecordCount()
+        Try
+            Return Me.GetInternalRecordCount()
+        Finally
+            Me.Cleanup()
+        End Try
     End Function
     Private Function GetInternalRecordCount() As Integer
         Me.connCompanyTypeSelect1 = Me.dsDefault.GetReadOnlyConnection
@@ -224,10 +228,15 @@ Public Class CompanyTypeDataAdapter
     ''' </summary>
     Public Overridable Function Update(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Update, ICompanyTypeDataAdapter.Update
         Me.InitializeMembers()
-        ' If Transaction is set, the read-write connection is obtained for it, so the writes
-        ' run inside the caller's transaction.
-        Me.connDefault = Me.dsDefault.GetReadWriteConnection(Me.daCurrentTransaction)
-        Me.CompanyTypeSet = CType(dataSet, CompanyTypeDataSet)
+        Try
+            ' If Transaction is set, the read-write connection is obtained for it, so the writes
+            ' run inside the caller's transaction.
+            Me.connDefault = Me.dsDefault.GetReadWriteConnection(Me.daCurrentTransaction)
+            Me.CompanyTypeSet = CType(dataSet, CompanyTypeDataSet)
+        Catch
+            Me.Cleanup()
+            Throw
+        End Try
         If Not Me.CompanyTypeSet Is Nothing Then
             Try
                 Me.connDefault.BeginTransaction()
@@ -253,18 +262,19 @@ Public Class CompanyTypeDataAdapter
                         End If
                     Next
 
-                    ' AcceptChanges runs before Commit, while the DataSet still reflects every
-                    ' written row.
-                    dataSet.AcceptChanges()
+                    ' AcceptChanges runs after Commit, so the DataSet keeps its pending changes
+                    ' if the commit does not succeed.
                     Me.connDefault.Commit()
+                    dataSet.AcceptChanges()
                 Catch ex As Exception
                     Me.connDefault.Rollback()
-                    Throw ex
+                    Throw
                 End Try
             Finally
                 Me.Cleanup()
             End Try
         Else
+            Me.Cleanup()
             Throw New ArgumentException(Me.resourceManager.GetString("nulldset"))
         End If
         Return 0
@@ -788,7 +798,7 @@ Private Sub Initialize()
         Me.m__CompanyTypeInactiveOriginal = New Object()
         Me.m__CompanyTypeDescOriginal = New Object()
         Me.scmdbuf = ""
-        If Me.Transaction Is Nothing Then
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             ' When no transaction was assigned, one stored by the caller in the
             ' "_Deklarit_Transaction" thread data slot is picked up. Work on the same thread
             ' can then join that transaction.
