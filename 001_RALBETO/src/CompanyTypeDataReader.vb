@@ -7,6 +7,7 @@ Public Class CompanyTypeDataReader
     Private CompanyTypeSelect5 As System.Data.IDataReader
 
     Private Sub init_reader()
+        Dispose()
         Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
         m_Disposed = False
@@ -44,10 +45,10 @@ Public Class CompanyTypeDataReader
             ' The nested Finally blocks close the connection and dispose the store even when
             ' closing the reader throws.
             Try
-                CompanyTypeSelect5.Close()
+                If CompanyTypeSelect5 IsNot Nothing Then CompanyTypeSelect5.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -60,7 +61,7 @@ Public Class CompanyTypeDataReader
     End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
