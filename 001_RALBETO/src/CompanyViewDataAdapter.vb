@@ -131,7 +131,7 @@ Public Class CompanyViewDataAdapter
     End Property
 
     Public Overridable Function FillSchema (dataSet As DataSet, schemaType As SchemaType) As DataTable () Implements IDataAdapter.FillSchema
-        Dim dataTables (dataSet.Tables.Count) As DataTable
+        Dim dataTables (dataSet.Tables.Count - 1) As DataTable
 
         ' Populate the set with the correct DataTables for all return sets
         dataSet.Tables.CopyTo (dataTables, 0)
@@ -223,17 +223,23 @@ Public Class CompanyViewDataAdapter
         ' The count always opens its own read-only connection and does not use Transaction, unlike
         ' the fill.
         connCompanySelect1 = dsDefault.GetReadOnlyConnection
-        cmCompanySelect1 = connCompanySelect1.GetCommand (scmdbuf, False)
-        cmCompanySelect1.ErrorMask = Deklarit.Data.ErrorMask.RecordDoesNotExist
-        CompanySelect1 = cmCompanySelect1.FetchData
-        ' A null first column is reported as a count of zero.
-        If (CompanySelect1.IsDBNull (0)) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = CompanySelect1.GetInt32 (0)
-        End If
-        CompanySelect1.Close ()
-        dsDefault.CloseConnection (connCompanySelect1)
+        CompanySelect1 = Nothing
+        Try
+            cmCompanySelect1 = connCompanySelect1.GetCommand (scmdbuf, False)
+            cmCompanySelect1.ErrorMask = Deklarit.Data.ErrorMask.RecordDoesNotExist
+            CompanySelect1 = cmCompanySelect1.FetchData
+            ' A null first column is reported as a count of zero.
+            If (CompanySelect1.IsDBNull (0)) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = CompanySelect1.GetInt32 (0)
+            End If
+        Finally
+            If CompanySelect1 IsNot Nothing Then
+                CompanySelect1.Close ()
+            End If
+            dsDefault.CloseConnection (connCompanySelect1)
+        End Try
         Return m_RecordCount
     End Function
 
@@ -417,6 +423,7 @@ Public Class CompanyViewDataAdapter
 
     Protected Sub Cleanup ()
         dsDefault.Dispose ()
+        dsDefault = New Deklarit.Data.DataStore (New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
     End Sub
 
 
@@ -479,8 +486,8 @@ Public Class CompanyViewDataAdapter
         m__StateIDIsNull = False
         m__StateID = 0
         ' When no transaction has been set, the one in the thread's "_Deklarit_Transaction" data
-        ' slot is picked up. Once set, it stays on this adapter for later calls.
-        If Transaction Is Nothing Then
+        ' slot is picked up. Once set, it stays on this adapter for later calls until it has completed.
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType (Threading.Thread.GetData (Threading.Thread.GetNamedDataSlot ("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub
@@ -493,7 +500,7 @@ Public Class CompanyViewDataAdapter
 
     ''' <summary>
     ''' One DataStore is built per adapter instance from Configuration.ConnectionString when the
-    ''' instance is created.
+    ''' instance is created; Cleanup disposes it and builds a new one.
     ''' </summary>
     Private dsDefault As Deklarit.Data.DataStore = New Deklarit.Data.DataStore (New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
     Private resourceManager As System.Resources.ResourceManager
@@ -520,6 +527,7 @@ Public Class CompanyViewDataReader
 
 #Region " Class Methods "
     Private Sub init_reader ()
+        If dsDefault IsNot Nothing Then Dispose ()
         Initialize ()
         ' Each Open builds a new DataStore.
         dsDefault = New Deklarit.Data.DataStore (New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
@@ -555,10 +563,10 @@ Public Class CompanyViewDataReader
         If Not m_Disposed Then
             m_Disposed = True
             Try
-                CompanySelect3.Close ()
+                If CompanySelect3 IsNot Nothing Then CompanySelect3.Close ()
             Finally
                 Try
-                    connDefault.Close ()
+                    If connDefault IsNot Nothing Then connDefault.Close ()
                 Finally
                     Cleanup ()
                 End Try
@@ -570,7 +578,7 @@ Public Class CompanyViewDataReader
         Dispose ()
     End Sub
     Protected Sub Cleanup ()
-        dsDefault.Dispose ()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose ()
     End Sub
     Private Sub Initialize ()
         m_Disposed = False
