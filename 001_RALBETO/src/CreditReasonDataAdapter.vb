@@ -77,8 +77,8 @@ Public Class CreditReasonDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim ret(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(ret, dataSet.Tables.Count)
+        Dim ret(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(ret, 0)
         FillSchema = ret
     End Function
 
@@ -196,7 +196,11 @@ Public Class CreditReasonDataAdapter
     Public Overridable Function GetRecordCount() As Integer Implements ICreditReasonDataAdapter.GetRecordCount
 
         InitializeMembers()
-        Return GetInternalRecordCount
+        Try
+            Return GetInternalRecordCount
+        Finally
+            Cleanup()
+        End Try
 
     End Function
 
@@ -232,11 +236,16 @@ Public Class CreditReasonDataAdapter
                     InitializeMembers()
                     ' Initialize has already run, so daCurrentTransaction may come from the thread
                     ' data slot at this point.
+                    Try
                     connDefault=dsDefault.GetReadWriteConnection(daCurrentTransaction)
 
                     ' A dataset that is not a CreditReasonDataSet fails this conversion. Only
                     ' Nothing reaches the ArgumentException below.
                     CreditReasonSet = dataSet
+                    Catch
+                        Cleanup()
+                        Throw
+                    End Try
         Dim rowSource As CreditReasonDataSet.CreditReasonRow
         If (CreditReasonSet Is Nothing) = False Then
 
@@ -267,17 +276,18 @@ Public Class CreditReasonDataAdapter
                                                     End If
                     End If
                 Next
-                dataSet.AcceptChanges()
                 connDefault.Commit()
+                dataSet.AcceptChanges()
             Catch ex As Exception
                 ' Any exception, including one thrown by a CreditReasonUpdating handler, rolls
                 ' back the whole batch before it is rethrown.
                 connDefault.Rollback()
-                Throw ex
+                Throw
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New ArgumentException(resourceManager.GetString("nulldset"))
         End If
 
