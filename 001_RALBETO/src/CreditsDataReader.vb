@@ -33,6 +33,7 @@ Public Class CreditsDataReader
     #End Region
 
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
         '"Configuration" sted istedet for "NamespaceName.My.MyApplication"
@@ -113,10 +114,10 @@ m_Disposed = True 'True must be set before calling Cleanup (Recursive)
             Try
                 ' The nested Finally blocks make the connection close and the store dispose
                 ' still run if closing the reader throws.
-                CreditsSelect6.Close()
+                If CreditsSelect6 IsNot Nothing Then CreditsSelect6.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -136,7 +137,7 @@ End Sub
 ''' once nothing uses it.
 ''' </summary>
 Protected Sub Cleanup()
-dsDefault.Dispose()
+If dsDefault IsNot Nothing Then dsDefault.Dispose()
 End Sub
 
 Private m_Disposed As Boolean
