@@ -164,8 +164,8 @@ Public ReadOnly Property TableMappings() As ITableMappingCollection Implements I
 End Property
 
 Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-	Dim table(dataSet.Tables.Count) As DataTable
-	dataSet.Tables.CopyTo(table, dataSet.Tables.Count)
+	Dim table(dataSet.Tables.Count - 1) As DataTable
+	dataSet.Tables.CopyTo(table, 0)
 	Return table
 End Function
 
@@ -234,23 +234,27 @@ Private Function GetInternalRecordCount(ByVal dtStartOrderDate As DateTime, ByVa
 	' Counter-execution begin
 	' Initialize data store and field-list
 	connOrdersSelect1 = dsDefault.GetReadOnlyConnection()
-	cmOrdersSelect1 = connOrdersSelect1.GetCommand("SELECT COUNT(*) FROM ([Orders] T1 LEFT JOIN [Company] T2 ON T2.[CompanyID] = T1.[CompanyID]) WHERE T1.[OrderedDate] >= @dtStartOrderDate and T1.[OrderedDate] <= @dtEndOrderDate " , False)
+	cmOrdersSelect1 = connOrdersSelect1.GetCommand("SELECT COUNT(*) FROM ([Orders] T1 LEFT JOIN [Company] T2 ON T2.[CompanyID] = T1.[CompanyID]) WHERE " & filterString & " T1.[OrderedDate] >= @dtStartOrderDate and T1.[OrderedDate] <= @dtEndOrderDate " , False)
 	If cmOrdersSelect1.IDbCommand.Parameters.Count = 0 Then
 		cmOrdersSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dtStartOrderDate", System.Data.SqlDbType.DateTime))
 		cmOrdersSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dtEndOrderDate", System.Data.SqlDbType.DateTime))
 	End If
-	cmOrdersSelect1.SetParameterDateTimeObject(0, dtStartOrderDate)
-	cmOrdersSelect1.SetParameterDateTimeObject(1, dtEndOrderDate)
+	cmOrdersSelect1.SetParameterDateTimeObject(0, DateTimeUtil.ResetMilliseconds(dtStartOrderDate))
+	cmOrdersSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dtEndOrderDate))
 	cmOrdersSelect1.ErrorMask = ErrorMask.IgnoreDatabaseException
-	OrdersSelect1 = cmOrdersSelect1.FetchData()
-	If OrdersSelect1.IsDBNull(0) Then
-		m_RecordCount = 0
-	Else
-		m_RecordCount = OrdersSelect1.GetInt32(0)
-	End If
-	' Get values and close
-	OrdersSelect1.Close()
-	dsDefault.CloseConnection(connOrdersSelect1)
+	OrdersSelect1 = Nothing
+	Try
+		OrdersSelect1 = cmOrdersSelect1.FetchData()
+		If OrdersSelect1.IsDBNull(0) Then
+			m_RecordCount = 0
+		Else
+			m_RecordCount = OrdersSelect1.GetInt32(0)
+		End If
+	Finally
+		' Get values and close
+		If OrdersSelect1 IsNot Nothing Then OrdersSelect1.Close()
+		dsDefault.CloseConnection(connOrdersSelect1)
+	End Try
 	Return m_RecordCount
 
 End Function
@@ -377,7 +381,11 @@ Protected Sub GetOrderTotalCost(ByVal OrderID As Integer)
 	m_OrderTotalWeight = 0
 
 	' Initialize data store and field-list
-	connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+	If daCurrentTransaction IsNot Nothing Then
+		connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
+	Else
+		connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+	End If
 	cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT [OrderID], [ProductID], [OrderItemWeight], [OrderItemWeightBased], [ItemUnitPrice], [OrderItemQuantity] FROM [OrdersDetails] WHERE [OrderID] = @OrderID ORDER BY [OrderID] ", False)
 	If cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0 Then
 		cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@OrderID", System.Data.SqlDbType.Int))
@@ -408,6 +416,7 @@ End Sub
 
 Protected Sub Cleanup()
 	dsDefault.Dispose()
+	dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 End Sub
 
 Private Sub AddRowOrders()
@@ -453,8 +462,9 @@ Private Sub Initialize()
 	m_OrderTotalCost = 0
 	m_OrderTotalWeight = 0
 	m_ItemTotalPrice = 0
-	If (Transaction Is Nothing) Then
-	    ' If there is no transaction from dataset, look if there is one part of thread info
+	If (Transaction Is Nothing) OrElse (Transaction.Connection Is Nothing) Then
+	    ' If there is no transaction from dataset, or it has completed, look if there is one part
+	    ' of thread info
 	    Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 	End If
 End Sub
