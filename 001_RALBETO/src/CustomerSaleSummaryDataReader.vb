@@ -72,6 +72,7 @@ Public Class CustomerSaleSummaryDataReader
 
 	Public Function Open(ByVal dtStartOrderDate As DateTime, ByVal dtEndOrderDate As DateTime) As IDataReader
 
+		Dispose()
 		Call init_reader()
 
 		connDefault = dsDefault.GetReadWriteConnection()
@@ -92,10 +93,10 @@ Public Class CustomerSaleSummaryDataReader
 		If (m_Disposed) Then Return
 		m_Disposed = True
 		Try
-			OrdersSelect3.Close()
+			If OrdersSelect3 IsNot Nothing Then OrdersSelect3.Close()
 		Finally
 			Try
-				connDefault.Close()
+				If connDefault IsNot Nothing Then connDefault.Close()
 			Finally
 				Cleanup()
 			End Try
@@ -158,7 +159,7 @@ End Function
 	End Function
 
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 
 	Private Sub Initialize()
