@@ -264,15 +264,14 @@ Public Class CustomerSalesRptViewDataAdapter
 
 
 	''' <summary>
-	''' Counts the same rows the unpaged fill would return, but it uses neither Filter nor
-	''' milliseconds-dropped dates.
+	''' Counts the same rows the unpaged fill would return.
 	''' </summary>
 	Private Function GetInternalRecordCount(strCompanyName As String, dtStartOrderDate As DateTime, dtEndOrderDate As DateTime) As Integer
 
 
 		connOrdersSelect1 = dsDefault.GetReadOnlyConnection
 		cmOrdersSelect1 = connOrdersSelect1.GetCommand(  "SELECT COUNT(*) FROM ([Orders] T1 LEFT JOIN [Company] T2 ON T2.[CompanyID] = T1.[CompanyID]) " & _
-	       "WHERE (T2.[CompanyName] like '%' + @strCompanyName + '%') AND (T1.[OrderedDate] >= @dtStartOrderDate and T1.[OrderedDate] <= @dtEndOrderDate) AND (T1.[OrderInactive] = 0)" & _
+	       "WHERE " & Me.filterString & " (T2.[CompanyName] like '%' + @strCompanyName + '%') AND (T1.[OrderedDate] >= @dtStartOrderDate and T1.[OrderedDate] <= @dtEndOrderDate) AND (T1.[OrderInactive] = 0)" & _
    " ", _
 	       false)
 
@@ -286,17 +285,21 @@ Public Class CustomerSalesRptViewDataAdapter
 	    Me.lV8strComp = StringUtil.PadRight(StringUtil.RTrim(strCompanyName), 50, "%")
 
 		cmOrdersSelect1.SetParameter(0, Me.lV8strComp)
-		cmOrdersSelect1.SetParameterDateTimeObject(1, DirectCast(dtStartOrderDate, System.DateTime))
-		cmOrdersSelect1.SetParameterDateTimeObject(2, DirectCast(dtEndOrderDate, System.DateTime))
+		cmOrdersSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dtStartOrderDate))
+		cmOrdersSelect1.SetParameterDateTimeObject(2, DateTimeUtil.ResetMilliseconds(dtEndOrderDate))
 		cmOrdersSelect1.ErrorMask = CType(1, ErrorMask)
-		OrdersSelect1 = cmOrdersSelect1.FetchData()
-		If OrdersSelect1.IsDBNull(0) Then
-			m_RecordCount = 0
-		Else
-			m_RecordCount = OrdersSelect1.GetInt32(0) 
-		End If
-		OrdersSelect1.Close()
-		dsDefault.CloseConnection(connOrdersSelect1) 
+		OrdersSelect1 = Nothing
+		Try
+			OrdersSelect1 = cmOrdersSelect1.FetchData()
+			If OrdersSelect1.IsDBNull(0) Then
+				m_RecordCount = 0
+			Else
+				m_RecordCount = OrdersSelect1.GetInt32(0) 
+			End If
+		Finally
+			If OrdersSelect1 IsNot Nothing Then OrdersSelect1.Close()
+			dsDefault.CloseConnection(connOrdersSelect1) 
+		End Try
 		Return m_RecordCount
 	End Function
 
@@ -441,9 +444,13 @@ Public Class CustomerSalesRptViewDataAdapter
 	Protected Sub GetOrderTotalCost(ByVal OrderID As Int32)
 		m_OrderTotalCost = 0
 		m_OrderTotalWeight = 0
-		' Each order opens its own read-only connection and ignores the Transaction used for the
-		' main query.
-		connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection
+		' Each order's lines are read through the same Transaction as the main query, when one
+		' is set.
+		If Me.daCurrentTransaction IsNot Nothing Then
+			connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(Me.daCurrentTransaction.Connection, Me.daCurrentTransaction)
+		Else
+			connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection
+		End If
 		cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand(  "SELECT [OrderID], [ProductID], [OrderItemWeight], [OrderItemWeightBased], [ItemUnitPrice], [OrderItemQuantity] " & _
 	       "FROM [OrdersDetails] " & _
 	       "WHERE [OrderID] = @OrderID " & _
@@ -476,6 +483,7 @@ Public Class CustomerSalesRptViewDataAdapter
 	End Sub
 	Protected Sub Cleanup()
 		dsDefault.Dispose()
+		dsDefault = new DataStore(new Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
 	End Sub
 
 	Private Sub AddRowOrders()
@@ -557,9 +565,10 @@ Public Class CustomerSalesRptViewDataAdapter
         m_OrderTotalCost = 0
         m_OrderTotalWeight = 0
         m_ItemTotalPrice = 0
-        ' If no transaction is set, it is taken from the thread's "_Deklarit_Transaction" slot;
-        ' executePrivate then reads through that transaction's connection.
-        If Me.Transaction Is Nothing Then
+        ' If no transaction is set, or the one set has completed, it is taken from the thread's
+        ' "_Deklarit_Transaction" slot; executePrivate then reads through that transaction's
+        ' connection.
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
         End If
     End Sub
