@@ -75,6 +75,10 @@ Public Class CustomerSalesRptViewDataReader
     End Sub
 
 	Private Sub init_reader()
+		Dispose()
+		OrdersSelect3 = Nothing
+		connDefault = Nothing
+		dsDefault = Nothing
 		Initialize()
 		OrderString = CustomerSalesRptViewDataReader.GetOrderString(Me.Order)
 		' A new data store is made on every Open, so each reader owns its own.
@@ -119,10 +123,10 @@ Public Class CustomerSalesRptViewDataReader
 			' The nested Finally blocks let the connection close and the store dispose even if an
 			' earlier step throws.
 			Try
-				OrdersSelect3.Close()
+				If OrdersSelect3 IsNot Nothing Then OrdersSelect3.Close()
 			Finally
 				Try
-					connDefault.Close()
+					If connDefault IsNot Nothing Then connDefault.Close()
 				Finally
 					Cleanup()
 				End Try
@@ -159,7 +163,7 @@ Public Class CustomerSalesRptViewDataReader
 		Return attributeNames(CType(attribute, Integer))
 	End Function
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 
 	Private lV8strComp as string
