@@ -186,7 +186,11 @@ Public Class CypherDataAdapter : Inherits MarshalByRefObject : Implements System
 
   Overridable Function GetRecordCount() As Int32 Implements ICypherDataAdapter.GetRecordCount
     InitializeMembers()
-    Return GetInternalRecordCount()
+    Try
+      Return GetInternalRecordCount()
+    Finally
+      Cleanup()
+    End Try
   End Function
 
 
@@ -216,11 +220,12 @@ Public Class CypherDataAdapter : Inherits MarshalByRefObject : Implements System
 
   ' Region "Update Methods"
   Public Overridable Function Update(ByVal dataSet As DataSet) As Int32 Implements IDataAdapter.Update, ICypherDataAdapter.Update
+    Dim typedSet As CypherDataSet = CType(dataSet, CypherDataSet)
     InitializeMembers()
     ' The connection is given the caller's transaction. If none was set, Initialize may have taken
     ' it from the thread slot.
     connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-    CypherSet = CType(dataSet, CypherDataSet)
+    CypherSet = typedSet
     If CypherSet IsNot Nothing Then
       Try
         ' All rows are written in one transaction. Any exception, including one thrown by an event
@@ -247,15 +252,16 @@ Public Class CypherDataAdapter : Inherits MarshalByRefObject : Implements System
             End If
           End If
         Next
-        dataSet.AcceptChanges()
         connDefault.Commit()
+        dataSet.AcceptChanges()
       Catch ex As Exception
         connDefault.Rollback()
-        Throw ex
+        Throw
       Finally
         Cleanup()
       End Try
     Else
+      Cleanup()
       Throw New ArgumentException(resourceManager.GetString("nulldset"))
     End If
     Return 0
@@ -639,7 +645,7 @@ Public Class CypherDataAdapter : Inherits MarshalByRefObject : Implements System
     _Gxremove = False
     scmdbuf = ""
     ' Only when no transaction was set, one stored in this named thread slot is used.
-    If Me.Transaction Is Nothing Then
+    If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
       Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
     End If
   End Sub
