@@ -25,6 +25,7 @@ Public Class CypherDataReader : Implements IDisposable
 
 #Region "Inicialization and cleanup"
   Private Sub init_reader()
+    If Not m_Disposed AndAlso dsDefault IsNot Nothing Then Dispose()
     Initialize()
     dsDefault = New DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
     m_Disposed = False
@@ -65,10 +66,10 @@ Public Class CypherDataReader : Implements IDisposable
     If Not m_Disposed Then
       m_Disposed = True
       Try
-        CypherSelect5.Close()
+        If CypherSelect5 IsNot Nothing Then CypherSelect5.Close()
       Finally
         Try
-          connDefault.Close()
+          If connDefault IsNot Nothing Then connDefault.Close()
         Finally
           Cleanup()
         End Try
@@ -85,7 +86,7 @@ Public Class CypherDataReader : Implements IDisposable
 
 #Region "Cleanup"
     Protected Sub Cleanup()
-      dsDefault.Dispose()
+      If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 #End Region
 
