@@ -132,9 +132,9 @@ Public Class DailyCallDataAdapter
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As DataTable() Implements IDataAdapter.FillSchema
 
-        Dim arrTables(dataSet.Tables.Count) As DataTable
+        Dim arrTables(dataSet.Tables.Count - 1) As DataTable
 
-        dataSet.Tables.CopyTo(arrTables, dataSet.Tables.Count)
+        dataSet.Tables.CopyTo(arrTables, 0)
 
         FillSchema = arrTables
 
@@ -239,23 +239,27 @@ Public Class DailyCallDataAdapter
 
         ' The count always opens its own read-only connection and does not use Transaction.
         connCompanyContactSelect1 = Me.dsDefault.GetReadOnlyConnection()
+        CompanyContactSelect1 = Nothing
+        Try
 
-        cmCompanyContactSelect1 = connCompanyContactSelect1.GetCommand(scmdbuf, False)
+            cmCompanyContactSelect1 = connCompanyContactSelect1.GetCommand(scmdbuf, False)
 
-        cmCompanyContactSelect1.ErrorMask = ErrorMask.Ignore_Not_Found
-        CompanyContactSelect1 = cmCompanyContactSelect1.FetchData
+            cmCompanyContactSelect1.ErrorMask = ErrorMask.Ignore_Not_Found
+            CompanyContactSelect1 = cmCompanyContactSelect1.FetchData
 
-        ' A NULL count is treated as zero.
-        If CompanyContactSelect1.IsDBNull(0) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = CompanyContactSelect1.GetInt32(0)
+            ' A NULL count is treated as zero.
+            If CompanyContactSelect1.IsDBNull(0) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = CompanyContactSelect1.GetInt32(0)
 
-        End If
+            End If
 
-        CompanyContactSelect1.Close()
+        Finally
+            If CompanyContactSelect1 IsNot Nothing Then CompanyContactSelect1.Close()
 
-        Me.dsDefault.CloseConnection(connCompanyContactSelect1)
+            Me.dsDefault.CloseConnection(connCompanyContactSelect1)
+        End Try
 
         Return m_RecordCount
 
@@ -461,6 +465,7 @@ Public Class DailyCallDataAdapter
     Protected Sub Cleanup()
         ' close and dispose of the connections
         dsDefault.Dispose()
+        Me.dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
     End Sub
 
 
@@ -534,7 +539,7 @@ Public Class DailyCallDataAdapter
         m__CompanyIDIsNull = False
         m_CompanyID = 0
 
-        If Me.Transaction Is Nothing Then
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             ' if transaction is not set explicitly then see if there is a user
             ' defined transaction
             Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
@@ -572,6 +577,7 @@ Public Class DailyCallDataReader
     End Sub
 
     Private Sub init_reader()
+        If Me.dsDefault IsNot Nothing Then Me.Dispose()
 
         ' initialize command parameters
         Initialize()
@@ -629,15 +635,15 @@ Public Class DailyCallDataReader
             Try
                 ' explicitly close reader so that no connection is tied up with it. It will return
                 ' to the connection pool.
-                CompanyContactSelect3.Close()
+                If CompanyContactSelect3 IsNot Nothing Then CompanyContactSelect3.Close()
             Finally
                 Try
                     ' even though command will close the connection, it is safer to
                     ' explicitly close it in case something abnormal happened during the sql execution
                     ' so that we are safe.
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
-                    Cleanup()
+                    If dsDefault IsNot Nothing Then Cleanup()
                 End Try
             End Try
         End If
