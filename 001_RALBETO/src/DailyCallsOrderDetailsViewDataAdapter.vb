@@ -21,7 +21,7 @@ Public Class DailyCallsOrderDetailsViewDataAdapter
     Dim daCurrentTransaction As IDbTransaction
 	Private DailyCallsOrderDetailsViewSet As DailyCallsOrderDetailsViewDataSet
 	''' <summary>
-	''' Created once per adapter instance, and every Fill or FillPage disposes it through Cleanup.
+	''' Created with the adapter instance; Cleanup disposes it and creates a new one for the next call.
 	''' </summary>
 	Private dsDefault As DataStore = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 
@@ -126,8 +126,8 @@ Public ReadOnly Property TableMappings As ITableMappingCollection Implements IDa
         ''' Adds or refreshes rows in the DataSet to match those in the data source using the DataSet name and creates a System.Data.DataTable named "Table"
         ''' </summary>
 Public Overridable Function FillSchema(dataSet as DataSet, schemaType as SchemaType) as DataTable() Implements IDataAdapter.FillSchema
-            Dim copyTable(dataSet.Tables.Count) As DataTable
-            dataSet.Tables.CopyTo(copyTable, dataSet.Tables.Count)
+            Dim copyTable(dataSet.Tables.Count - 1) As DataTable
+            dataSet.Tables.CopyTo(copyTable, 0)
             Return copyTable
         End Function
 
@@ -215,9 +215,9 @@ Public Overridable Overloads Function GetRecordCount(intOrderID As Integer) As I
                 ' sWhereString was just cleared, so the Else branch builds the first and only
                 ' condition.
                 If String.Compare("".TrimEnd(" "c), sWhereString.TrimEnd(" "c), False, CultureInfo.CurrentCulture) <> 0 Then
-                    sWhereString &= " and (T1.[OrderID] = " & StringUtil.Str(intOrderID, 5, 0) & ")"
+                    sWhereString &= " and (T1.[OrderID] = " & intOrderID.ToString(CultureInfo.InvariantCulture) & ")"
                 Else
-                    sWhereString &= "T1.[OrderID] = " & StringUtil.Str(intOrderID, 5, 0)
+                    sWhereString &= "T1.[OrderID] = " & intOrderID.ToString(CultureInfo.InvariantCulture)
                 End If
             End If
 
@@ -226,6 +226,9 @@ Public Overridable Overloads Function GetRecordCount(intOrderID As Integer) As I
             End If
 
             scmdbuf &= ""
+            connOrdersDetailsSelect1 = Nothing
+            OrdersDetailsSelect1 = Nothing
+            Try
             connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
             cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand(scmdbuf, False) : cmOrdersDetailsSelect1.ErrorMask = ErrorMask._INLIST
             OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
@@ -236,8 +239,11 @@ Public Overridable Overloads Function GetRecordCount(intOrderID As Integer) As I
                 m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
             End If
 
-            OrdersDetailsSelect1.Close()
-            dsDefault.CloseConnection(connOrdersDetailsSelect1)
+            Finally
+            If OrdersDetailsSelect1 IsNot Nothing Then OrdersDetailsSelect1.Close()
+            If connOrdersDetailsSelect1 IsNot Nothing Then dsDefault.CloseConnection(connOrdersDetailsSelect1)
+            Cleanup()
+            End Try
             Return m_RecordCount
             
         End Function
@@ -325,9 +331,9 @@ Public Overridable Overloads Function FillPage(ByVal dataSet as DailyCallsOrderD
         ' AV8intOrde 0 means no WHERE clause, and lines from every order are returned.
         If AV8intOrde <> 0 Then
             If String.Compare("".TrimEnd(" "c), sWhereString.TrimEnd(" "c), False, CultureInfo.CurrentCulture) <> 0 Then
-                sWhereString &= " and (T1.[OrderID] = " & StringUtil.Str(AV8intOrde, 5, 0) & ")"
+                sWhereString &= " and (T1.[OrderID] = " & AV8intOrde.ToString(CultureInfo.InvariantCulture) & ")"
             Else
-                sWhereString &= "T1.[OrderID] = " & StringUtil.Str(AV8intOrde, 5, 0)
+                sWhereString &= "T1.[OrderID] = " & AV8intOrde.ToString(CultureInfo.InvariantCulture)
             End If
         End If
         If (String.Compare("".TrimEnd(" "c), sWhereString.TrimEnd(" "c), False, CultureInfo.CurrentCulture) <> 0) Then
@@ -448,8 +454,9 @@ Public Overridable Overloads Function FillPage(ByVal dataSet as DailyCallsOrderD
         ''' Release the data store.
         ''' </summary>
         Protected Sub Cleanup()
-            ' Releases the data store created with this instance.
+            ' Releases the current data store and creates a new one for the next call.
             dsDefault.Dispose()
+            dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
         End Sub
 
         ''' <summary>
@@ -509,9 +516,9 @@ Public Overridable Overloads Function FillPage(ByVal dataSet as DailyCallsOrderD
 			m_OrderItemQuantity = 0
 			m_ItemTotalPrice = 0
 
-			' A transaction set earlier, whether by the caller or by a previous fill, is kept.
-			' Only when none is set is the thread slot consulted.
-			If (Transaction is Nothing) Then
+			' A transaction set earlier, whether by the caller or by a previous fill, is kept
+			' while it is still open. Otherwise the thread slot is consulted.
+			If (Transaction is Nothing OrElse Transaction.Connection Is Nothing) Then
 				' If the slot is empty, Transaction stays Nothing and executePrivate opens its own
 				' read-only connection.
 				Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
