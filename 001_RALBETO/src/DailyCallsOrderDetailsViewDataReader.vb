@@ -25,6 +25,8 @@ Public Class DailyCallsOrderDetailsViewDataReader
         End Sub
         
 		Private Sub init_reader
+            If dsDefault IsNot Nothing AndAlso Not m_Disposed Then Dispose()
+            OrdersDetailsSelect3 = Nothing : connDefault = Nothing
             Initialize()
             ' Each Open creates a fresh data store, and Dispose disposes it.
             dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
@@ -43,9 +45,9 @@ Public Class DailyCallsOrderDetailsViewDataReader
             ' An order ID of 0 adds no WHERE clause.
             If intOrderID <> 0 Then
                 If String.Compare("".TrimEnd(" "c), sWhereString.TrimEnd(" "c), False, CultureInfo.CurrentCulture) <> 0 Then
-                    sWhereString &= " and (T1.[OrderID] = " & StringUtil.Str(intOrderID, 5, 0) & ")"
+                    sWhereString &= " and (T1.[OrderID] = " & intOrderID.ToString(CultureInfo.InvariantCulture) & ")"
                 Else
-                    sWhereString &= "T1.[OrderID] = " & StringUtil.Str(intOrderID, 5, 0)
+                    sWhereString &= "T1.[OrderID] = " & intOrderID.ToString(CultureInfo.InvariantCulture)
                 End If
             End If
 
@@ -67,10 +69,10 @@ Public Class DailyCallsOrderDetailsViewDataReader
                 ' Nested Finally blocks make the connection close and Cleanup run even if an
                 ' earlier close throws.
                 Try
-                    OrdersDetailsSelect3.Close()
+                    If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
                 Finally
                     Try
-                        connDefault.Close()
+                        If connDefault IsNot Nothing Then connDefault.Close()
                     Finally
                         Cleanup()
                     End Try
@@ -83,7 +85,7 @@ Public Class DailyCallsOrderDetailsViewDataReader
         End Sub
 
         Protected Sub Cleanup()
-            dsDefault.Dispose()
+            If dsDefault IsNot Nothing Then dsDefault.Dispose()
         End Sub
 
 		Private Sub Initialize()
