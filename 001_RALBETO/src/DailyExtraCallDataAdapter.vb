@@ -71,8 +71,8 @@ Public Class DailyExtraCallDataAdapter
     End Property
     
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim dataTables(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(dataTables, dataSet.Tables.Count)
+        Dim dataTables(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(dataTables, 0)
         Return dataTables
     End Function
     
@@ -122,16 +122,18 @@ Public Class DailyExtraCallDataAdapter
     End Function
     
     Private Function GetInternalRecordCount(ByVal dtCallDateTimeStart As Date, ByVal dtCallDateTimeEnd As Date) As Integer
+        CompanyContactSelect1 = Nothing
         connCompanyContactSelect1 = dsDefault.GetReadOnlyConnection()
+        Try
         
-        cmCompanyContactSelect1 = connCompanyContactSelect1.GetCommand("SELECT COUNT(*) FROM ([CompanyContact] T1 INNER JOIN [Company] T2 ON T2.[CompanyID] = T1.[CompanyID]) WHERE (T1.[CompanyContactAnotherCallDateTime] >= @dtCallDateTimeStart and T1.[CompanyContactAnotherCallDateTime] <= @dtCallDateTimeEnd) AND (T1.[CompanyContactInactive] = 0) AND (T1.[CompanyContactCompleted] = 0) ", False) 
+        cmCompanyContactSelect1 = connCompanyContactSelect1.GetCommand("SELECT COUNT(*) FROM ([CompanyContact] T1 INNER JOIN [Company] T2 ON T2.[CompanyID] = T1.[CompanyID]) WHERE " + filterString + " (T1.[CompanyContactAnotherCallDateTime] >= @dtCallDateTimeStart and T1.[CompanyContactAnotherCallDateTime] <= @dtCallDateTimeEnd) AND (T1.[CompanyContactInactive] = 0) AND (T1.[CompanyContactCompleted] = 0) ", False) 
         
         If cmCompanyContactSelect1.IDbCommand.Parameters.Count = 0 Then
             cmCompanyContactSelect1.IDbCommand.Parameters.Add(New SqlClient.SqlParameter("@dtCallDateTimeStart", SqlDbType.DateTime))
             cmCompanyContactSelect1.IDbCommand.Parameters.Add(New SqlClient.SqlParameter("@dtCallDateTimeEnd", SqlDbType.DateTime))
         End If
-        cmCompanyContactSelect1.SetParameterDateTimeObject(0, dtCallDateTimeStart)
-        cmCompanyContactSelect1.SetParameterDateTimeObject(1, dtCallDateTimeEnd)
+        cmCompanyContactSelect1.SetParameterDateTimeObject(0, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dtCallDateTimeStart))
+        cmCompanyContactSelect1.SetParameterDateTimeObject(1, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dtCallDateTimeEnd))
         cmCompanyContactSelect1.ErrorMask = Deklarit.Data.ErrorMask.DekNoRowException
         CompanyContactSelect1 = cmCompanyContactSelect1.FetchData()
         
@@ -141,8 +143,10 @@ Public Class DailyExtraCallDataAdapter
             m_RecordCount = CompanyContactSelect1.GetInt32(0)
         End If
 
-        CompanyContactSelect1.Close()
-        dsDefault.CloseConnection(connCompanyContactSelect1)
+        Finally
+            If CompanyContactSelect1 IsNot Nothing Then CompanyContactSelect1.Close()
+            dsDefault.CloseConnection(connCompanyContactSelect1)
+        End Try
         
         Return m_RecordCount
     End Function
@@ -253,6 +257,7 @@ Public Class DailyExtraCallDataAdapter
     
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
     End Sub
 
     
@@ -314,7 +319,7 @@ Public Class DailyExtraCallDataAdapter
 
         m__CompanyIDIsNull = False
         m_CompanyID = 0
-        If (Transaction Is Nothing) Then
+        If (Transaction Is Nothing OrElse Transaction.Connection Is Nothing) Then
         Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")),IDbTransaction)
         End If
  
