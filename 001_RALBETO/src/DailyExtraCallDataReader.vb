@@ -14,6 +14,7 @@ Public Class DailyExtraCallDataReader
     End Sub
     
     Private Sub init_reader()
+        If Not dsDefault Is Nothing Then Dispose()
         Initialize()
         
         orderString = GetOrderString(Order)
@@ -56,12 +57,12 @@ Public Class DailyExtraCallDataReader
             m_Disposed = True
             
             Try
-                CompanyContactSelect3.Close()
+                If Not CompanyContactSelect3 Is Nothing Then CompanyContactSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If Not connDefault Is Nothing Then connDefault.Close()
                 Finally
-                    Cleanup()
+                    If Not dsDefault Is Nothing Then Cleanup()
                 End Try
             End Try
         End If
