@@ -18,7 +18,12 @@ Public Class DeklaritTransaction
     Public Sub New(ByVal il As System.Data.IsolationLevel)
         ' Reading Connection opens it first, so BeginTransaction always runs on an open
         ' connection.
-        m_Transaction = Connection.BeginTransaction(il)
+        Try
+            m_Transaction = Connection.BeginTransaction(il)
+        Catch
+            If m_Connection IsNot Nothing Then m_Connection.Dispose()
+            Throw
+        End Try
         ' The slot is set only after BeginTransaction has succeeded.
         System.Threading.Thread.SetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction"), m_Transaction)
     End Sub
@@ -29,7 +34,7 @@ Public Class DeklaritTransaction
     Public Sub Dispose() Implements Deklarit.Data.IDeklaritTransaction.Dispose
         ' The slot is cleared first, so the thread stops handing out the transaction before it is
         ' closed.
-        System.Threading.Thread.FreeNamedDataSlot("_Deklarit_Transaction")
+        System.Threading.Thread.SetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction"), Nothing)
 
         ' The transaction is disposed before the connection it runs on.
         m_Transaction.Dispose()
