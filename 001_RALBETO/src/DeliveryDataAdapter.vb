@@ -125,9 +125,9 @@ Public Class DeliveryDataAdapter
    End Property
    
    Overridable Function FillSchema(dataSet As System.Data.DataSet, schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-      Dim tables(dataSet.Tables.Count) As DataTable
+      Dim tables(dataSet.Tables.Count - 1) As DataTable
       
-      dataSet.Tables.CopyTo(tables, dataSet.Tables.Count)
+      dataSet.Tables.CopyTo(tables, 0)
       
       Return tables
    End Function
@@ -233,7 +233,11 @@ Public Class DeliveryDataAdapter
    Overridable Function GetRecordCountByEmployeeID( employeeID As Integer) As Integer Implements IDeliveryDataAdapter.GetRecordCountByEmployeeID
       InitializeMembers()
 
-      Return GetInternalRecordCountByEmployeeID(employeeID)
+      Try
+         Return GetInternalRecordCountByEmployeeID(employeeID)
+      Finally
+         Cleanup
+      End Try
    End Function
 
    ''' <summary>
@@ -310,7 +314,11 @@ Public Class DeliveryDataAdapter
    Overridable Function GetRecordCountByVehicleID( vehicleID As Integer) As Integer Implements IDeliveryDataAdapter.GetRecordCountByVehicleID
       InitializeMembers()
 
-      Return GetInternalRecordCountByVehicleID(vehicleID)
+      Try
+         Return GetInternalRecordCountByVehicleID(vehicleID)
+      Finally
+         Cleanup
+      End Try
    End Function
 
    Private Function GetInternalRecordCountByVehicleID( vehicleID As Integer) As Integer
@@ -371,7 +379,11 @@ Public Class DeliveryDataAdapter
    Overridable Function GetRecordCount() As Integer Implements IDeliveryDataAdapter.GetRecordCount
       InitializeMembers()
       
-      Return GetInternalRecordCount()
+      Try
+         Return GetInternalRecordCount()
+      Finally
+         Cleanup
+      End Try
    End Function
 
    Dim connDeliverySelect2 As ReadOnlyConnection
@@ -417,11 +429,16 @@ Public Class DeliveryDataAdapter
 
       InitializeMembers()
       
-      connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+      Try
+         connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
 
-      ' CType throws InvalidCastException for a DataSet of another type, so the ArgumentException
-      ' below is raised only when the argument is Nothing.
-      DeliverySet = CType (dataSet, DeliveryDataSet)
+         ' CType throws InvalidCastException for a DataSet of another type, so the ArgumentException
+         ' below is raised only when the argument is Nothing.
+         DeliverySet = CType (dataSet, DeliveryDataSet)
+      Catch
+         Cleanup
+         Throw
+      End Try
       If DeliverySet IsNot Nothing Then
          Try
             ' All changed deliveries and their detail rows are written inside this one
@@ -449,16 +466,17 @@ Public Class DeliveryDataAdapter
                   End If 
                End If
             Next
-            dataSet.AcceptChanges
             connDefault.Commit
+            dataSet.AcceptChanges
          Catch ex As Exception
             ' Any failure undoes every delivery and detail row already written in this call.
             connDefault.Rollback()
-            Throw ex
+            Throw
          Finally
             Cleanup
          End Try
       Else
+         Cleanup
          Throw New System.ArgumentException(resourceManager.GetString("nulldset"))
       End If
       
@@ -1347,7 +1365,7 @@ Public Class DeliveryDataAdapter
    	' With no transaction set, the one stored in the thread's named data slot
    	' "_Deklarit_Transaction" is used, so callers can share a transaction across adapters on one
    	' thread.
-   	if (Transaction Is Nothing) Then
+   	if (Transaction Is Nothing OrElse Transaction.Connection Is Nothing) Then
 				Transaction = CType (Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
    	End If
    End Sub
