@@ -12,6 +12,7 @@ Public Class DeliveryDataReader
     Private DeliverySelect6 As IDataReader
 
     private sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)       
         m_Disposed = False
@@ -76,11 +77,11 @@ Public Class DeliveryDataReader
 			' The nested Finally blocks make sure the connection is closed and the data store
 			' disposed even when closing the reader throws.
 			Try
-                DeliverySelect6.Close()
+                If DeliverySelect6 IsNot Nothing Then DeliverySelect6.Close()
 
             Finally
 				Try
-					connDefault.Close()				
+					If connDefault IsNot Nothing Then connDefault.Close()
 				Finally
 					Cleanup
 					
@@ -95,7 +96,7 @@ Public Class DeliveryDataReader
     End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose
+        If dsDefault IsNot Nothing Then dsDefault.Dispose
  
     End Sub
 
