@@ -223,10 +223,10 @@ End Function
 	  End Property
 
 	  Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-		  ' make room for the new table
-		  Dim schemaTables(dataSet.Tables.Count) As DataTable
+		  ' make room for the current tables
+		  Dim schemaTables(dataSet.Tables.Count - 1) As DataTable
 		  ' copy the current tables into the new table array
-		  dataSet.Tables.CopyTo(schemaTables, dataSet.Tables.Count)
+		  dataSet.Tables.CopyTo(schemaTables, 0)
 		  Return schemaTables
 
 	  End Function
@@ -287,16 +287,18 @@ orderString = GetOrderString(Me.Order)
 	  End Function
 
 	''' <summary>
-	''' This method opens its own read-only connection and does not use Transaction. It also
-	''' does not apply Filter, so it counts every detail row for the plate and date.
+	''' This method opens its own read-only connection and does not use Transaction. It applies
+	''' Filter as the fill does.
 	''' </summary>
 	Private Function GetInternalRecordCount(ByVal strCarPlate As String, ByVal dtDeliveryDate As Date) As Integer
 
 		connDeliveryDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+		DeliveryDetailsSelect1 = Nothing
+		Try
 		' Uses the same joins and WHERE as the fill query. Rows without a matching Orders,
 		' Delivery or Vehicle row are excluded by the INNER JOINs, while a missing Company,
 		' Suburb or State still counts.
-		cmDeliveryDetailsSelect1 = connDeliveryDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((((([DeliveryDetails] T1 INNER JOIN [Orders] T2 ON T2.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T2.[CompanyID]) LEFT JOIN [Suburb] T4 ON T4.[SuburbID] = T3.[SuburbID]) LEFT JOIN [State] T5 ON T5.[StateID] = T3.[StateID]) INNER JOIN [Delivery] T6 ON T6.[DeliveryID] = T1.[DeliveryID]) INNER JOIN [Vehicle] T7 ON T7.[VehicleID] = T6.[VehicleID]) WHERE (T7.[CarPlate] = @strCarPlate) AND (T6.[DeliveryDate] = @dtDeliveryDate) ", False)
+		cmDeliveryDetailsSelect1 = connDeliveryDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((((([DeliveryDetails] T1 INNER JOIN [Orders] T2 ON T2.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T2.[CompanyID]) LEFT JOIN [Suburb] T4 ON T4.[SuburbID] = T3.[SuburbID]) LEFT JOIN [State] T5 ON T5.[StateID] = T3.[StateID]) INNER JOIN [Delivery] T6 ON T6.[DeliveryID] = T1.[DeliveryID]) INNER JOIN [Vehicle] T7 ON T7.[VehicleID] = T6.[VehicleID]) WHERE " & filterString & " (T7.[CarPlate] = @strCarPlate) AND (T6.[DeliveryDate] = @dtDeliveryDate) ", False)
 
 		' Parameters are added only when the command has none, so a command already carrying
 		' them is reused as is. Their order (plate, then date) must match the SetParameter
@@ -317,8 +319,12 @@ orderString = GetOrderString(Me.Order)
 			m_RecordCount = 0
 		End If
 
-		DeliveryDetailsSelect1.Close()
-		dsDefault.CloseConnection(connDeliveryDetailsSelect1)
+		Finally
+			If Not DeliveryDetailsSelect1 Is Nothing Then
+				DeliveryDetailsSelect1.Close()
+			End If
+			dsDefault.CloseConnection(connDeliveryDetailsSelect1)
+		End Try
 		Return m_RecordCount
 
 	End Function
@@ -514,6 +520,7 @@ rowCount += 1
        '*
        Protected Sub Cleanup()
            Me.dsDefault.Dispose()
+           Me.dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
        End Sub
 
        '****************************************************************************************
@@ -614,8 +621,8 @@ Me.m_SuburbID= 0
 Me.m_StateID= 0
 		  ' When no transaction was assigned, one stored in the thread's
 		  ' "_Deklarit_Transaction" data slot is picked up. Once set, it stays in Transaction
-		  ' for later calls on this instance.
-		  If Me.Transaction Is Nothing Then
+		  ' for later calls on this instance until it has completed.
+		  If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
 			  Transaction = DirectCast(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 		  End If
 	  End Sub
