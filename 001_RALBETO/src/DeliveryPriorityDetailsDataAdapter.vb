@@ -115,8 +115,8 @@ Public Class DeliveryPriorityDetailsDataAdapter
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
 
         Dim dataTables As System.Data.DataTable()
-        ReDim dataTables(dataSet.Tables.Count)
-        dataSet.Tables.CopyTo(dataTables, dataSet.Tables.Count)
+        ReDim dataTables(dataSet.Tables.Count - 1)
+        dataSet.Tables.CopyTo(dataTables, 0)
         Return dataTables
 
     End Function
@@ -145,7 +145,7 @@ Public Class DeliveryPriorityDetailsDataAdapter
     Private DeliveryPriorityDetailsSet As DeliveryPriorityDetailsDataSet
 
     ''' <summary>
-    ''' Returns 0 on both paths, not a row count. GetRecordCount gives a count, but without Filter
+    ''' Returns 0 on both paths, not a row count. GetRecordCount gives a count, with Filter
     ''' applied.
     ''' </summary>
     Public Overloads Overridable Function Fill(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Fill
@@ -273,33 +273,36 @@ Public Class DeliveryPriorityDetailsDataAdapter
     End Function
 
     ''' <summary>
-    ''' Counts active companies with the same joins as the data query, so an unfiltered Fill returns
-    ''' this many rows. Filter and Transaction are not applied here.
+    ''' Counts active companies with the same joins and Filter as the data query, so a Fill returns
+    ''' this many rows. Transaction is not applied here.
     ''' </summary>
     Private Function GetInternalRecordCount() As Integer
 
         ' Create an instance of the Command and a data reader
         connCompanySelect1 = dsDefault.GetReadOnlyConnection()
-        cmCompanySelect1 = connCompanySelect1.GetCommand( _
-            "SELECT COUNT(*)" & _
-            " FROM ((([Company] T1" & _
-            " LEFT JOIN [CompanyType] T2 ON T2.[CompanyTypeID] = T1.[CompanyTypeID])" & _
-            " INNER JOIN [State] T3 ON T3.[StateID] = T1.[StateID])" & _
-            " INNER JOIN [Suburb] T4 ON T4.[SuburbID] = T1.[SuburbID])" & _
-            " WHERE T1.[CompanyInactive] = 0 ", _
-            False)
-        Me.cmCompanySelect1.ErrorMask = CType(1, ErrorMask)
-        CompanySelect1 = cmCompanySelect1.FetchData()
-        ' A null count is reported as 0.
-        If CompanySelect1.IsDBNull(0) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = CompanySelect1.GetInt32(0)
-        End If
-
-        CompanySelect1.Close()
-        ' The reader is closed before its connection is released.
-        dsDefault.CloseConnection(Me.connCompanySelect1)
+        CompanySelect1 = Nothing
+        Try
+            cmCompanySelect1 = connCompanySelect1.GetCommand( _
+                "SELECT COUNT(*)" & _
+                " FROM ((([Company] T1" & _
+                " LEFT JOIN [CompanyType] T2 ON T2.[CompanyTypeID] = T1.[CompanyTypeID])" & _
+                " INNER JOIN [State] T3 ON T3.[StateID] = T1.[StateID])" & _
+                " INNER JOIN [Suburb] T4 ON T4.[SuburbID] = T1.[SuburbID])" & _
+                " WHERE " & Me.filterString & " T1.[CompanyInactive] = 0 ", _
+                False)
+            Me.cmCompanySelect1.ErrorMask = CType(1, ErrorMask)
+            CompanySelect1 = cmCompanySelect1.FetchData()
+            ' A null count is reported as 0.
+            If CompanySelect1.IsDBNull(0) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = CompanySelect1.GetInt32(0)
+            End If
+        Finally
+            If Not (CompanySelect1 Is Nothing) Then CompanySelect1.Close()
+            ' The reader is closed before its connection is released.
+            dsDefault.CloseConnection(Me.connCompanySelect1)
+        End Try
 
         Return m_RecordCount
     End Function
@@ -488,6 +491,7 @@ Public Class DeliveryPriorityDetailsDataAdapter
 
         ' Dispose the dataStore object
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler(), RALBETO.Configuration.ConnectionString)
 
     End Sub
 
@@ -574,8 +578,9 @@ Public Class DeliveryPriorityDetailsDataAdapter
         m_CompanyTypeID = 0
 
         ' A transaction found in the thread's named slot is stored in Transaction and reused by
-        ' later fills on this instance; while none is found, the slot is read again on each fill.
-        If Transaction Is Nothing Then
+        ' later fills on this instance until it has completed; while none is found, the slot is read
+        ' again on each fill.
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType( _
             System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), _
             System.Data.IDbTransaction)
