@@ -14,6 +14,7 @@ Public Class DeliveryPriorityDetailsDataReader
     End Sub
 
     Private Sub init_reader()
+        If Not dsDefault Is Nothing Then Dispose()
         Initialize()
         orderString = GetOrderString(Order)
         ' A new data store is created on every Open; Dispose releases it.
@@ -58,10 +59,10 @@ Public Class DeliveryPriorityDetailsDataReader
             ' Nested Finally blocks make the connection close and the store cleanup run even if
             ' closing the reader throws.
             Try
-                CompanySelect3.Close()
+                If Not CompanySelect3 Is Nothing Then CompanySelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If Not connDefault Is Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -126,7 +127,7 @@ Public Class DeliveryPriorityDetailsDataReader
     Protected Sub Cleanup()
 
         ' Dispose the dataStore object
-        dsDefault.Dispose()
+        If Not dsDefault Is Nothing Then dsDefault.Dispose()
 
     End Sub
 
