@@ -120,6 +120,20 @@ Public Class DeliveryRptViewDataAdapter
         Return its_order
     End Function
     
+    Private Shared Function GetPageOrderString(ListOrder As ArrayList, tableAlias As String, reverse As Boolean) As String
+        Dim its_order As String = ""
+        Dim separator As String = " ORDER BY "
+        Dim orderItem As OrderAttribute
+        For Each orderItem In ListOrder
+            its_order = its_order + separator + tableAlias + orderItem.OrderAttributeString.Substring(orderItem.OrderAttributeString.IndexOf("."c))
+            If orderItem.OrderAttributeAscending = reverse Then
+                its_order = its_order + " DESC"
+            End If
+            separator = ", "
+        Next
+        Return its_order
+    End Function
+    
     ''' <summary>
     ''' Always Passthrough, and the setter discards the value.
     ''' </summary>
@@ -155,8 +169,8 @@ Public Class DeliveryRptViewDataAdapter
         'Does not provide schema on a row by row basis as needed since all columns
         'are fetched regardless and reader knows columns returned when data is fetched.
         
-        Dim tables(dataset.Tables.Count) as DataTable
-        dataSet.Tables.CopyTo(tables, dataSet.Tables.Count)
+        Dim tables(dataset.Tables.Count - 1) as DataTable
+        dataSet.Tables.CopyTo(tables, 0)
         
         Return tables
     End Function
@@ -224,7 +238,9 @@ Public Class DeliveryRptViewDataAdapter
     End Function
     Private Function GetInternalRecordCount(strDriverFirstName As String,strDriverLastName As String,strCarPlate As String,dtDeliveryDate As DateTime) As Integer
         connDeliveryDetailsSelect1 = dsDefault.GetReadOnlyConnection()
-            cmDeliveryDetailsSelect1 = connDeliveryDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((((([DeliveryDetails] T1 INNER JOIN [Orders] T2 ON T2.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T2.[CompanyID]) LEFT JOIN [Suburb] T4 ON T4.[SuburbID] = T3.[SuburbID]) LEFT JOIN [State] T5 ON T5.[StateID] = T3.[StateID]) INNER JOIN [Delivery] T6 ON T6.[DeliveryID] = T1.[DeliveryID]) INNER JOIN [Vehicle] T7 ON T7.[VehicleID] = T6.[VehicleID]) INNER JOIN [Employee] T8 ON T8.[EmployeeID] = T6.[EmployeeID]) WHERE (T8.[EmployeeFirstName] like '%' + @strDriverFirstName + '%') AND (T8.[EmployeeLastName] like '%' + @strDriverLastName + '%') AND (T7.[CarPlate] = @strCarPlate) AND (T6.[DeliveryDate] = @dtDeliveryDate) ", false)
+        DeliveryDetailsSelect1 = Nothing
+        Try
+            cmDeliveryDetailsSelect1 = connDeliveryDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((((([DeliveryDetails] T1 INNER JOIN [Orders] T2 ON T2.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T2.[CompanyID]) LEFT JOIN [Suburb] T4 ON T4.[SuburbID] = T3.[SuburbID]) LEFT JOIN [State] T5 ON T5.[StateID] = T3.[StateID]) INNER JOIN [Delivery] T6 ON T6.[DeliveryID] = T1.[DeliveryID]) INNER JOIN [Vehicle] T7 ON T7.[VehicleID] = T6.[VehicleID]) INNER JOIN [Employee] T8 ON T8.[EmployeeID] = T6.[EmployeeID]) WHERE " & filterString & " (T8.[EmployeeFirstName] like '%' + @strDriverFirstName + '%') AND (T8.[EmployeeLastName] like '%' + @strDriverLastName + '%') AND (T7.[CarPlate] = @strCarPlate) AND (T6.[DeliveryDate] = @dtDeliveryDate) ", false)
         'Check if the command was already prepared (see Command object)
         If cmDeliveryDetailsSelect1.IDbCommand.Parameters.Count=0 then
             'The command is prepared for the first time so database
@@ -255,8 +271,10 @@ Public Class DeliveryRptViewDataAdapter
             m_RecordCount = DeliveryDetailsSelect1.GetInt32(0)
         End If    
         
-        DeliveryDetailsSelect1.Close()
-        dsDefault.CloseConnection(connDeliveryDetailsSelect1)
+        Finally
+            If DeliveryDetailsSelect1 IsNot Nothing Then DeliveryDetailsSelect1.Close()
+            dsDefault.CloseConnection(connDeliveryDetailsSelect1)
+        End Try
         Return m_RecordCount
     End Function
     ''' <summary>
@@ -351,8 +369,8 @@ Public Class DeliveryRptViewDataAdapter
         if maxRows >= 0 then
             ' startRow 0 needs only TOP maxRows. For a later page, the inner query takes the first
             ' startRow + maxRows rows in orderString order. The middle one keeps the last rows of
-            ' those by ordering on T1.[DeliveryPriority] DESC, the reverse of the default Order.
-            ' The outer one applies orderString again.
+            ' those by ordering on the reverse of Order, and the outer one applies Order again,
+            ' both on the columns of the derived tables.
             if startRow = 0 then
                 'abstract query string
                 scmdbuf = _
@@ -380,8 +398,7 @@ Public Class DeliveryRptViewDataAdapter
                     "(T6.[DeliveryDate] = @dtDeliveryDate)" + orderString + ""
             else
                 ' The count runs on its own read-only connection, not on daCurrentTransaction. It
-                ' uses only the four fill values, and the Filter text is not part of the count
-                ' query.
+                ' uses the four fill values and the Filter text.
                 Dim recCount As Integer = GetInternalRecordCount(AV8strDriv, AV9strDriv, AV10strCar, AV11dtDeli)
                 ' Number of rows left for this page, limited by the count. Example: 25 matching
                 ' rows, startRow 20, maxRows 10 gives 25 >= 30 false and 25 >= 20 true, so rows =
@@ -418,7 +435,7 @@ Public Class DeliveryRptViewDataAdapter
                      "(T8.[EmployeeLastName] like '%' + @strDriverLastName + '%') AND " & _
                      "(T7.[CarPlate] = @strCarPlate) AND " & _
                      "(T6.[DeliveryDate] = @dtDeliveryDate)" + orderString + ") DK_A1 " & _
-                     " ORDER BY T1.[DeliveryPriority] DESC) DK_A2" + orderString + ""
+                     GetPageOrderString(Order, "DK_A1", True) + ") DK_A2" + GetPageOrderString(Order, "DK_A2", False) + ""
             end if
         else
             'Standard query string
@@ -561,6 +578,7 @@ Public Class DeliveryRptViewDataAdapter
     ''' </summary>
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(new SqlServerHandler, Configuration.ConnectionString)
     End Sub
     Private rowDeliveryDetails As DeliveryRptViewDataSet.DeliveryDetailsRow
     Private Sub AddRowDeliverydetails()
@@ -571,7 +589,7 @@ Public Class DeliveryRptViewDataAdapter
     ''' <summary>
     ''' What QueryHelper.AddFilterString returns is placed as SQL text in front of the fixed
     ''' conditions of the WHERE clause, not passed as a parameter. It must be a condition over the
-    ''' T1 to T8 aliases, and it has no effect on GetRecordCount.
+    ''' T1 to T8 aliases, and it also applies to GetRecordCount.
     ''' </summary>
     Public Property Filter() As String Implements IDeliveryRptViewDataAdapter.Filter
         Get 
@@ -718,8 +736,9 @@ Public Class DeliveryRptViewDataAdapter
         m__StateIDIsNull = False
         m_StateID = 0
         ' Only when no transaction was set is the one in the thread's "_Deklarit_Transaction" data
-        ' slot taken. It then stays in daCurrentTransaction for later fills on this instance.
-        If daCurrentTransaction Is Nothing Then
+        ' slot taken. It then stays in daCurrentTransaction for later fills on this instance until it
+        ' has completed.
+        If daCurrentTransaction Is Nothing OrElse daCurrentTransaction.Connection Is Nothing Then
             daCurrentTransaction = DirectCast(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub
