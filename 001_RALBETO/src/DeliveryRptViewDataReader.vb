@@ -72,6 +72,7 @@ Public Class DeliveryRptViewDataReader
         Me.orderString = GetOrderString(Order)
     End Sub
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize()
         ' The order text is rebuilt on every Open, so changes made to Order after construction
         ' take effect.
@@ -118,10 +119,10 @@ Public Class DeliveryRptViewDataReader
         If Not m_Disposed Then
             m_Disposed = True
             Try
-                Me.DeliveryDetailsSelect3.Close
+                If Me.DeliveryDetailsSelect3 IsNot Nothing Then Me.DeliveryDetailsSelect3.Close
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -196,7 +197,7 @@ Public Class DeliveryRptViewDataReader
         Return attributeNames(CInt(attribute))
     End Function
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
     Private Sub Initialize()
         m_Disposed = False
