@@ -188,10 +188,10 @@ Public Class DeliveryViewDataAdapter
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements System.Data.IDataAdapter.FillSchema
         Dim ds As DataSet
-        Dim dt(dataSet.Tables.Count) As DataTable
+        Dim dt(dataSet.Tables.Count - 1) As DataTable
 
         ds = dataSet
-        ds.Tables.CopyTo(dt, ds.Tables.Count)
+        ds.Tables.CopyTo(dt, 0)
 
         Return dt
     End Function
@@ -309,10 +309,12 @@ Public Class DeliveryViewDataAdapter
 
     Private Function GetInternalRecordCount() As Integer
         connDeliveryDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+        DeliveryDetailsSelect1 = Nothing
+        Try
 
-        ' Counts with the same joins and pickup exclusion as the fill query but without Filter or
+        ' Counts with the same joins, Filter and pickup exclusion as the fill query but without
         ' Order. It also uses its own connection rather than Transaction. The result therefore
-        ' matches an unfiltered Fill.
+        ' matches a Fill with the same Filter.
         cmDeliveryDetailsSelect1 = connDeliveryDetailsSelect1.GetCommand("SELECT COUNT(*) " & _
             "FROM ((((((([DeliveryDetails] T1 " & _
             "INNER JOIN [Orders] T2 ON T2.[OrderID] = T1.[OrderID]) " & _
@@ -321,7 +323,7 @@ Public Class DeliveryViewDataAdapter
             "LEFT JOIN [Suburb] T5 ON T5.[SuburbID] = T3.[SuburbID]) " & _
             "INNER JOIN [Delivery] T6 ON T6.[DeliveryID] = T1.[DeliveryID]) " & _
             "INNER JOIN [Employee] T7 ON T7.[EmployeeID] = T6.[EmployeeID]) " & _
-            "INNER JOIN [Vehicle] T8 ON T8.[VehicleID] = T6.[VehicleID]) WHERE T2.[OrderPickup] = 0 ", False)
+            "INNER JOIN [Vehicle] T8 ON T8.[VehicleID] = T6.[VehicleID]) WHERE " & filterString & " T2.[OrderPickup] = 0 ", False)
 
         cmDeliveryDetailsSelect1.ErrorMask = ErrorMask.Exception
         DeliveryDetailsSelect1 = cmDeliveryDetailsSelect1.FetchData()
@@ -331,8 +333,10 @@ Public Class DeliveryViewDataAdapter
         Else
             m_RecordCount = DeliveryDetailsSelect1.GetInt32(0)
         End If
-        DeliveryDetailsSelect1.Close()
-        dsDefault.CloseConnection(connDeliveryDetailsSelect1)
+        Finally
+            If DeliveryDetailsSelect1 IsNot Nothing Then DeliveryDetailsSelect1.Close()
+            dsDefault.CloseConnection(connDeliveryDetailsSelect1)
+        End Try
 
         Return m_RecordCount
     End Function
@@ -574,6 +578,7 @@ Public Class DeliveryViewDataAdapter
     End Sub
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New Deklarit.Data.DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowDeliverydetails()
@@ -728,7 +733,7 @@ Public Class DeliveryViewDataAdapter
         m_OrderTotalWeight = 0
         m_ItemTotalPrice = 0
 
-        If Me.Transaction Is Nothing Then
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             ' When no transaction was assigned, one is taken from the thread's
             ' "_Deklarit_Transaction" data slot. Any caller on the same thread that stored a
             ' transaction there has the main select run inside it.
