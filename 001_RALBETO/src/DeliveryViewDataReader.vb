@@ -97,6 +97,7 @@ Public Class DeliveryViewDataReader
     End Sub
     
     Public Function Open() As IDataReader
+        If Me.dsDefault IsNot Nothing Then Dispose()
         init_reader()
         Me.connDefault = Me.dsDefault.GetReadWriteConnection()
         Me.cmDeliveryDetailsSelect3 = Me.connDefault.GetCommand("SELECT T1.[DeliveryID], T6.[VehicleID], T8.[CarPlate], T6.[EmployeeID], T7.[EmployeeFirstName], T7.[EmployeeLastName], T6.[DeliveryDate], T1.[OrderID], T2.[OrderNo], T2.[CompanyID], T3.[CompanyName], T3.[CompanyAddress], T3.[CompanyCreditDays], T3.[SuburbID], T5.[SuburbName], T3.[StateID], T4.[StateName], T5.[SuburbPostcode], T2.[OrderHalfPackaged], T2.[OrderPackaged], T1.[DeliveryPriority], T1.[DeliveryInstructions], T2.[OrderPickup] " + _
@@ -113,10 +114,10 @@ Public Class DeliveryViewDataReader
         If Not m_Disposed Then
             m_Disposed = True
             Try
-                Me.DeliveryDetailsSelect3.Close()
+                If Me.DeliveryDetailsSelect3 IsNot Nothing Then Me.DeliveryDetailsSelect3.Close()
             Finally
                 Try
-                    Me.connDefault.Close()
+                    If Me.connDefault IsNot Nothing Then Me.connDefault.Close()
                 Finally
                     Me.Cleanup()
                 End Try
@@ -178,7 +179,7 @@ Public Class DeliveryViewDataReader
     End Function
 
     Protected Sub Cleanup()
-        Me.dsDefault.Dispose()
+        If Me.dsDefault IsNot Nothing Then Me.dsDefault.Dispose()
     End Sub
     Private Sub Initialize()
         m_Disposed = False
