@@ -56,9 +56,9 @@ Partial Public Class EmployeeDataAdapter
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As DataTable() Implements System.Data.IDataAdapter.FillSchema
 
-        Dim aTable(dataSet.Tables.Count) As DataTable
+        Dim aTable(dataSet.Tables.Count - 1) As DataTable
 
-        dataSet.Tables.CopyTo(aTable, dataSet.Tables.Count)
+        dataSet.Tables.CopyTo(aTable, 0)
 
         Return aTable
     End Function 'FillSchema
@@ -215,7 +215,11 @@ Partial Public Class EmployeeDataAdapter
 
         InitializeMembers()
 
-        Return GetInternalRecordCountBySecurityLevelID(securityLevelID)
+        Try
+            Return GetInternalRecordCountBySecurityLevelID(securityLevelID)
+        Finally
+            Cleanup()
+        End Try
 
     End Function
 
@@ -307,7 +311,11 @@ Partial Public Class EmployeeDataAdapter
 
         InitializeMembers()
 
-        Return GetInternalRecordCountByEmployeePositionID(employeePositionID)
+        Try
+            Return GetInternalRecordCountByEmployeePositionID(employeePositionID)
+        Finally
+            Cleanup()
+        End Try
 
     End Function
 
@@ -378,7 +386,11 @@ Partial Public Class EmployeeDataAdapter
 
         InitializeMembers()
 
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
 
     End Function
 
@@ -417,9 +429,14 @@ Partial Public Class EmployeeDataAdapter
 
         InitializeMembers()
 
-        connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+        Try
+            connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
 
-        Me.EmployeeSet = dataSet
+            Me.EmployeeSet = dataSet
+        Catch
+            Cleanup()
+            Throw
+        End Try
 
         If (Not (Me.EmployeeSet) Is Nothing) Then
             Dim row As EmployeeDataSet.EmployeeRow
@@ -443,16 +460,17 @@ Partial Public Class EmployeeDataAdapter
                     End If
                 Next row
 
-                dataSet.AcceptChanges()
                 connDefault.Commit()
+                dataSet.AcceptChanges()
 
             Catch ex As System.Exception
                 connDefault.Rollback()
-                Throw ex
+                Throw
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New System.ArgumentException(resourceManager.GetString("nulldset"))
         End If
         Return 0
@@ -596,7 +614,9 @@ Partial Public Class EmployeeDataAdapter
                 End If
             End If
 
-            rowEmployee.Item("SecurityLevelDescription") = dsDefault.Db.GetString(EmployeeSelect3, 0)
+            If (cmEmployeeSelect3.HasMoreRows) Then
+                rowEmployee.Item("SecurityLevelDescription") = dsDefault.Db.GetString(EmployeeSelect3, 0)
+            End If
             EmployeeSelect3.Close()
 
             dsDefault.CloseConnection(connEmployeeSelect3)
@@ -1452,7 +1472,7 @@ Partial Public Class EmployeeDataAdapter
         m__SecurityLevelIDOriginal = New Object
         _Condition = False
         scmdbuf = ""
-        If (Me.Transaction Is Nothing) Then
+        If (Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing) Then
             Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
         End If
     End Sub
