@@ -23,6 +23,7 @@ Public Class EmployeeDataReader
     
 
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
         ' Clearing the flag on every open lets the same instance be disposed again after it is
@@ -31,8 +32,8 @@ Public Class EmployeeDataReader
     End Sub
 
     Public Function Open() As System.Data.IDataReader
-        ' Each Open call replaces the data store, connection, command and reader fields, so
-        ' Dispose releases only those from the latest call.
+        ' Each Open call first releases the data store, connection and reader of an earlier call,
+        ' then replaces those fields.
         init_reader()
         connDefault = dsDefault.GetReadWriteConnection
         cmEmployeeSelect6 = connDefault.GetCommand("SELECT T1.[EmployeeID], T1.[EmployeeMaster], T1.[EmployeeCode], T1.[EmployeePassword], T1.[EmployeeFirstName], T1.[EmployeeLastName], T1.[EmployeePhone], T2.[EmployeePosition], T1.[EmployeeNote], T1.[EmployeeDomainUser], T3.[SecurityLevelDescription], T1.[EmployeeInactive], T1.[EmployeePositionID], T1.[SecurityLevelID] FROM (([Employee] T1 LEFT JOIN [EmployeePosition] T2 ON T2.[EmployeePositionID] = T1.[EmployeePositionID]) LEFT JOIN [SecurityLevel] T3 ON T3.[SecurityLevelID] = T1.[SecurityLevelID]) ORDER BY T1.[EmployeeID] ", False)
@@ -87,12 +88,12 @@ Public Class EmployeeDataReader
             ' if an earlier close threw.
             m_Disposed = True
             Try
-                EmployeeSelect6.Close()
+                If EmployeeSelect6 IsNot Nothing Then EmployeeSelect6.Close()
             Finally
                 ' The nested Finally blocks make sure the connection and the data store are still
                 ' released when closing the reader throws.
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -108,7 +109,7 @@ Public Class EmployeeDataReader
     End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
