@@ -201,7 +201,11 @@ Public Class EmployeePositionDataAdapter
 
         InitializeMembers()
 
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
 
     End Function
 
@@ -244,10 +248,15 @@ Public Class EmployeePositionDataAdapter
         ' Initialize
         InitializeMembers()
 
-        ' Get a writable connection
-        connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+        Try
+            ' Get a writable connection
+            connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
 
-        EmployeePositionSet = CType(dataSet, EmployeePositionDataSet)
+            EmployeePositionSet = CType(dataSet, EmployeePositionDataSet)
+        Catch
+            Cleanup()
+            Throw
+        End Try
 
         Dim rowEmployeePosition As EmployeePositionDataSet.EmployeePositionRow
         If Not EmployeePositionSet Is Nothing Then
@@ -274,14 +283,14 @@ Public Class EmployeePositionDataAdapter
                     Next
 
                     ' Commit changes
-                    dataSet.AcceptChanges()
                     connDefault.Commit()
+                    dataSet.AcceptChanges()
 
                 Catch e As Exception
                     ' Any failure, including a handler exception, undoes every row written in this
                     ' call before the exception propagates.
                     connDefault.Rollback()
-                    Throw e
+                    Throw
 
                 End Try
 
@@ -290,6 +299,7 @@ Public Class EmployeePositionDataAdapter
             End Try
 
         Else
+            Cleanup()
             Throw New ArgumentException(Me.resourceManager.GetString("nulldset"))
         End If
 
@@ -835,7 +845,7 @@ Public Class EmployeePositionDataAdapter
         m__EmployeePositionOriginal = New Object
         scmdbuf = ""
 
-        If Me.Transaction Is Nothing Then
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             ' When no Transaction was set, an ambient transaction is taken from the thread's
             ' "_Deklarit_Transaction" data slot. A Transaction set by the caller before the call
             ' takes precedence.
