@@ -38,6 +38,7 @@ Public Class EmployeePositionDataReader
     ' Initialize the datastore and set the Disposed flag
     '
     Private Sub init_reader()
+        If Not dsDefault Is Nothing Then Dispose()
         Initialize()
         dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
         m_Disposed = False
@@ -83,10 +84,10 @@ Public Class EmployeePositionDataReader
             ' The nested Finally blocks close the connection and dispose the DataStore even when
             ' closing the reader throws.
             Try
-                EmployeePositionSelect5.Close()
+                If Not EmployeePositionSelect5 Is Nothing Then EmployeePositionSelect5.Close()
             Finally
                 Try
-                    CType(connDefault, Connection).Close()
+                    If Not connDefault Is Nothing Then CType(connDefault, Connection).Close()
                 Finally
                     Cleanup()
                 End Try
@@ -100,7 +101,7 @@ Public Class EmployeePositionDataReader
     End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If Not dsDefault Is Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
