@@ -235,22 +235,27 @@ Public Class EmployeeViewDataAdapter
         ' Always a fresh read-only connection; the Transaction property is not applied to the
         ' count.
         connEmployeeSelect1 = dsDefault.GetReadOnlyConnection
-        
-        cmEmployeeSelect1 = connEmployeeSelect1.GetCommand( scmdbuf, false )
-        
-        cmEmployeeSelect1.ErrorMask = ErrorMask.NotFound
-        
-        EmployeeSelect1 = cmEmployeeSelect1.FetchData
-        
-        ' A NULL count is reported as 0.
-        If EmployeeSelect1.IsDBNull( 0 ) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = EmployeeSelect1.GetInt32( 0 )
-        End If
-        EmployeeSelect1.Close
-        
-        dsDefault.CloseConnection( connEmployeeSelect1 )
+        EmployeeSelect1 = Nothing
+        Try
+            cmEmployeeSelect1 = connEmployeeSelect1.GetCommand( scmdbuf, false )
+            
+            cmEmployeeSelect1.ErrorMask = ErrorMask.NotFound
+            
+            EmployeeSelect1 = cmEmployeeSelect1.FetchData
+            
+            ' A NULL count is reported as 0.
+            If EmployeeSelect1.IsDBNull( 0 ) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = EmployeeSelect1.GetInt32( 0 )
+            End If
+        Finally
+            If Not EmployeeSelect1 Is Nothing Then
+                EmployeeSelect1.Close
+            End If
+            
+            dsDefault.CloseConnection( connEmployeeSelect1 )
+        End Try
         
         Return m_RecordCount
     End Function
@@ -415,6 +420,7 @@ Public Class EmployeeViewDataAdapter
         
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
         
     End Sub
     
@@ -428,7 +434,7 @@ Public Class EmployeeViewDataAdapter
     
     ''' <summary>
     ''' Resets all per-call state. The transaction slot is read only when no transaction was set
-    ''' explicitly.
+    ''' explicitly or the one held has finished.
     ''' </summary>
     Private Sub Initialize()
         resourceManager = Deklarit.Utils.ResourceManager.Instance
@@ -466,7 +472,7 @@ Public Class EmployeeViewDataAdapter
         m_EmployeeDomainUser = ""
         m__EmployeeMasterIsNull = false
         m_EmployeeMaster = False
-        If (Transaction Is Nothing) Then
+        If (Transaction Is Nothing) OrElse (Transaction.Connection Is Nothing) Then
             Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub
