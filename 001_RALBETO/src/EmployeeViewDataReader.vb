@@ -30,6 +30,7 @@ Public Class EmployeeViewDataReader
     ''' Each Open creates a new data store and clears the disposed flag.
     ''' </summary>
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize
         dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
         m_Disposed = false
@@ -72,10 +73,10 @@ Public Class EmployeeViewDataReader
         If Not m_Disposed Then
             m_Disposed = True
             Try
-                EmployeeSelect3.Close
+                If EmployeeSelect3 IsNot Nothing Then EmployeeSelect3.Close
             Finally
                 Try
-                    connDefault.Close
+                    If connDefault IsNot Nothing Then connDefault.Close
                 Finally
                     Cleanup
                 End Try
@@ -91,7 +92,7 @@ Public Class EmployeeViewDataReader
     End Sub
     
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
 
     End Sub
     
