@@ -236,7 +236,11 @@ Public Class FreightCompanyDataAdapter
 
 	Public Overridable Function GetRecordCount() As Integer Implements IFreightCompanyDataAdapter.GetRecordCount
 		InitializeMembers()
-		Return GetInternalRecordCount()
+		Try
+			Return GetInternalRecordCount()
+		Finally
+			Cleanup()
+		End Try
 	End Function
 
 	Private Function GetInternalRecordCount() As Integer
@@ -311,16 +315,17 @@ Public Class FreightCompanyDataAdapter
 						End If
 					Next
 
-					dataSet.AcceptChanges()
 					connDefault.Commit()
+					dataSet.AcceptChanges()
 				Catch t As Exception
 					connDefault.Rollback()
-					Throw t
+					Throw
 				End Try
 			Finally
 				Cleanup
 			End Try
 		Else
+			Cleanup()
 			Throw new ArgumentException(resourceManager.GetString("nulldset"))
 		End If
 
@@ -811,7 +816,7 @@ Public Class FreightCompanyDataAdapter
 		scmdbuf = ""
 		' A transaction set explicitly wins. Otherwise one stored in the named thread slot is
 		' used, so work on one thread can share an outer transaction.
-		If Transaction Is Nothing Then 
+		If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then 
 			Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")),IDbTransaction)
 		End If
 	End Sub
