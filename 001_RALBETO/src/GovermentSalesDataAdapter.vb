@@ -413,8 +413,8 @@ Implements IGovermentSalesDataAdapter
 		   
 			executePrivate(0, -1)
 		Finally
-			' Runs even when the fill throws. It disposes the DataStore that the constructor
-			' created for this instance.
+			' Runs even when the fill throws. It disposes the current DataStore and puts a new one
+			' in its place.
 			Cleanup()
 		End Try
 
@@ -464,9 +464,9 @@ Implements IGovermentSalesDataAdapter
 	''' </summary>
 	Public Overridable Function GetRecordCount(ByVal dteStartCheckoutDate As DateTime, ByVal dteEndCheckoutDate As DateTime, ByVal lngGroupID As Integer) As Integer Implements IGovermentSalesDataAdapter.GetRecordCount
 
-		' The count uses only the date range and the group. Filter is not applied, and the dates
-		' are sent as given without the millisecond reset that Fill uses. It always opens its own
-		' read-only connection and never uses Transaction.
+		' The count applies Filter, the date range and the group, and drops milliseconds from the
+		' dates as Fill does. It always opens its own read-only connection and never uses
+		' Transaction.
 		return GetInternalRecordCount(dteStartCheckoutDate, dteEndCheckoutDate, lngGroupID)
 	
 	End Function
@@ -489,7 +489,7 @@ Implements IGovermentSalesDataAdapter
         + " INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID])" _
         + " INNER JOIN [Orders] T3 ON T3.[OrderID] = T1.[OrderID])" _
         + " LEFT JOIN [Company] T4 ON T4.[CompanyID] = T3.[CompanyID])" _
-        + " WHERE " _
+        + " WHERE " + filterString + " " _
         + "(T3.[OrderCheckoutDate] >= @dteStartCheckoutDate and T3.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T4.[GroupID] = @lngGroupID) " _
         + "", False)
 
@@ -501,13 +501,15 @@ Implements IGovermentSalesDataAdapter
                 cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlClient.SqlParameter("@dteEndCheckoutDate", SqlDbType.DateTime))
                 cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlClient.SqlParameter("@lngGroupID", SqlDbType.Int))
             End If
-            cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dteStartCheckoutDate)
-            cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
+            cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+            cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
             cmOrdersDetailsSelect1.SetParameter(2, lngGroupID)
 
 
         cmOrdersDetailsSelect1.ErrorMask = ErrorMask.Lock
 
+        OrdersDetailsSelect1 = Nothing
+        Try
         OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
 
         ' A NULL count is reported as 0.
@@ -517,9 +519,13 @@ Implements IGovermentSalesDataAdapter
             m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
         End If
 
-        OrdersDetailsSelect1.Close()
+        Finally
+        If Not (OrdersDetailsSelect1 Is Nothing) Then
+            OrdersDetailsSelect1.Close()
+        End If
 
 		dsDefault.CloseConnection(connOrdersDetailsSelect1)	 
+        End Try
 
 		return m_RecordCount
 
@@ -775,6 +781,7 @@ Implements IGovermentSalesDataAdapter
 	''' </summary>
 	Protected Sub Cleanup()
 		dsDefault.Dispose()
+		dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 	End Sub
 
 
@@ -866,8 +873,8 @@ Implements IGovermentSalesDataAdapter
 		' An adapter with no Transaction picks up any transaction stored in the thread's
 		' "_Deklarit_Transaction" data slot. That lets it join an outer transaction on the same
 		' thread without being told. Once picked up, the value stays in the field and is reused by
-		' later fills on this instance.
-		If ( Transaction Is Nothing ) Then
+		' later fills on this instance until that transaction has completed.
+		If ( Transaction Is Nothing ) OrElse ( Transaction.Connection Is Nothing ) Then
 			Transaction = Ctype(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 		End If
 	
