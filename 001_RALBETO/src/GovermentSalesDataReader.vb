@@ -20,6 +20,7 @@ Public Class GovermentSalesDataReader
     End Sub
 
     Private Sub init_reader()
+        Dispose()
         Initialize()
         ' Rebuilt on every Open, so changes made to Order after construction still apply.
         orderString = GetOrderString(Order)
@@ -58,10 +59,10 @@ Public Class GovermentSalesDataReader
             ' The nested Finally blocks still close the connection and dispose the store.
             m_Disposed = True
             Try
-                OrdersDetailsSelect3.Close()
+                If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -170,7 +171,7 @@ Public Class GovermentSalesDataReader
     End Function
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
