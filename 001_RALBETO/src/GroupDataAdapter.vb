@@ -87,8 +87,8 @@ Public Class GroupDataAdapter : Inherits MarshalByRefObject : Implements IDataAd
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim schema(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(schema, dataSet.Tables.Count)
+        Dim schema(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(schema, 0)
         Return schema
     End Function
 
@@ -235,7 +235,11 @@ Public Class GroupDataAdapter : Inherits MarshalByRefObject : Implements IDataAd
     ''' <returns>Number of rows affected</returns>
     Public Overridable Function GetRecordCount() As Int32 Implements IGroupDataAdapter.GetRecordCount
         InitializeMembers()
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     ''' <summary>
@@ -284,8 +288,13 @@ Public Class GroupDataAdapter : Inherits MarshalByRefObject : Implements IDataAd
         ' The write connection joins daCurrentTransaction when one is set. A set that is not a
         ' GroupDataSet fails in CType before the null check below is reached.
         InitializeMembers()
-        Me.connDefault = Me.dsDefault.GetReadWriteConnection(Me.daCurrentTransaction)
-        Me.GroupSet = CType(dataSet, GroupDataSet)
+        Try
+            Me.connDefault = Me.dsDefault.GetReadWriteConnection(Me.daCurrentTransaction)
+            Me.GroupSet = CType(dataSet, GroupDataSet)
+        Catch
+            Cleanup()
+            Throw
+        End Try
 
         ' If no DataSet was specified, throw an error
         If (Not Me.GroupSet Is Nothing) Then
@@ -322,18 +331,19 @@ Public Class GroupDataAdapter : Inherits MarshalByRefObject : Implements IDataAd
                             End If
                         End If
                     Next
-                    ' If any row throws, this line is skipped, every earlier row is rolled
-                    ' back, and the caller's set keeps its pending changes.
-                    dataSet.AcceptChanges()
+                    ' If any row or the commit throws, this line is skipped, every earlier row is
+                    ' rolled back, and the caller's set keeps its pending changes.
                     Me.connDefault.Commit()
+                    dataSet.AcceptChanges()
                 Catch ex As Exception
                     Me.connDefault.Rollback()
-                    Throw ex
+                    Throw
                 End Try
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New ArgumentException(resourceManager.GetString("nulldset"))
         End If
 
@@ -676,7 +686,7 @@ Public Class GroupDataAdapter : Inherits MarshalByRefObject : Implements IDataAd
         Me.m__GroupNameOriginal = New Object
         Me.m__GroupActiveOriginal = New Object
         Me.scmdbuf = ""
-        If (Me.Transaction Is Nothing) Then
+        If (Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing) Then
             Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
 
