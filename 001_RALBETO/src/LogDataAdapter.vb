@@ -194,9 +194,9 @@ Public Class LogDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim dtReturnTables(dataSet.Tables.Count) As DataTable
+        Dim dtReturnTables(dataSet.Tables.Count - 1) As DataTable
 
-        dataSet.Tables.CopyTo(dtReturnTables, dataSet.Tables.Count)
+        dataSet.Tables.CopyTo(dtReturnTables, 0)
 
         Return dtReturnTables
     End Function
@@ -322,7 +322,11 @@ Public Class LogDataAdapter
     ''' </summary>
     Public Overridable Function GetRecordCountByfldLogTypeID(ByVal fldLogTypeID As Int32) As Integer Implements ILogDataAdapter.GetRecordCountByfldLogTypeID
         InitializeMembers()
-        Return GetInternalRecordCountByfldLogTypeID(fldLogTypeID)
+        Try
+            Return GetInternalRecordCountByfldLogTypeID(fldLogTypeID)
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByfldLogTypeID(ByVal fldLogTypeID As Int32) As Integer
@@ -394,7 +398,11 @@ Public Class LogDataAdapter
     ''' </summary>
     Public Overridable Function GetRecordCountByEmployeeID(ByVal employeeID As Int32) As Integer Implements ILogDataAdapter.GetRecordCountByEmployeeID
         InitializeMembers()
-        Return GetInternalRecordCountByEmployeeID(employeeID)
+        Try
+            Return GetInternalRecordCountByEmployeeID(employeeID)
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByEmployeeID(ByVal employeeID As Int32) As Integer
@@ -463,7 +471,11 @@ Public Class LogDataAdapter
     ''' </summary>
     Public Overridable Function GetRecordCount() As Integer Implements ILogDataAdapter.GetRecordCount
         InitializeMembers()
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCount() As Integer
@@ -503,11 +515,13 @@ Public Class LogDataAdapter
     ''' whole batch back.
     ''' </summary>
     Overridable Function Update(ByVal dataSet As DataSet) As Integer Implements System.Data.IDataAdapter.Update, ILogDataAdapter.Update
+        Dim typedSet As LogDataSet = CType(dataSet, LogDataSet)
+
         InitializeMembers()
 
         connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
 
-        LogSet = CType(dataSet, LogDataSet)
+        LogSet = typedSet
 
         If Not (LogSet Is Nothing) Then
             Try
@@ -539,19 +553,20 @@ Public Class LogDataAdapter
                     End If
                 Next
 
+                connDefault.Commit()
+
                 ' Reached only when every row succeeded. A failure leaves the row states as they
                 ' were, so the same data set can be submitted again.
                 dataSet.AcceptChanges()
-
-                connDefault.Commit()
             Catch ex As Exception
                 ' Any exception from any row undoes all rows already written in this call.
                 connDefault.Rollback()
-                Throw ex
+                Throw
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New ArgumentException(resManager.GetString("nulldset"))
         End If
         Return 0
@@ -1292,7 +1307,7 @@ Public Class LogDataAdapter
         m__EmployeeIDOriginal = New Object()
 
         scmdbuf = ""
-        If Me.Transaction Is Nothing Then
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             ' An explicitly set Transaction takes precedence. The thread slot is read only when
             ' none has been set.
             Me.Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
