@@ -16,6 +16,9 @@ Public Class LogViewDataReader
     End Sub
 
     Private Sub init_reader()
+        If Not b_Disposed AndAlso dsDefault IsNot Nothing Then
+            Dispose()
+        End If
         Initialize()
         ' Each Open builds its own data store, which Dispose releases.
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
@@ -37,7 +40,7 @@ Public Class LogViewDataReader
 
                     sWhereString = ""
                     If intType <> 0 Then
-                       sWhereString = sWhereString & " and (T1.[fldLogTypeID] = " & StringUtil.Str(intType, 5, 0) & ")"
+                       sWhereString = sWhereString & " and (T1.[fldLogTypeID] = " & intType.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                     If strNote.Length <> 0 Then
                        ' The note is quoted and padded with % to 200 characters as in the data
@@ -64,12 +67,16 @@ Public Class LogViewDataReader
         If Not b_Disposed Then
             b_Disposed = True
             Try
-                LogSelect3.Close()
+                If LogSelect3 IsNot Nothing Then
+                    LogSelect3.Close()
+                End If
             Finally
                 ' The nested Finally blocks make the connection close and the data store dispose
                 ' run even when an earlier step throws.
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then
+                        connDefault.Close()
+                    End If
                 Finally
                     Cleanup()
                 End Try
@@ -85,7 +92,9 @@ Public Class LogViewDataReader
     End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then
+            dsDefault.Dispose()
+        End If
     End Sub
 
     '------------------------------ MEMBERS DECLARATION ------------------------
