@@ -111,8 +111,8 @@ Public Class OrderCompanyDataDateRangeDataAdapter
     Private resourceManager As System.Resources.ResourceManager
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As DataTable() Implements System.Data.IDataAdapter.FillSchema
-        Dim adapters(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(adapters, dataSet.Tables.Count)
+        Dim adapters(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(adapters, 0)
         Return adapters
     End Function
 
@@ -196,15 +196,17 @@ Public Class OrderCompanyDataDateRangeDataAdapter
     Private OrdersSelect1 As System.Data.IDataReader
 
     ''' <summary>
-    ''' Counts with the same joins, date range and company as the select, but without Filter and
-    ''' without the millisecond reset, so it can differ from the rows a filtered Fill returns.
+    ''' Counts with the same joins, date range, company and Filter as the select, with the same
+    ''' millisecond reset, so it matches the rows Fill returns.
     ''' </summary>
     Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As DateTime, ByVal dteEndCheckoutDate As DateTime, ByVal lngCompanyID As Integer) As Integer
         connOrdersSelect1 = dsDefault.GetReadOnlyConnection
+        OrdersSelect1 = Nothing
+        Try
 
         ' The inner join leaves out orders with no matching employee; the left join keeps orders
         ' whose company row is missing, with the company columns null.
-        cmOrdersSelect1 = connOrdersSelect1.GetCommand("SELECT COUNT(*) FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) WHERE (T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T1.[CompanyID] = @lngCompanyID) ", False)
+        cmOrdersSelect1 = connOrdersSelect1.GetCommand("SELECT COUNT(*) FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) WHERE " & filterString & " (T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T1.[CompanyID] = @lngCompanyID) ", False)
 
         ' Set action properties
         If cmOrdersSelect1.IDbCommand.Parameters.Count = 0 Then
@@ -217,8 +219,8 @@ Public Class OrderCompanyDataDateRangeDataAdapter
 
         ' Values are set by index, so they must follow the order in which the parameters are added
         ' above.
-        cmOrdersSelect1.SetParameterDateTimeObject(0, dteStartCheckoutDate)
-        cmOrdersSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
+        cmOrdersSelect1.SetParameterDateTimeObject(0, DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+        cmOrdersSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
         cmOrdersSelect1.SetParameter(2, lngCompanyID)
 
         cmOrdersSelect1.ErrorMask = ErrorMask.AllowAll Or ErrorMask.SQLMaskDeleteConflict
@@ -235,9 +237,11 @@ Public Class OrderCompanyDataDateRangeDataAdapter
         End If
 
         ' Close open cursors and connections
-        OrdersSelect1.Close()
+        Finally
+            If Not OrdersSelect1 Is Nothing Then OrdersSelect1.Close()
 
-        dsDefault.CloseConnection(connOrdersSelect1)
+            dsDefault.CloseConnection(connOrdersSelect1)
+        End Try
 
         Return m_RecordCount
 
@@ -378,6 +382,7 @@ Public Class OrderCompanyDataDateRangeDataAdapter
 
             ' The discount is subtracted as an amount, not a rate: a total of 120.00 with a
             ' discount of 15.00 gives 105.00.
+            m_OrderTotalCostWithDiscount = 0
             If Not m__OrderTotalCostIsNull AndAlso Not m__OrderDiscountIsNull Then
                 ' if ordertotalcost is null it means there is no record with given order id in ordersdetails
                 m_OrderTotalCostWithDiscount = m_OrderTotalCost - m_OrderDiscount
@@ -480,6 +485,7 @@ Public Class OrderCompanyDataDateRangeDataAdapter
     ' Call Dispose to clean up unmanaged resources
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
 #Region "AddRowOrders"
@@ -689,9 +695,9 @@ Public Class OrderCompanyDataDateRangeDataAdapter
         m_ItemTotalPrice = 0
 
         ' added to support transaction propagation
-        If Transaction Is Nothing Then
-            ' A transaction set through Transaction takes precedence; otherwise one stored in the
-            ' thread's named data slot is used, if any.
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
+            ' A transaction set through Transaction takes precedence while it is open; otherwise
+            ' one stored in the thread's named data slot is used, if any.
             Transaction = System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction"))
         End If
 
