@@ -58,6 +58,9 @@ Public Class OrderCompanyDataDateRangeDataReader
     End Sub
 
     Private Sub init_reader()
+        If Not dsDefault Is Nothing Then
+            Dispose()
+        End If
         Initialize()
 
         ' The sort order is captured when Open runs, so Order must be set beforehand.
@@ -119,10 +122,14 @@ Public Class OrderCompanyDataDateRangeDataReader
             ' The nested Finally blocks ensure the connection and the data store are still
             ' released if an earlier close throws.
             Try
-                OrdersSelect3.Close()
+                If Not OrdersSelect3 Is Nothing Then
+                    OrdersSelect3.Close()
+                End If
             Finally
                 Try
-                    connDefault.Close()
+                    If Not connDefault Is Nothing Then
+                        connDefault.Close()
+                    End If
                 Finally
                     Cleanup()
                 End Try
@@ -188,7 +195,9 @@ Public Class OrderCompanyDataDateRangeDataReader
     'Cleanup instead of dispose to avoid collision with Dispose method of
     'IDisposable
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If Not dsDefault Is Nothing Then
+            dsDefault.Dispose()
+        End If
     End Sub
 
     Private Sub Initialize()
