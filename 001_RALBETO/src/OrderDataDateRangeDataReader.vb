@@ -18,6 +18,7 @@ Public Class OrderDataDateRangeDataReader
 	End Sub
 
 	Private Sub init_reader()
+		If dsDefault IsNot Nothing Then Dispose()
 		Initialize()
 		' The sort is rebuilt on every Open, so changes to Order made after construction still
 		' apply.
@@ -61,12 +62,12 @@ Public Class OrderDataDateRangeDataReader
 			Try 
 				' The nested Finally blocks still close the connection and dispose the store
 				' when an earlier close throws.
-				OrdersSelect3.Close()
+				If OrdersSelect3 IsNot Nothing Then OrdersSelect3.Close()
 			Finally
 				Try 
-					connDefault.Close()
+					If connDefault IsNot Nothing Then connDefault.Close()
 				Finally
-					Cleanup()
+					If dsDefault IsNot Nothing Then Cleanup()
 				End Try
 			End Try
 		End If
