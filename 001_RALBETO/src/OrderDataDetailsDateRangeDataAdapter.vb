@@ -194,8 +194,8 @@ Public Class OrderDataDetailsDateRangeDataAdapter
 
 	Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
 		Dim dataTableArray() As DataTable
-		dataTableArray = New DataTable(dataSet.Tables.Count) {}
-		dataSet.Tables.CopyTo(dataTableArray, dataSet.Tables.Count)
+		dataTableArray = New DataTable(dataSet.Tables.Count - 1) {}
+		dataSet.Tables.CopyTo(dataTableArray, 0)
 		Return dataTableArray
 	End Function
 
@@ -273,26 +273,31 @@ Public Class OrderDataDetailsDateRangeDataAdapter
 	Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As DateTime, ByVal dteEndCheckoutDate As DateTime) As Integer
 		Dim internalRecordCount As Integer
 		connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
-		' This count covers the date range only, and the bounds are inclusive. Filter, the
-		' transaction and the millisecond reset used by Fill are not applied here, so with a
-		' filter set it can exceed the rows Fill returns.
-		cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [ProductType] T3 ON T3.[ProductTypeID] = T2.[ProductTypeID]) INNER JOIN [ProductPackaging] T4 ON T4.[ProductPackagingID] = T2.[ProductPackagingID]) INNER JOIN [Orders] T5 ON T5.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T6 ON T6.[CompanyID] = T5.[CompanyID]) LEFT JOIN [CompanyType] T7 ON T7.[CompanyTypeID] = T6.[CompanyTypeID]) WHERE T5.[OrderCheckoutDate] >= @dteStartCheckoutDate and T5.[OrderCheckoutDate] <= @dteEndCheckoutDate ", False)
+		' This count covers the date range and Filter, and the bounds are inclusive and have
+		' their milliseconds reset as in Fill. The transaction used by Fill is not applied here.
+		cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [ProductType] T3 ON T3.[ProductTypeID] = T2.[ProductTypeID]) INNER JOIN [ProductPackaging] T4 ON T4.[ProductPackagingID] = T2.[ProductPackagingID]) INNER JOIN [Orders] T5 ON T5.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T6 ON T6.[CompanyID] = T5.[CompanyID]) LEFT JOIN [CompanyType] T7 ON T7.[CompanyTypeID] = T6.[CompanyTypeID]) WHERE " + filterString + " T5.[OrderCheckoutDate] >= @dteStartCheckoutDate and T5.[OrderCheckoutDate] <= @dteEndCheckoutDate ", False)
 		If cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0 Then
 			cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dteStartCheckoutDate", SqlDbType.DateTime))
 			cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dteEndCheckoutDate", SqlDbType.DateTime))
 		End If
-		cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dteStartCheckoutDate)
-		cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
+		cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+		cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
 		cmOrdersDetailsSelect1.ErrorMask = ErrorMask.IgnoreNotFound
-		OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
-		' Records 0 when the count column is NULL.
-		If OrdersDetailsSelect1.IsDBNull(0) Then
-			m_RecordCount = 0
-		Else
-			m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
-		End If
-		OrdersDetailsSelect1.Close()
-		dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		OrdersDetailsSelect1 = Nothing
+		Try
+			OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
+			' Records 0 when the count column is NULL.
+			If OrdersDetailsSelect1.IsDBNull(0) Then
+				m_RecordCount = 0
+			Else
+				m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
+			End If
+		Finally
+			If OrdersDetailsSelect1 IsNot Nothing Then
+				OrdersDetailsSelect1.Close()
+			End If
+			dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		End Try
 		internalRecordCount = m_RecordCount
 		Return internalRecordCount
 	End Function
@@ -481,6 +486,7 @@ Public Class OrderDataDetailsDateRangeDataAdapter
 	Protected Sub Cleanup()
 		' Cleanup.
 		dsDefault.Dispose()
+		dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 	End Sub
 
 	' Add a new row to DataSet.
@@ -640,10 +646,11 @@ Public Class OrderDataDetailsDateRangeDataAdapter
 		m_ProductPackagingID = 0
 		m__CompanyTypeIDIsNull = False
 		m_CompanyTypeID = 0
-		' A transaction already set is kept. Otherwise one is taken from the thread's named data
-		' slot, so a transaction opened elsewhere on the same thread is joined without being
-		' passed in. Once picked up, it stays for later fills on this adapter.
-		If Transaction Is Nothing Then
+		' A transaction already set is kept while it is open. Otherwise one is taken from the
+		' thread's named data slot, so a transaction opened elsewhere on the same thread is joined
+		' without being passed in. Once picked up, it stays for later fills on this adapter until
+		' it has completed.
+		If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
 			Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 		End If
 	End Sub
