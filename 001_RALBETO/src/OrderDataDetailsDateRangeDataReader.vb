@@ -70,6 +70,7 @@ Public Class OrderDataDetailsDateRangeDataReader
 
 
     Private Sub init_reader()
+        Dispose()
         Initialize()
 
         orderString = GetOrderString(Order)
@@ -117,10 +118,10 @@ Public Class OrderDataDetailsDateRangeDataReader
             m_Disposed = True
 
             Try
-                OrdersDetailsSelect3.Close()
+                If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -219,7 +220,7 @@ Public Class OrderDataDetailsDateRangeDataReader
 
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
