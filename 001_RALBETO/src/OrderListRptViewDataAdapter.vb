@@ -180,8 +180,8 @@ Public Class OrderListRptViewDataAdapter
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, _
                                            ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
         Dim fillTables As DataTable()
-        fillTables = New DataTable((dataSet.Tables.Count + 1) - 1) {}
-        dataSet.Tables.CopyTo(fillTables, dataSet.Tables.Count)
+        fillTables = New DataTable(dataSet.Tables.Count - 1) {}
+        dataSet.Tables.CopyTo(fillTables, 0)
         Return fillTables
     End Function
 
@@ -274,24 +274,29 @@ Public Class OrderListRptViewDataAdapter
                                             ByVal dtEndOrderDate As DateTime) As Integer
 
         connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+        OrdersDetailsSelect1 = Nothing
+        Try
+            cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [ProductType] T3 ON T3.[ProductTypeID] = T2.[ProductTypeID]) INNER JOIN [ProductPackaging] T4 ON T4.[ProductPackagingID] = T2.[ProductPackagingID]) INNER JOIN [Orders] T5 ON T5.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T6 ON T6.[CompanyID] = T5.[CompanyID]) WHERE " + filterString + " (T5.[OrderedDate] >= @dtStartOrderDate and T5.[OrderedDate] <= @dtEndOrderDate) AND (T5.[OrderInactive] = 0) ", False)
 
-        cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [ProductType] T3 ON T3.[ProductTypeID] = T2.[ProductTypeID]) INNER JOIN [ProductPackaging] T4 ON T4.[ProductPackagingID] = T2.[ProductPackagingID]) INNER JOIN [Orders] T5 ON T5.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T6 ON T6.[CompanyID] = T5.[CompanyID]) WHERE (T5.[OrderedDate] >= @dtStartOrderDate and T5.[OrderedDate] <= @dtEndOrderDate) AND (T5.[OrderInactive] = 0) ", False)
-
-        If (cmOrdersDetailsSelect1.IDbCommand.Parameters.Count() = 0) Then
-            cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dtStartOrderDate", SqlDbType.DateTime))
-            cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dtEndOrderDate", SqlDbType.DateTime))
-        End If
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dtStartOrderDate)
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dtEndOrderDate)
-        cmOrdersDetailsSelect1.ErrorMask = CType(1, ErrorMask)
-        OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData
-        If OrdersDetailsSelect1.IsDBNull(0) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
-        End If
-        OrdersDetailsSelect1.Close()
-        dsDefault.CloseConnection(connOrdersDetailsSelect1)
+            If (cmOrdersDetailsSelect1.IDbCommand.Parameters.Count() = 0) Then
+                cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dtStartOrderDate", SqlDbType.DateTime))
+                cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dtEndOrderDate", SqlDbType.DateTime))
+            End If
+            cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, DateTimeUtil.ResetMilliseconds(dtStartOrderDate))
+            cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dtEndOrderDate))
+            cmOrdersDetailsSelect1.ErrorMask = CType(1, ErrorMask)
+            OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData
+            If OrdersDetailsSelect1.IsDBNull(0) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
+            End If
+        Finally
+            If Not OrdersDetailsSelect1 Is Nothing Then
+                OrdersDetailsSelect1.Close()
+            End If
+            dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        End Try
         Return m_RecordCount
     End Function
 
@@ -511,10 +516,11 @@ Public Class OrderListRptViewDataAdapter
 
 
     ''' <summary>
-    '''     Dispose the DataStore objects
+    '''     Dispose the DataStore objects and create a new one for the next call
     ''' </summary>
     Protected Sub Cleanup()
         Me.dsDefault.Dispose()
+        Me.dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
     End Sub
 
 
@@ -628,8 +634,8 @@ Public Class OrderListRptViewDataAdapter
         m__OrderItemQuantityIsNull = False
         m_OrderItemQuantity = 0
         m_ItemTotalPrice = 0.0
-        ' set the parent transaction if it's not already set
-        If (Me.Transaction Is Nothing) Then
+        ' set the parent transaction if it's not already set or has completed
+        If (Me.Transaction Is Nothing) OrElse (Me.Transaction.Connection Is Nothing) Then
             Me.Transaction = System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction"))
         End If
     End Sub
