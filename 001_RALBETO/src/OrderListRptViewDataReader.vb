@@ -65,6 +65,7 @@ Public Class OrderListRptViewDataReader
 		orderString = GetOrderString(Order)
 	End Sub
 	Private Sub init_reader()
+		If dsDefault IsNot Nothing Then Dispose()
 		Initialize()
 		' The sort clause is rebuilt here, so changes to Order made after construction still apply
 		' when Open runs.
@@ -103,10 +104,10 @@ Public Class OrderListRptViewDataReader
 			' The nested Finally blocks make sure the connection close and Cleanup still run if an
 			' earlier close throws.
 			Try
-				OrdersDetailsSelect3.Close()
+				If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
 			Finally
 				Try
-					connDefault.Close()
+					If connDefault IsNot Nothing Then connDefault.Close()
 				Finally
 					Cleanup()
 				End Try
@@ -174,7 +175,7 @@ Public Class OrderListRptViewDataReader
 	End Function
 	
 	Protected Sub Cleanup()
-		DsDefault.Dispose()
+		If dsDefault IsNot Nothing Then DsDefault.Dispose()
 	End Sub
 	
 	Private Sub Initialize()
