@@ -189,8 +189,8 @@ Public Class OrderReportDataAdapter
     Dim m_PriceChangeReason As String
     Dim m_OrderItemNote As String
     ''' <summary>
-    ''' Created once per instance with Configuration.ConnectionString and disposed by Cleanup after
-    ''' each fill.
+    ''' Created with Configuration.ConnectionString. Cleanup disposes it after each fill and
+    ''' replaces it with a new one.
     ''' </summary>
     Dim dsDefault As DataStore = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     Private currentResourceManager As System.Resources.ResourceManager
@@ -343,26 +343,30 @@ Public Class OrderReportDataAdapter
     Private Function GetInternalRecordCount(ByVal lngOrderID As Integer) As Integer
         connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
         ' Uses the same joins and order condition as the fill query, so the count equals the rows
-        ' an unfiltered, unpaged Fill loads. Filter is not applied here. This method always opens
+        ' an unpaged Fill loads, with Filter applied the same way. This method always opens
         ' its own read-only connection and does not use Transaction. Because of the INNER JOINs, a
         ' line item whose order, employee, product, product type or packaging row is missing is
         ' not counted. Missing company, suburb, state, company type, group or credit reason rows
         ' do not drop it.
-        cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((((((((([OrdersDetails] T1 INNER JOIN [Orders] T2 ON T2.[OrderID] = T1.[OrderID]) LEFT JOIN [CreditReason] T3 ON T3.[CreditReasonID] = T2.[CreditReasonID]) LEFT JOIN [Company] T4 ON T4.[CompanyID] = T2.[CompanyID]) LEFT JOIN [Suburb] T5 ON T5.[SuburbID] = T4.[SuburbID]) LEFT JOIN [State] T6 ON T6.[StateID] = T4.[StateID]) LEFT JOIN [CompanyType] T7 ON T7.[CompanyTypeID] = T4.[CompanyTypeID]) LEFT JOIN [Group] T8 ON T8.[GroupID] = T4.[GroupID]) INNER JOIN [Employee] T9 ON T9.[EmployeeID] = T2.[EmployeeID]) INNER JOIN [Product] T10 ON T10.[ProductID] = T1.[ProductID]) INNER JOIN [ProductType] T11 ON T11.[ProductTypeID] = T10.[ProductTypeID]) INNER JOIN [ProductPackaging] T12 ON T12.[ProductPackagingID] = T10.[ProductPackagingID]) WHERE T1.[OrderID] = @lngOrderID ", False)
+        cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((((((((([OrdersDetails] T1 INNER JOIN [Orders] T2 ON T2.[OrderID] = T1.[OrderID]) LEFT JOIN [CreditReason] T3 ON T3.[CreditReasonID] = T2.[CreditReasonID]) LEFT JOIN [Company] T4 ON T4.[CompanyID] = T2.[CompanyID]) LEFT JOIN [Suburb] T5 ON T5.[SuburbID] = T4.[SuburbID]) LEFT JOIN [State] T6 ON T6.[StateID] = T4.[StateID]) LEFT JOIN [CompanyType] T7 ON T7.[CompanyTypeID] = T4.[CompanyTypeID]) LEFT JOIN [Group] T8 ON T8.[GroupID] = T4.[GroupID]) INNER JOIN [Employee] T9 ON T9.[EmployeeID] = T2.[EmployeeID]) INNER JOIN [Product] T10 ON T10.[ProductID] = T1.[ProductID]) INNER JOIN [ProductType] T11 ON T11.[ProductTypeID] = T10.[ProductTypeID]) INNER JOIN [ProductPackaging] T12 ON T12.[ProductPackagingID] = T10.[ProductPackagingID]) WHERE " + filterString + " T1.[OrderID] = @lngOrderID ", False)
         ' The parameter is added only when the command has none, so a command returned with its
         ' parameter already present is reused as is.
         If cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0 Then cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlClient.SqlParameter("@lngOrderID", SqlDbType.Int))
         cmOrdersDetailsSelect1.SetParameter(0, lngOrderID)
         cmOrdersDetailsSelect1.ErrorMask = Deklarit.Data.ErrorMask.NoError
-        OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
-        ' A NULL count is treated as zero.
-        If OrdersDetailsSelect1.IsDBNull(0) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
-        End If
-        OrdersDetailsSelect1.Close()
-        dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        OrdersDetailsSelect1 = Nothing
+        Try
+            OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
+            ' A NULL count is treated as zero.
+            If OrdersDetailsSelect1.IsDBNull(0) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
+            End If
+        Finally
+            If Not OrdersDetailsSelect1 Is Nothing Then OrdersDetailsSelect1.Close()
+            dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        End Try
         Return m_RecordCount
 
     End Function
@@ -748,8 +752,9 @@ Public Class OrderReportDataAdapter
     End Sub
 
     Protected Sub Cleanup()
-        ' Disposes the DataStore created once for this instance in its field initialiser.
+        ' Disposes the current DataStore and creates a new one for the next fill or count.
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowOrdersdetails()
@@ -1120,10 +1125,10 @@ Public Class OrderReportDataAdapter
         Me.m__CompanyTypeIDIsNull = False
         Me.m_CompanyTypeID = 0
         m_ItemTotalPrice = 0
-        If Transaction Is Nothing Then
-            ' When no transaction was set, the one stored in the thread's "_Deklarit_Transaction"
-            ' data slot is picked up, if any. Once picked up it stays in Transaction, so later
-            ' fills on this instance keep using it.
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
+            ' When no open transaction was set, the one stored in the thread's
+            ' "_Deklarit_Transaction" data slot is picked up, if any. Once picked up it stays in
+            ' Transaction, so later fills on this instance keep using it until it has completed.
             Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
         End If
     End Sub
