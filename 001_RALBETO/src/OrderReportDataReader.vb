@@ -135,6 +135,7 @@ Public Class OrderReportDataReader
 
 	Private Sub init_reader ()
 	
+		If dsDefault IsNot Nothing Then Me.Dispose()
 		Initialize()
 		' The sort is rebuilt on every Open, so changes to Order made after construction take
 		' effect. If Order is set to Nothing, GetOrderString throws.
@@ -182,10 +183,10 @@ Public Class OrderReportDataReader
 			' The nested Finally blocks still close the connection and dispose the store when
 			' an earlier close throws.
 			Try
-				Me.OrdersDetailsSelect3.Close()
+				If Me.OrdersDetailsSelect3 IsNot Nothing Then Me.OrdersDetailsSelect3.Close()
 			Finally
 				Try
-					Me.connDefault.Close()
+					If Me.connDefault IsNot Nothing Then Me.connDefault.Close()
 				Finally
 					Me.Cleanup()
 				End Try
@@ -258,7 +259,7 @@ Public Class OrderReportDataReader
 	End Function
 	
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 	
 	Private Sub Initialize()
