@@ -38,6 +38,7 @@ Implements IDisposable
 
 
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize()
         orderString = GetOrderString(Order)
         dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
@@ -75,10 +76,10 @@ Implements IDisposable
             m_Disposed = True
 
             Try
-                OrdersDetailsSelect3.Close()
+                If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -243,7 +244,7 @@ Implements IDisposable
     End Class
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
     ''
     '' The default DataStore for the default database.
