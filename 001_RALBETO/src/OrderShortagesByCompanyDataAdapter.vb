@@ -17,8 +17,8 @@ Public Class OrderShortagesByCompanyDataAdapter
 
 #Region " Class Constructor "
     ''' <summary>
-    ''' The data store and the empty sort list are set up once per instance. The order clause is
-    ''' computed here and again on each fill.
+    ''' The data store and the empty sort list are set up here; Cleanup replaces the data store
+    ''' after each use. The order clause is computed here and again on each fill.
     ''' </summary>
     Public Sub New()
         MyBase.New()
@@ -167,8 +167,8 @@ Public Class OrderShortagesByCompanyDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements IDataAdapter.FillSchema
-        Dim arrDataTable(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(arrDataTable, dataSet.Tables.Count)
+        Dim arrDataTable(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(arrDataTable, 0)
         Return arrDataTable
     End Function
 
@@ -236,8 +236,8 @@ Public Class OrderShortagesByCompanyDataAdapter
     End Function    ' FillPage
 
     ''' <summary>
-    ''' Counts the matching lines using the same joins, date range and quantity condition as the
-    ''' select.
+    ''' Counts the matching lines using the same joins, date range, quantity condition and Filter
+    ''' as the select.
     ''' </summary>
     Public Overridable Function GetRecordCount(ByVal dteStartDate As Date, ByVal dteEndDate As Date) As Integer Implements IOrderShortagesByCompanyDataAdapter.GetRecordCount
         Return GetInternalRecordCount(dteStartDate, dteEndDate)
@@ -246,7 +246,7 @@ Public Class OrderShortagesByCompanyDataAdapter
     Private Function GetInternalRecordCount(ByVal dteStartDate As Date, ByVal dteEndDate As Date) As Integer
         connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection
         'Create the command object
-        cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Orders] T3 ON T3.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T4 ON T4.[CompanyID] = T3.[CompanyID]) WHERE (T3.[OrderCheckoutDate] >= @dteStartDate and T3.[OrderCheckoutDate] <= @dteEndDate) AND (T1.[ItemQuantity] > T1.[OrderItemQuantity]) ", False)
+        cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Orders] T3 ON T3.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T4 ON T4.[CompanyID] = T3.[CompanyID]) WHERE " + filterString + " (T3.[OrderCheckoutDate] >= @dteStartDate and T3.[OrderCheckoutDate] <= @dteEndDate) AND (T1.[ItemQuantity] > T1.[OrderItemQuantity]) ", False)
 
         ' Parameters are added only when the command has none. Index 0 is the start date and index
         ' 1 the end date, matching the SetParameterDateTimeObject calls.
@@ -257,25 +257,28 @@ Public Class OrderShortagesByCompanyDataAdapter
             cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dteEndDate", SqlDbType.DateTime))
         End If
         ' Set the parameters' runtime value
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dteStartDate)
+        cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, DateTimeUtil.ResetMilliseconds(dteStartDate))
 
         ' Set the parameters' runtime value
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndDate)
+        cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dteEndDate))
 
         cmOrdersDetailsSelect1.ErrorMask = ErrorMask.SqlExceptions
         'Execute the query
-        OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData
+        OrdersDetailsSelect1 = Nothing
+        Try
+            OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData
 
-        ' A null result from COUNT is treated as zero rows.
-        If OrdersDetailsSelect1.IsDBNull(0) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
-        End If
-
-        'Close the reader and the connection
-        OrdersDetailsSelect1.Close
-        dsDefault.CloseConnection(connOrdersDetailsSelect1)
+            ' A null result from COUNT is treated as zero rows.
+            If OrdersDetailsSelect1.IsDBNull(0) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
+            End If
+        Finally
+            'Close the reader and the connection
+            If Not OrdersDetailsSelect1 Is Nothing Then OrdersDetailsSelect1.Close
+            dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        End Try
         Return m_RecordCount
     End Function
 
@@ -592,10 +595,11 @@ Public Class OrderShortagesByCompanyDataAdapter
     End Sub
 
     ''' <summary>
-    ''' Disposes the data store that was created in the constructor.
+    ''' Disposes the current data store and creates a new one for the next call.
     ''' </summary>
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowOrdersdetails()
@@ -695,10 +699,10 @@ Public Class OrderShortagesByCompanyDataAdapter
         m_OrderItemType = ""
 
         ' get the transaction from the thread
-        If Transaction Is Nothing Then
-            ' This is used only when no transaction was set on the adapter. Once picked up, it
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
+            ' This is used only when no open transaction is set on the adapter. Once picked up, it
             ' stays in the property, so later fills on this instance reuse it without reading the
-            ' thread slot again.
+            ' thread slot again until it has completed.
             Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
         End If
     End Sub
