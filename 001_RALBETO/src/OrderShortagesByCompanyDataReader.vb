@@ -73,6 +73,7 @@ Public Class OrderShortagesByCompanyDataReader
     ''' clears m_Disposed so a reused instance can be disposed again.
     ''' </summary>
     Private Sub init_reader()
+        If Not Me.dsDefault Is Nothing Then Dispose()
         Initialize()
         orderString = GetOrderString(Order)
         dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
@@ -118,12 +119,12 @@ Public Class OrderShortagesByCompanyDataReader
         If Not Me.m_Disposed Then
             Me.m_Disposed = True
             Try
-                Me.OrdersDetailsSelect3.Close()
+                If Not Me.OrdersDetailsSelect3 Is Nothing Then Me.OrdersDetailsSelect3.Close()
             Finally
                 ' The nested Finally blocks still close the connection and dispose the DataStore
                 ' if closing the reader throws.
                 Try
-                    Me.connDefault.Close()
+                    If Not Me.connDefault Is Nothing Then Me.connDefault.Close()
                 Finally
                     Me.Cleanup()
                 End Try
@@ -189,7 +190,7 @@ Public Class OrderShortagesByCompanyDataReader
     End Function
 
     Protected Sub Cleanup()
-        Me.dsDefault.Dispose()
+        If Not Me.dsDefault Is Nothing Then Me.dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
