@@ -127,8 +127,8 @@ Public Class OrderShortagesDataAdapter
 	Public Overridable Overloads Function  FillSchema(ByVal dataSet As DataSet, _
 		ByVal schemaType As SchemaType
 		) As DataTable() Implements IDataAdapter.FillSchema
-		Dim DataTables(dataSet.Tables.Count) As DataTable	 
-		dataSet.Tables.CopyTo(DataTables, dataSet.Tables.Count)
+		Dim DataTables(dataSet.Tables.Count - 1) As DataTable	 
+		dataSet.Tables.CopyTo(DataTables, 0)
 		Return DataTables 
 	End Function 
 
@@ -254,7 +254,7 @@ Public Class OrderShortagesDataAdapter
 		sWhereString = ""
 		' A CompanyID of 0 turns the company filter off. Any other value, including a negative
 		' one, is embedded as a number literal.
-		If lngCompanyID <> 0 Then sWhereString = sWhereString & " and (T3.[CompanyID] = " & Deklarit.Utils.StringUtil.Str(CDec(lngCompanyID), 5, 0) & ")"
+		If lngCompanyID <> 0 Then sWhereString = sWhereString & " and (T3.[CompanyID] = " & lngCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 		' An empty order number turns this filter off. A Nothing order number throws at
 		' .Length, so callers pass "" to skip it. Single quotes are doubled so the value stays
 		' inside the SQL string literal, and trailing spaces are trimmed.
@@ -267,6 +267,8 @@ Public Class OrderShortagesDataAdapter
 			cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand( _
 			scmdbuf, False)
 			cmOrdersDetailsSelect1.ErrorMask = 1
+			OrdersDetailsSelect1 = Nothing
+			Try
 			OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
 			' COUNT(*) returns a value even when no row matches; the null check just maps a
 			' NULL to 0.
@@ -275,8 +277,10 @@ Public Class OrderShortagesDataAdapter
 			Else
 				m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
 			End If
-			OrdersDetailsSelect1.Close()
+			Finally
+			If Not OrdersDetailsSelect1 Is Nothing Then OrdersDetailsSelect1.Close()
 			dsDefault.CloseConnection(connOrdersDetailsSelect1)
+			End Try
 
 		Return m_RecordCount
 	End Function
@@ -355,7 +359,7 @@ Public Class OrderShortagesDataAdapter
 			sDynWhereString = sDynWhereString & " WHERE (T3.[OrderCheckoutDate] >= " & CStr(IIf(Date.Compare(AV8dteStar, Deklarit.Utils.DateTimeUtil.YMDToD(1753, 1, 1)) > 0, "convert( DATETIME,'" & Deklarit.Utils.DateTimeUtil.TToC(AV8dteStar, 10, 8, 0, 0) & "',120)", "convert( DATETIME, '17530101', 112 )")) & " and T3.[OrderCheckoutDate] <= " & CStr(IIf(Date.Compare(AV9dteEndD, Deklarit.Utils.DateTimeUtil.YMDToD(1753, 1, 1)) > 0, "convert( DATETIME,'" & Deklarit.Utils.DateTimeUtil.TToC(AV9dteEndD, 10, 8, 0, 0) & "',120)", "convert( DATETIME, '17530101', 112 )")) & ")"
 			sDynWhereString = sDynWhereString & " and (T1.[ItemQuantity] > T1.[OrderItemQuantity])"
 			sWhereString = ""
-			If AV10lngCom <> 0 Then sWhereString = sWhereString & " and (T3.[CompanyID] = " & Deklarit.Utils.StringUtil.Str(CDec(AV10lngCom), 5, 0) & ")"
+			If AV10lngCom <> 0 Then sWhereString = sWhereString & " and (T3.[CompanyID] = " & AV10lngCom.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 			If AV11strOrd.Length <> 0 Then sWhereString = sWhereString & " and (T3.[OrderNo] = '" & Deklarit.Utils.StringUtil.RTrim(Deklarit.Utils.StringUtil.StringReplace(AV11strOrd, "'", "''")) & "')"
 			sDynWhereString = sDynWhereString & sWhereString
 			sDynOrderString = ""
@@ -450,6 +454,7 @@ Public Class OrderShortagesDataAdapter
 
 	Overloads Protected Sub  Cleanup()
 		dsDefault.Dispose()
+		dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
 	End Sub 
 
 	Private Sub  AddRowOrdersdetails()
@@ -524,10 +529,10 @@ Public Class OrderShortagesDataAdapter
 		m__OrderCheckoutDateIsNull = False
 		m_OrderCheckoutDate = Date.MinValue
 
-		' If no transaction was assigned, one stored in the thread's "_Deklarit_Transaction"
+		' If no open transaction was assigned, one stored in the thread's "_Deklarit_Transaction"
 		' named data slot is picked up. That lets a caller enlist every adapter on the thread
 		' at once.
-		If ( Me.Transaction Is Nothing ) Then
+		If ( Me.Transaction Is Nothing ) OrElse ( Me.Transaction.Connection Is Nothing ) Then
 			Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")),IDbTransaction)
 		End If
 
@@ -561,6 +566,7 @@ Public Class OrderShortagesDataReader
 	''' Each Open builds a fresh data store, and Dispose releases it.
 	''' </summary>
 	Private Sub init_reader()
+		If Not dsDefault Is Nothing Then Dispose()
 		Initialize() 
 		dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
 		m_Disposed = False
@@ -579,7 +585,7 @@ Public Class OrderShortagesDataReader
 		scmdbuf = scmdbuf & " WHERE (T3.[OrderCheckoutDate] >= " & CStr(IIf(Date.Compare(dteStartDate, Deklarit.Utils.DateTimeUtil.YMDToD(1753, 1, 1)) > 0, "convert( DATETIME,'" & Deklarit.Utils.DateTimeUtil.TToC(dteStartDate, 10, 8, 0, 0) & "',120)", "convert( DATETIME, '17530101', 112 )")) & " and T3.[OrderCheckoutDate] <= " & CStr(IIf(Date.Compare(dteEndDate, Deklarit.Utils.DateTimeUtil.YMDToD(1753, 1, 1)) > 0, "convert( DATETIME,'" & Deklarit.Utils.DateTimeUtil.TToC(dteEndDate, 10, 8, 0, 0) & "',120)", "convert( DATETIME, '17530101', 112 )")) & ")"
 		scmdbuf = scmdbuf & " and (T1.[ItemQuantity] > T1.[OrderItemQuantity])"
 		sWhereString = ""
-		If lngCompanyID <> 0 Then sWhereString = sWhereString & " and (T3.[CompanyID] = " & Deklarit.Utils.StringUtil.Str(CDec(lngCompanyID), 5, 0) & ")"
+		If lngCompanyID <> 0 Then sWhereString = sWhereString & " and (T3.[CompanyID] = " & lngCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 		If strOrderNo.Length <> 0 Then sWhereString = sWhereString & " and (T3.[OrderNo] = '" & Deklarit.Utils.StringUtil.RTrim(Deklarit.Utils.StringUtil.StringReplace(strOrderNo, "'", "''")) & "')"
 		scmdbuf = scmdbuf & sWhereString
 		scmdbuf = scmdbuf & ""
@@ -599,11 +605,11 @@ Public Class OrderShortagesDataReader
 			' The nested Finally blocks make sure the connection close and the data store
 			' cleanup still run if closing the reader throws.
 			Try
-				OrdersDetailsSelect3.Close()
+				If Not OrdersDetailsSelect3 Is Nothing Then OrdersDetailsSelect3.Close()
 			Finally
 
 				Try
-				connDefault.Close()
+				If Not connDefault Is Nothing Then connDefault.Close()
 			Finally
 				Cleanup()
 			End Try
@@ -618,7 +624,7 @@ Public Class OrderShortagesDataReader
 	End Sub 
 
 	Overloads Protected Sub  Cleanup()
-		dsDefault.Dispose()
+		If Not dsDefault Is Nothing Then dsDefault.Dispose()
 	End Sub 
 
 	Private Sub  Initialize()
