@@ -62,8 +62,8 @@ Private m_CompanyName As String
 
 #Region "			For the CALL Protocol"
  ''' <summary>
- ''' This data store is created once per adapter from Configuration.ConnectionString, and Cleanup
- ''' disposes it.
+ ''' This data store is created from Configuration.ConnectionString, and Cleanup disposes it and
+ ''' creates a new one for later calls.
  ''' </summary>
  Dim dsDefault As DataStore = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
  Private resourceManager As System.Resources.ResourceManager
@@ -196,9 +196,9 @@ Private m_CompanyName As String
      If lngCompanyID <> 0 Then
          ' sWhereString was cleared just above, so the else branch is always taken here.
          If String.Compare("".TrimEnd(" "c), sWhereString.TrimEnd(" "c), False, System.Globalization.CultureInfo.CurrentCulture) <> 0 Then
-             sWhereString = sWhereString & " and (T1.[CompanyID] = " & (Utils.StringUtil.Str(lngCompanyID, 5, 0)) & ")"
+             sWhereString = sWhereString & " and (T1.[CompanyID] = " & (lngCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture)) & ")"
          Else
-             sWhereString = sWhereString & "T1.[CompanyID] = " & (Utils.StringUtil.Str(lngCompanyID, 5, 0))
+             sWhereString = sWhereString & "T1.[CompanyID] = " & (lngCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture))
          End If
      End If
 
@@ -209,20 +209,28 @@ Private m_CompanyName As String
          scmdbuf = ""
      End If
 
+     OrderTemplatesSelect1 = Nothing
      connOrderTemplatesSelect1 = dsDefault.GetReadOnlyConnection()
-     cmOrderTemplatesSelect1 = connOrderTemplatesSelect1.GetCommand(scmdbuf, False)
-     cmOrderTemplatesSelect1.ErrorMask = CType(1, ErrorMask)
-     OrderTemplatesSelect1 = cmOrderTemplatesSelect1.FetchData()
+     Try
+         cmOrderTemplatesSelect1 = connOrderTemplatesSelect1.GetCommand(scmdbuf, False)
+         cmOrderTemplatesSelect1.ErrorMask = CType(1, ErrorMask)
+         OrderTemplatesSelect1 = cmOrderTemplatesSelect1.FetchData()
 
-     ' A null count is treated as 0.
-     If OrderTemplatesSelect1.IsDBNull(0) Then
-         m_RecordCount = 0
-     Else
-         m_RecordCount = OrderTemplatesSelect1.GetInt32(0)
-     End If
-
-     OrderTemplatesSelect1.Close()
-     dsDefault.CloseConnection(connOrderTemplatesSelect1)
+         ' A null count is treated as 0.
+         If OrderTemplatesSelect1.IsDBNull(0) Then
+             m_RecordCount = 0
+         Else
+             m_RecordCount = OrderTemplatesSelect1.GetInt32(0)
+         End If
+     Finally
+         Try
+             If Not OrderTemplatesSelect1 Is Nothing Then
+                 OrderTemplatesSelect1.Close()
+             End If
+         Finally
+             dsDefault.CloseConnection(connOrderTemplatesSelect1)
+         End Try
+     End Try
      Return m_RecordCount
  End Function
 
@@ -285,9 +293,9 @@ Private m_CompanyName As String
          ' sWhereString was cleared just above, so this compare always finds it empty and the
          ' else branch runs.
          If String.Compare("".TrimEnd(" "c), sWhereString.TrimEnd(" "c), False, System.Globalization.CultureInfo.CurrentCulture) <> 0 Then
-             sWhereString = sWhereString & " and (T1.[CompanyID] = " & (Utils.StringUtil.Str(AV8lngComp, 5, 0)) & ")"
+             sWhereString = sWhereString & " and (T1.[CompanyID] = " & (AV8lngComp.ToString(System.Globalization.CultureInfo.InvariantCulture)) & ")"
          Else
-             sWhereString = sWhereString & "T1.[CompanyID] = " & (Utils.StringUtil.Str(AV8lngComp, 5, 0))
+             sWhereString = sWhereString & "T1.[CompanyID] = " & (AV8lngComp.ToString(System.Globalization.CultureInfo.InvariantCulture))
          End If
      End If
 
@@ -387,6 +395,7 @@ Private m_CompanyName As String
 
  Protected Sub Cleanup()
      dsDefault.Dispose()
+     dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
  End Sub
 
  Private Sub AddRowOrdertemplates()
@@ -420,10 +429,10 @@ Private m_CompanyName As String
      m_CompanyName = ""
      m__OrderTemplateActiveIsNull = False
      m_OrderTemplateActive = False
-     ' If no transaction was assigned, this uses the one stored in the thread's
-     ' "_Deklarit_Transaction" slot, if there is one. If the slot is empty, Transaction stays
-     ' Nothing.
-     If Transaction Is Nothing Then
+     ' If no transaction was assigned, or the one assigned has finished, this uses the one stored
+     ' in the thread's "_Deklarit_Transaction" slot, if there is one. If the slot is empty,
+     ' Transaction becomes Nothing.
+     If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
          Transaction = CType(System.Threading.Thread.GetData( _
          System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
      End If
@@ -463,6 +472,7 @@ Implements IDisposable
  End Sub
 
  Private Sub init_reader()
+     If Not m_Disposed AndAlso dsDefault IsNot Nothing Then Dispose()
      Initialize()
      ' Every Open creates its own data store.
      dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
@@ -480,9 +490,9 @@ Implements IDisposable
      If lngCompanyID <> 0 Then
          ' sWhereString was cleared just above, so the else branch is always taken here.
          If String.Compare("".TrimEnd(" "c), sWhereString.TrimEnd(" "c), False, System.Globalization.CultureInfo.CurrentCulture) <> 0 Then
-             sWhereString = sWhereString & " and (T1.[CompanyID] = " & (StringUtil.Str(lngCompanyID, 5, 0)) & ")"
+             sWhereString = sWhereString & " and (T1.[CompanyID] = " & (lngCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture)) & ")"
          Else
-             sWhereString = sWhereString & "T1.[CompanyID] = " & (StringUtil.Str(lngCompanyID, 5, 0))
+             sWhereString = sWhereString & "T1.[CompanyID] = " & (lngCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture))
          End If
      End If
     
@@ -509,10 +519,10 @@ Implements IDisposable
      If Not m_Disposed Then
          m_Disposed = True
          Try
-             OrderTemplatesSelect3.Close()
+             If OrderTemplatesSelect3 IsNot Nothing Then OrderTemplatesSelect3.Close()
          Finally
              Try
-                 connDefault.Close()
+                 If connDefault IsNot Nothing Then connDefault.Close()
              Finally
                  Cleanup()
              End Try
@@ -525,7 +535,7 @@ Implements IDisposable
  End Sub
 
  Protected Sub Cleanup()
-     dsDefault.Dispose()
+     If dsDefault IsNot Nothing Then dsDefault.Dispose()
  End Sub
 
  Private Sub Initialize()
