@@ -19,6 +19,9 @@ Public Class OrderTemplatesDataReader
     Private Sub init_reader()
         'Purpose: Create required objects.
        
+        'Release the reader of an earlier Open.
+        If Not m_Disposed AndAlso dsDefault IsNot Nothing Then Dispose()
+
         'Initialize variables.
         Initialize()
 
@@ -123,13 +126,13 @@ Public Class OrderTemplatesDataReader
             ' reader throws.
             Try
 
-                OrderTemplatesSelect6.Close()
+                If OrderTemplatesSelect6 IsNot Nothing Then OrderTemplatesSelect6.Close()
 
             Finally
 
                 Try
 
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
 
                 Finally
 
@@ -155,7 +158,7 @@ Public Class OrderTemplatesDataReader
         'Purpose: Perform object "clean-up" prior to destruction.
 
         'Dispose of the Datastore.
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
 
 
     End Sub
