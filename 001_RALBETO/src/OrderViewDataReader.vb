@@ -12,6 +12,9 @@ Public Class OrderViewDataReader
    Private m_Disposed As [Boolean]
 
    Private Sub init_reader()
+      If dsDefault IsNot Nothing Then
+         Dispose()
+      End If
       Initialize()
       dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
       m_Disposed = False
@@ -71,10 +74,10 @@ Public Class OrderViewDataReader
          sWhereString = sWhereString & " and (T3.[CompanyTruckRunNo] = " & Deklarit.Utils.StringUtil.Str(CDec(intTruckRun), 2, 0) & ")"
       End If
       If intOrderLocation <> 0 Then
-         sWhereString = sWhereString & " and (T1.[OrdersLocationID] = " & Deklarit.Utils.StringUtil.Str(CDec(intOrderLocation), 5, 0) & ")"
+         sWhereString = sWhereString & " and (T1.[OrdersLocationID] = " & intOrderLocation.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
       End If
       If lngOrderID <> 0 Then
-         sWhereString = sWhereString & " and (T1.[OrderID] = " & Deklarit.Utils.StringUtil.Str(CDec(lngOrderID), 5, 0) & ")"
+         sWhereString = sWhereString & " and (T1.[OrderID] = " & lngOrderID.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
       End If
       scmdbuf = scmdbuf & sWhereString
       scmdbuf = scmdbuf & ""
@@ -87,10 +90,14 @@ Public Class OrderViewDataReader
       If Not m_Disposed Then
          m_Disposed = True
          Try
-            OrdersSelect3.Close()
+            If OrdersSelect3 IsNot Nothing Then
+               OrdersSelect3.Close()
+            End If
          Finally
             Try
-               connDefault.Close()
+               If connDefault IsNot Nothing Then
+                  connDefault.Close()
+               End If
             Finally
                Cleanup()
             End Try
@@ -101,7 +108,9 @@ Public Class OrderViewDataReader
       Dispose()
    End Sub
    Protected Sub Cleanup()
-      dsDefault.Dispose()
+      If dsDefault IsNot Nothing Then
+         dsDefault.Dispose()
+      End If
    End Sub
    Private Sub Initialize()
       m_Disposed = False
