@@ -218,8 +218,8 @@ Public Class OrderZeroProductsDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim dataTables(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(dataTables, dataSet.Tables.Count)
+        Dim dataTables(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(dataTables, 0)
         Return dataTables
     End Function
 
@@ -285,7 +285,7 @@ Public Class OrderZeroProductsDataAdapter
 
         Me.connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
         cmOrdersDetailsSelect1 = Me.connOrdersDetailsSelect1.GetCommand(
- "SELECT COUNT(*) FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Orders] T3 ON T3.[OrderID] = T1.[OrderID]) INNER JOIN [Employee] T4 ON T4.[EmployeeID] = T3.[EmployeeID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T3.[CompanyID]) WHERE (T3.[OrderCheckoutDate] >= @dteStartCheckoutDate and T3.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T1.[OrderItemQuantity] = 0) AND (T1.[OrderItemWeight] = 0) " _
+ "SELECT COUNT(*) FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Orders] T3 ON T3.[OrderID] = T1.[OrderID]) INNER JOIN [Employee] T4 ON T4.[EmployeeID] = T3.[EmployeeID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T3.[CompanyID]) WHERE " & filterString & " (T3.[OrderCheckoutDate] >= @dteStartCheckoutDate and T3.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T1.[OrderItemQuantity] = 0) AND (T1.[OrderItemWeight] = 0) " _
           , False)
 
         If cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0 Then
@@ -296,17 +296,23 @@ Public Class OrderZeroProductsDataAdapter
             cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(parDteEndCheckoutDate)
         End If
 
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dteStartCheckoutDate)
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
+        cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+        cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
         cmOrdersDetailsSelect1.ErrorMask = ErrorMask.ThrowOnNotFound
-        Me.OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
-        If Me.OrdersDetailsSelect1.IsDBNull(0) Then
-            Me.m_RecordCount = 0
-        Else
-            Me.m_RecordCount = Me.OrdersDetailsSelect1.GetInt32(0)
-        End If
-        Me.OrdersDetailsSelect1.Close()
-        dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        Me.OrdersDetailsSelect1 = Nothing
+        Try
+            Me.OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
+            If Me.OrdersDetailsSelect1.IsDBNull(0) Then
+                Me.m_RecordCount = 0
+            Else
+                Me.m_RecordCount = Me.OrdersDetailsSelect1.GetInt32(0)
+            End If
+        Finally
+            If Not Me.OrdersDetailsSelect1 Is Nothing Then
+                Me.OrdersDetailsSelect1.Close()
+            End If
+            dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        End Try
         Return Me.m_RecordCount
     End Function
 
@@ -505,6 +511,7 @@ Public Class OrderZeroProductsDataAdapter
     End Sub
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowOrdersdetails()
@@ -575,7 +582,7 @@ Public Class OrderZeroProductsDataAdapter
         m__EmployeeIDIsNull = False
         m_EmployeeID = 0
 
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub
