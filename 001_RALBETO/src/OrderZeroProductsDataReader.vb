@@ -54,6 +54,7 @@ Public Class OrderZeroProductsDataReader
 
     Private m_Disposed As Boolean
     Private Sub init_reader()
+        If Not dsDefault Is Nothing Then Dispose
         Initialize
         ' The sort string is rebuilt on every Open, so Order changes made after construction
         ' still take effect.
@@ -102,11 +103,11 @@ Public Class OrderZeroProductsDataReader
             ' The nested Finally blocks let the connection close and the store be disposed
             ' even if an earlier close throws.
             Try
-                OrdersDetailsSelect3.Close
+                If Not OrdersDetailsSelect3 Is Nothing Then OrdersDetailsSelect3.Close
             Finally
                 Try
         
-                    connDefault.Close
+                    If Not connDefault Is Nothing Then connDefault.Close
                 Finally 
                     Cleanup
                 End Try
@@ -218,7 +219,7 @@ Public Class OrderZeroProductsDataReader
   End Function
 
     Protected Sub Cleanup()
-        dsDefault.Dispose
+        If Not dsDefault Is Nothing Then dsDefault.Dispose
     End Sub
 
     Private Sub Initialize()
