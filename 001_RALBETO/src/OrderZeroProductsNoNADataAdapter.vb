@@ -253,7 +253,7 @@ Public Class OrderZeroProductsNoNADataAdapter
         ' The count always opens its own read-only connection, even when Transaction is set.
         connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
 
-        cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Orders] T3 ON T3.[OrderID] = T1.[OrderID]) INNER JOIN [Employee] T4 ON T4.[EmployeeID] = T3.[EmployeeID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T3.[CompanyID]) WHERE (T3.[OrderCheckoutDate] >= @dteStartCheckoutDate and T3.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T1.[OrderItemNote] like '%Not Available%') AND (T1.[OrderItemNote] like '%N/A%') AND (T1.[OrderItemQuantity] = 0) AND (T1.[OrderItemWeight] = 0) ", False)
+        cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Orders] T3 ON T3.[OrderID] = T1.[OrderID]) INNER JOIN [Employee] T4 ON T4.[EmployeeID] = T3.[EmployeeID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T3.[CompanyID]) WHERE " & filterString & " (T3.[OrderCheckoutDate] >= @dteStartCheckoutDate and T3.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T1.[OrderItemNote] like '%Not Available%') AND (T1.[OrderItemNote] like '%N/A%') AND (T1.[OrderItemQuantity] = 0) AND (T1.[OrderItemWeight] = 0) ", False)
 
         ' Same rule as the page query: position 0 is the start date and position 1 is the end
         ' date.
@@ -262,26 +262,30 @@ Public Class OrderZeroProductsNoNADataAdapter
             cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlClient.SqlParameter("@dteEndCheckoutDate", SqlDbType.DateTime))
         End If
 
-        ' The count binds the dates exactly as passed, without the millisecond reset that Fill
-        ' applies. Its WHERE clause also leaves out filterString, so with a Filter set the count
-        ' can be larger than the number of rows Fill returns.
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dteStartCheckoutDate)
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
+        ' The count binds the dates with the millisecond reset that Fill applies, and its WHERE
+        ' clause holds filterString, so it matches the number of rows Fill returns.
+        cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+        cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
 
         cmOrdersDetailsSelect1.ErrorMask = ErrorMask.Data_notfound_raiseerror
 
-        OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
+        OrdersDetailsSelect1 = Nothing
+        Try
+            OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
 
-        ' COUNT(*) returns a value even when no line matches, so an empty result gives 0.
-        If OrdersDetailsSelect1.IsDBNull(0) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
-        End If
+            ' COUNT(*) returns a value even when no line matches, so an empty result gives 0.
+            If OrdersDetailsSelect1.IsDBNull(0) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
+            End If
+        Finally
+            If Not OrdersDetailsSelect1 Is Nothing Then
+                OrdersDetailsSelect1.Close()
+            End If
 
-        OrdersDetailsSelect1.Close()
-
-        dsDefault.CloseConnection(connOrdersDetailsSelect1)
+            dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        End Try
 
         GetInternalRecordCount = m_RecordCount
     End Function
@@ -533,6 +537,7 @@ Public Class OrderZeroProductsNoNADataAdapter
 
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowOrdersdetails()
@@ -637,10 +642,10 @@ Public Class OrderZeroProductsNoNADataAdapter
         m__EmployeeIDIsNull = False
         m_EmployeeID = 0
 
-        If Transaction Is Nothing Then
-            ' When no transaction was assigned, one stored in the thread's "_Deklarit_Transaction"
-            ' slot is used. It is then kept in Transaction, so later fills on this instance keep
-            ' using it even after the slot changes.
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
+            ' When no open transaction is assigned, one stored in the thread's
+            ' "_Deklarit_Transaction" slot is used. It is then kept in Transaction, so later fills
+            ' on this instance keep using it even after the slot changes, until it has completed.
             Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
 
@@ -648,8 +653,8 @@ Public Class OrderZeroProductsNoNADataAdapter
 
     Public Sub New()
         MyBase.New()
-        ' The data store is created only here, with the configured connection string, and is
-        ' shared by every fill on this instance.
+        ' The data store is created here, with the configured connection string, and created
+        ' again by Cleanup each time it releases it.
         dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
         Init_order_Ordersdetails()
         orderString = GetOrderString(Me.Order)
