@@ -66,6 +66,7 @@ Public Class OrderZeroProductsNoNADataReader
     End Sub
 
     Public Function Open(ByVal dteStartCheckoutDate As Date, ByVal dteEndCheckoutDate As Date) As System.Data.IDataReader
+        If Not Me.dsDefault Is Nothing Then Dispose()
         init_reader()
         Me.connDefault = Me.dsDefault.GetReadWriteConnection()
         ' Reader column ordinals 0 to 17 match the Attribute values, and EmployeeID is an extra
@@ -101,10 +102,10 @@ Public Class OrderZeroProductsNoNADataReader
         If Not m_Disposed Then
             m_Disposed = True
             Try
-                Me.OrdersDetailsSelect3.Close()
+                If Not Me.OrdersDetailsSelect3 Is Nothing Then Me.OrdersDetailsSelect3.Close()
             Finally
                 Try
-                    Me.connDefault.Close()
+                    If Not Me.connDefault Is Nothing Then Me.connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -170,7 +171,7 @@ Public Class OrderZeroProductsNoNADataReader
     End Function
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If Not dsDefault Is Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
