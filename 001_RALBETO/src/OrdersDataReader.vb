@@ -25,11 +25,11 @@ Public Class OrdersDataReader
 	Private OrdersSelect6 As IDataReader
 	
 	''' <summary>
-	''' Every Open method calls this first, so each call builds a new DataStore and overwrites the
-	''' store, connection, command and reader fields. One instance holds one open reader at a time,
-	''' and Dispose reaches only the most recent one.
+	''' Every Open method calls this first, so each call releases the reader, connection and store
+	''' of an earlier Open and builds a new DataStore. One instance holds one open reader at a time.
 	''' </summary>
 	Private Sub init_reader()
+		If Not m_Disposed AndAlso dsDefault IsNot Nothing Then Dispose()
 		Initialize()
 		dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 		' Clearing the flag here lets a disposed instance be opened again and then disposed again.
@@ -325,10 +325,10 @@ Public Class OrdersDataReader
 			' nothing, even when the first call ended in an exception.
 			m_Disposed = True
 			Try
-				OrdersSelect6.Close()
+				If OrdersSelect6 IsNot Nothing Then OrdersSelect6.Close()
 			Finally
 				Try
-					connDefault.Close()
+					If connDefault IsNot Nothing Then connDefault.Close()
 				Finally
 					Cleanup()
 				End Try
@@ -349,7 +349,7 @@ Public Class OrdersDataReader
 	''' connection are closed, and runs it even when those closes fail.
 	''' </summary>
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 
 
