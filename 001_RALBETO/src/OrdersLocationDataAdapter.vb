@@ -192,7 +192,11 @@ Public Class OrdersLocationDataAdapter
 
    Public Overridable Function GetRecordCount() As Integer Implements IOrdersLocationDataAdapter.GetRecordCount
       InitializeMembers()
-      Return GetInternalRecordCount()
+      Try
+         Return GetInternalRecordCount()
+      Finally
+         Cleanup()
+      End Try
    End Function
 
    Private Function GetInternalRecordCount() As Integer
@@ -223,11 +227,12 @@ Public Class OrdersLocationDataAdapter
 
    Public Overridable Function Update(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Update, IOrdersLocationDataAdapter.Update
 
-      InitializeMembers()
-      connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
       ' CType throws for a DataSet of another type, so only a null argument reaches the
       ' ArgumentException below.
-      OrdersLocationSet = CType(dataSet, OrdersLocationDataSet)
+      Dim typedSet As OrdersLocationDataSet = CType(dataSet, OrdersLocationDataSet)
+      InitializeMembers()
+      connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+      OrdersLocationSet = typedSet
       If Not OrdersLocationSet Is Nothing Then
          Try
             ' All changed rows are written in one transaction. An exception from any row,
@@ -254,15 +259,16 @@ Public Class OrdersLocationDataAdapter
 
             ' Row states are accepted only after every row was written, so a failure leaves the
             ' dataset's pending changes in place for another attempt.
-            dataSet.AcceptChanges()
             connDefault.Commit()
+            dataSet.AcceptChanges()
          Catch e As Exception
             connDefault.Rollback()
-            Throw e
+            Throw
          Finally
             Cleanup()
          End Try
       Else
+         Cleanup()
          Throw New ArgumentException(resourceManager.GetString("nulldset"))
       End If
       Return 0
@@ -583,8 +589,8 @@ AndAlso Me.m__OrdersLocationActiveOriginal.Equals(dsDefault.Db.GetBoolean(rdOrde
       Me.scmdbuf = ""
       ' Without an explicit transaction, one stored in the thread's named data slot is picked
       ' up, so Update joins a transaction started elsewhere on the same thread. The property
-      ' keeps its value across calls.
-      If Transaction Is Nothing Then
+      ' keeps its value across calls until that transaction has completed.
+      If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
          Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
       End If
    End Sub
