@@ -23,6 +23,11 @@ Public Class OrdersLocationDataReader
 #Region "Constructor Logic"
 
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then
+            Dispose()
+            OrdersLocationSelect5 = Nothing
+            connDefault = Nothing
+        End If
         Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
         m_Disposed = False
@@ -69,10 +74,10 @@ Public Class OrdersLocationDataReader
         If Not m_Disposed Then
             m_Disposed = True
             Try
-                OrdersLocationSelect5.Close()
+                If OrdersLocationSelect5 IsNot Nothing Then OrdersLocationSelect5.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -88,7 +93,7 @@ Public Class OrdersLocationDataReader
 #Region "Destructor Logic"
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 #End Region
 
