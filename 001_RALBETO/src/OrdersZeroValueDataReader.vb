@@ -48,6 +48,7 @@ Public Class OrdersZeroValueDataReader
 
 
     Private Sub init_reader()
+        If Not Me.dsDefault Is Nothing Then Me.Dispose()
         Me.Initialize()
         ' Recomputed on every Open, so sort entries added to Order after construction still take
         ' effect.
@@ -92,10 +93,10 @@ Public Class OrdersZeroValueDataReader
         If Not m_Disposed Then
             m_Disposed = True
             Try
-                Me.OrdersSelect3.Close()
+                If Not Me.OrdersSelect3 Is Nothing Then Me.OrdersSelect3.Close()
             Finally
                 Try
-                    Me.connDefault.Close()
+                    If Not Me.connDefault Is Nothing Then Me.connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -173,7 +174,7 @@ Public Class OrdersZeroValueDataReader
     Protected Sub Cleanup()
 
 'Cleanup code is with dsDefault cleanup
-        dsDefault.Dispose()
+        If Not dsDefault Is Nothing Then dsDefault.Dispose()
     End Sub
     Private Sub Initialize()
         m_Disposed = False
