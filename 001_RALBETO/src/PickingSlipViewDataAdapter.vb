@@ -210,13 +210,13 @@ Public Class PickingSlipViewDataAdapter
 		' one of those rows is left out of both the count and the fill.
 		Me.scmdbuf = "SELECT COUNT(*) FROM ((((([OrdersDetails] T1 INNER JOIN [Orders] T2 ON T2.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T2.[CompanyID]) INNER JOIN [Product] T4 ON T4.[ProductID] = T1.[ProductID]) INNER JOIN [ProductType] T5 ON T5.[ProductTypeID] = T4.[ProductTypeID]) INNER JOIN [ProductPackaging] T6 ON T6.[ProductPackagingID] = T4.[ProductPackagingID])"
 		Me.scmdbuf = (Me.scmdbuf + (" WHERE (T2.[CompanyID] = " _
-					+ (Deklarit.Utils.StringUtil.Str(intCompanyID, 5, 0) + ")")))
+					+ (intCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture) + ")")))
 		' This follows the same date rule as executePrivate, so the count matches the rows a
 		' fill would load.
 		Me.scmdbuf = (Me.scmdbuf + (" and (T2.[OrderedDate] = " _
 					+ (CType(IIf((Date.Compare(dtOrderedDate, Deklarit.Utils.DateTimeUtil.YMDToD(1753, 1, 1))>0), ("convert( DATETIME,'"+Deklarit.Utils.DateTimeUtil.TToC(dtOrderedDate, 10, 8, 0, 0)+"',120)"), "convert( DATETIME, '17530101', 112 )"), String)+ ")")))
 		Me.scmdbuf = (Me.scmdbuf + (" and (T1.[OrderID] = " _
-					+ (Deklarit.Utils.StringUtil.Str(intOrderID, 5, 0) + ")")))
+					+ (intOrderID.ToString(System.Globalization.CultureInfo.InvariantCulture) + ")")))
 		Me.sWhereString = ""
 		If blnUpdateState Then
 			Me.sWhereString = (Me.sWhereString + " and (T1.[InPickingList] = 0)")
@@ -228,15 +228,19 @@ Public Class PickingSlipViewDataAdapter
 		Me.connOrdersDetailsSelect1 = Me.dsDefault.GetReadOnlyConnection
 		Me.cmOrdersDetailsSelect1 = Me.connOrdersDetailsSelect1.GetCommand(Me.scmdbuf, false)
 		CType(Me.cmOrdersDetailsSelect1,Command).ErrorMask = ErrorMask.RecordNotFoundInDatabase
-		Me.OrdersDetailsSelect1 = Me.cmOrdersDetailsSelect1.FetchData
-		' A null COUNT result is reported as zero.
-		If Me.OrdersDetailsSelect1.IsDbNull(0) Then
-			Me.m_RecordCount = 0
-		Else
-			Me.m_RecordCount = Me.OrdersDetailsSelect1.GetInt32(0)
-		End If
-		Me.OrdersDetailsSelect1.Close
-		Me.dsDefault.CloseConnection(Me.connOrdersDetailsSelect1)
+		Me.OrdersDetailsSelect1 = Nothing
+		Try
+			Me.OrdersDetailsSelect1 = Me.cmOrdersDetailsSelect1.FetchData
+			' A null COUNT result is reported as zero.
+			If Me.OrdersDetailsSelect1.IsDbNull(0) Then
+				Me.m_RecordCount = 0
+			Else
+				Me.m_RecordCount = Me.OrdersDetailsSelect1.GetInt32(0)
+			End If
+		Finally
+			If Not (Me.OrdersDetailsSelect1 Is Nothing) Then Me.OrdersDetailsSelect1.Close
+			Me.dsDefault.CloseConnection(Me.connOrdersDetailsSelect1)
+		End Try
 		Return Me.m_RecordCount
 	End Function
 
@@ -307,14 +311,14 @@ Public Class PickingSlipViewDataAdapter
 	Public Sub executePrivate(ByVal startRow As Integer, ByVal maxRows As Integer)
 		Me.sDynWhereString = ""
 		Me.sDynWhereString = (Me.sDynWhereString + (" WHERE (T2.[CompanyID] = " _
-					+ (Deklarit.Utils.StringUtil.Str(Me.AV8intComp, 5, 0) + ")")))
+					+ (Me.AV8intComp.ToString(System.Globalization.CultureInfo.InvariantCulture) + ")")))
 		' SQL Server DATETIME cannot hold dates before 1753-01-01. Any date on or before that
 		' day, including the DateTime.MinValue left by Initialize, is compared as 1753-01-01
 		' instead. Later dates are written as text in ODBC canonical form (style 120).
 		Me.sDynWhereString = (Me.sDynWhereString + (" and (T2.[OrderedDate] = " _
 					+ (CType(IIf((Date.Compare(Me.AV9dtOrder, Deklarit.Utils.DateTimeUtil.YMDToD(1753, 1, 1))>0), ("convert( DATETIME,'"+Deklarit.Utils.DateTimeUtil.TToC(Me.AV9dtOrder, 10, 8, 0, 0)+"',120)"), "convert( DATETIME, '17530101', 112 )"), String)+ ")")))
 		Me.sDynWhereString = (Me.sDynWhereString + (" and (T1.[OrderID] = " _
-					+ (Deklarit.Utils.StringUtil.Str(Me.AV11intOrd, 5, 0) + ")")))
+					+ (Me.AV11intOrd.ToString(System.Globalization.CultureInfo.InvariantCulture) + ")")))
 		Me.sWhereString = ""
 		' When blnUpdateState is True, only lines not yet on a picking list are loaded. When
 		' it is False, lines are loaded whatever their InPickingList value.
@@ -472,11 +476,12 @@ Public Class PickingSlipViewDataAdapter
 	End Sub
 
 	''' <summary>
-	''' Disposes the DataStore created in the constructor. Fill and FillPage also call this in
-	''' Finally, so it runs even when the query throws.
+	''' Disposes the current DataStore and creates a new one for the next query. Fill and
+	''' FillPage also call this in Finally, so it runs even when the query throws.
 	''' </summary>
 	Protected Sub Cleanup()
 		Me.dsDefault.Dispose
+		Me.dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
 	End Sub
 
 	Private Sub AddRowOrdersdetails()
@@ -562,9 +567,9 @@ Public Class PickingSlipViewDataAdapter
 		Me.m__OrderItemQuantityIsNull = false
 		Me.m_OrderItemQuantity = 0
 		Me.m_ItemTotalPrice = 0
-		' A transaction set through the Transaction property takes precedence. Otherwise the
-		' one stored in the thread's "_Deklarit_Transaction" data slot is used, if any.
-		If (Me.Transaction Is Nothing) Then
+		' A transaction set through the Transaction property takes precedence while it is open.
+		' Otherwise the one stored in the thread's "_Deklarit_Transaction" data slot is used, if any.
+		If (Me.Transaction Is Nothing) OrElse (Me.Transaction.Connection Is Nothing) Then
 			Me.Transaction = CType(Threading.Thread.GetData(Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")),IDbTransaction)
 		End If
 	End Sub
