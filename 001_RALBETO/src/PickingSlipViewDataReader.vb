@@ -13,6 +13,7 @@ Public Class PickingSlipViewDataReader : Implements IDisposable
 	Sub New()
 	End Sub
 	Private Sub init_reader()
+		If dsDefault IsNot Nothing Then Dispose()
 		Initialize()
 		dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
 		m_Disposed = False
@@ -41,7 +42,7 @@ Public Class PickingSlipViewDataReader : Implements IDisposable
 				  "INNER JOIN [ProductPackaging] T6 ON T6.[ProductPackagingID] = T4.[ProductPackagingID])"
 
 		scmdbuf = scmdbuf & " WHERE (T2.[CompanyID] = " &
-				  Deklarit.Utils.StringUtil.Str(intCompanyID, 5, 0) & ")"
+				  intCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 
 		' SQL Server DATETIME cannot hold dates before 1753-01-01, so any date not after that is
 		' compared as 1753-01-01; later dates are passed as text parsed with style 120 (yyyy-mm-dd
@@ -53,7 +54,7 @@ Public Class PickingSlipViewDataReader : Implements IDisposable
 						   "convert( DATETIME, '17530101', 112 )")) & ")"
 
 		scmdbuf = scmdbuf & " and (T1.[OrderID] = " &
-				  Deklarit.Utils.StringUtil.Str(intOrderID, 5, 0) & ")"
+				  intOrderID.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 
 		sWhereString = ""
 
@@ -85,10 +86,10 @@ Public Class PickingSlipViewDataReader : Implements IDisposable
 		If Not m_Disposed Then
 			m_Disposed = True
 			Try
-				OrdersDetailsSelect3.Close()
+				If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
 			Finally
 				Try
-					connDefault.Close()
+					If connDefault IsNot Nothing Then connDefault.Close()
 				Finally
 					Cleanup()
 				End Try
@@ -99,7 +100,7 @@ Public Class PickingSlipViewDataReader : Implements IDisposable
 		Dispose()
 	End Sub
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 	Private Sub Initialize()
 		m_Disposed = False
