@@ -130,7 +130,7 @@ Public Class PriceChangeReasonRptViewDataAdapter
   End Sub
 
   ''' <summary>
-  ''' When set, Fill and FillPage read through this transaction. GetRecordCount does not.
+  ''' When set, Fill, FillPage and GetRecordCount read through this transaction.
   ''' </summary>
   Public Property [Transaction]() As IDbTransaction
     Get
@@ -217,8 +217,8 @@ Public Class PriceChangeReasonRptViewDataAdapter
   End Property
 
   Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-    Dim adtReturn(dataSet.Tables.Count) As DataTable
-    dataSet.Tables.CopyTo(adtReturn, dataSet.Tables.Count)
+    Dim adtReturn(dataSet.Tables.Count - 1) As DataTable
+    dataSet.Tables.CopyTo(adtReturn, 0)
 
     Return adtReturn
   End Function
@@ -291,23 +291,28 @@ Public Class PriceChangeReasonRptViewDataAdapter
 
   Private Function GetInternalRecordCount(ByVal strCompanyName As String, ByVal dtStartOrderDate As DateTime, ByVal dtEndOrderDate As DateTime) As Integer
 
-    ' This always opens its own read-only connection and ignores any Transaction that has been
-    ' set.
-    connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+    ' Like the fill, this reads through the Transaction when one has been set.
+    If daCurrentTransaction IsNot Nothing Then
+      connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
+    Else
+      connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+    End If
+    OrdersDetailsSelect1 = Nothing
+    Try
 
     ' This must keep the same joins and WHERE conditions as the select in executePrivate, or the
-    ' count and the filled rows disagree. The Filter property is not applied here. Empty or NULL
+    ' count and the filled rows disagree. The Filter property is applied here too. Empty or NULL
     ' PriceChangeReason values are excluded, and both date bounds are inclusive.
-    cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Orders] T3 ON T3.[OrderID] = T1.[OrderID]) INNER JOIN [Employee] T4 ON T4.[EmployeeID] = T3.[EmployeeID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T3.[CompanyID]) WHERE (T1.[PriceChangeReason] <> '') AND (T3.[OrderedDate] >= @dtStartOrderDate and T3.[OrderedDate] <= @dtEndOrderDate) AND (T5.[CompanyName] like @strCompanyName) ", False)
+    cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Orders] T3 ON T3.[OrderID] = T1.[OrderID]) INNER JOIN [Employee] T4 ON T4.[EmployeeID] = T3.[EmployeeID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T3.[CompanyID]) WHERE " + filterString + " (T1.[PriceChangeReason] <> '') AND (T3.[OrderedDate] >= @dtStartOrderDate and T3.[OrderedDate] <= @dtEndOrderDate) AND (T5.[CompanyName] like @strCompanyName) ", False)
     If cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0 Then
       cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dtStartOrderDate", SqlDbType.DateTime))
       cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dtEndOrderDate", SqlDbType.DateTime))
       cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@strCompanyName", SqlDbType.VarChar, 50))
     End If
     lV8strComp = Utils.StringUtil.PadRight(Utils.StringUtil.RTrim(strCompanyName), 50, "%")
-    ' The dates are passed as given, without the millisecond reset that Fill applies.
-    cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dtStartOrderDate)
-    cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dtEndOrderDate)
+    ' The dates get the same millisecond reset that Fill applies.
+    cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, DateTimeUtil.ResetMilliseconds(dtStartOrderDate))
+    cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dtEndOrderDate))
     cmOrdersDetailsSelect1.SetParameter(2, lV8strComp)
 
     cmOrdersDetailsSelect1.ErrorMask = DataStore.DefaultReadOnlyErrorMask
@@ -321,9 +326,13 @@ Public Class PriceChangeReasonRptViewDataAdapter
       m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
     End If
 
-    OrdersDetailsSelect1.Close()
+    Finally
+      If OrdersDetailsSelect1 IsNot Nothing Then
+        OrdersDetailsSelect1.Close()
+      End If
 
-    dsDefault.CloseConnection(connOrdersDetailsSelect1)
+      dsDefault.CloseConnection(connOrdersDetailsSelect1)
+    End Try
 
     Return m_RecordCount
 
@@ -534,6 +543,7 @@ Public Class PriceChangeReasonRptViewDataAdapter
 
   Protected Sub Cleanup()
     dsDefault.Dispose()
+    dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
   End Sub
 
   Private Sub AddRowOrdersdetails()
@@ -616,7 +626,7 @@ Public Class PriceChangeReasonRptViewDataAdapter
 
     ' A Transaction set explicitly takes precedence. Only when none is set is one taken from the
     ' thread's "_Deklarit_Transaction" data slot.
-    If Me.Transaction Is Nothing Then
+    If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
       Me.Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
     End If
 
