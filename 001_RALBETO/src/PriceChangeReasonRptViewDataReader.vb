@@ -11,6 +11,7 @@ Public Class PriceChangeReasonRptViewDataReader
     End Sub
 
     Private Sub init_reader()
+        Dispose()
         Initialize()
         orderString = GetOrderString(Order)
 
@@ -73,11 +74,11 @@ Public Class PriceChangeReasonRptViewDataReader
             m_Disposed = True
 
             Try
-                OrdersDetailsSelect3.Close()
+                If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
 
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
 
                 Finally
                     Cleanup()
@@ -221,7 +222,7 @@ Public Class PriceChangeReasonRptViewDataReader
     End Function
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
