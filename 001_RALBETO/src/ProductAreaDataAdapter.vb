@@ -115,8 +115,8 @@ Public Class ProductAreaDataAdapter
   End Property
 
   Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable()  Implements IDataAdapter.FillSchema
-    Dim a((dataSet.Tables.Count + 1 - 1)) As DataTable
-    dataSet.Tables.CopyTo(a, dataSet.Tables.Count)
+    Dim a((dataSet.Tables.Count - 1)) As DataTable
+    dataSet.Tables.CopyTo(a, 0)
     Return a
   End Function
 
@@ -219,7 +219,11 @@ Public Class ProductAreaDataAdapter
 
   Public Overridable Function GetRecordCount() As Integer Implements IProductAreaDataAdapter.GetRecordCount
     InitializeMembers
-    Return GetInternalRecordCount
+    Try
+      Return GetInternalRecordCount
+    Finally
+      Cleanup()
+    End Try
   End Function
 
   Private Function GetInternalRecordCount() As Integer
@@ -262,8 +266,13 @@ Public Class ProductAreaDataAdapter
  ''' </summary>
  Public Overridable Overloads Function Update(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Update, IProductAreaDataAdapter.Update
     InitializeMembers
-    connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-    ProductAreaSet = CType(dataSet, ProductAreaDataSet)
+    Try
+      connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+      ProductAreaSet = CType(dataSet, ProductAreaDataSet)
+    Catch
+      Cleanup()
+      Throw
+    End Try
     If Not ProductAreaSet Is Nothing Then
       Try
         connDefault.BeginTransaction()
@@ -286,21 +295,22 @@ Public Class ProductAreaDataAdapter
                   End If
                 End If
               Catch ex As Exception
-                Throw ex
+                Throw
               End Try
             End If
           Next
-          dataSet.AcceptChanges()
           connDefault.Commit()
+          dataSet.AcceptChanges()
         Catch ex As Exception
           connDefault.Rollback()
-          Throw ex
+          Throw
         End Try
       Finally
         Cleanup()
       End Try
     Else
       ' Reached when dataSet is Nothing. A data set of another type fails earlier, in the CType.
+      Cleanup()
       Throw New ArgumentException(resourceManager.GetString("nulldset"))
     End If
     Return 0
@@ -640,8 +650,8 @@ Public Class ProductAreaDataAdapter
 #Region "Implementation"
 
     ''' <summary>
-    ''' Disposes the data store created by InitializeMembers. Every public method except
-    ''' GetRecordCount calls it in a Finally block.
+    ''' Disposes the data store created by InitializeMembers. Every public method calls it in a
+    ''' Finally block.
     ''' </summary>
     Protected Sub Cleanup()
     dsDefault.Dispose()
@@ -657,7 +667,7 @@ Public Class ProductAreaDataAdapter
     m__ProductAreaSortOrderOriginal = New Object()
     m__ProductAreaActiveOriginal = New Object()
     scmdbuf = ""
-    If Transaction Is Nothing Then
+    If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
       Transaction = Thread.GetData (Thread.GetNamedDataSlot("_Deklarit_Transaction" ))	
     End If
   End Sub
