@@ -22,6 +22,7 @@ Public Class ProductAreaDataReader
 	End Sub
 
 	Private Sub init_reader()
+	If Not dsDefault Is Nothing Then Dispose()
 	Initialize()
 
 dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
@@ -69,17 +70,17 @@ dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString
 	Return ProductAreaSelect5
 	End Function
 	Public Sub Dispose() Implements IDisposable.Dispose
-	' The flag makes repeated Close or Dispose calls do nothing. It assumes Open or
-	' OpenByProductAreaID ran first.
+	' The flag makes repeated Close or Dispose calls do nothing. Members that were never
+	' opened are skipped.
 	If Not m_Disposed Then
 		m_Disposed = True
 		' Nested Finally blocks still close the connection and dispose the store if an earlier
 		' close throws.
 		Try
-			ProductAreaSelect5.Close()
+			If Not ProductAreaSelect5 Is Nothing Then ProductAreaSelect5.Close()
 		Finally
 			Try
-				connDefault.Close()
+				If Not connDefault Is Nothing Then connDefault.Close()
 			Finally
 				Cleanup()
 			End Try
@@ -92,7 +93,7 @@ dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString
 	End Sub
 	
 	Protected Sub Cleanup()
-	dsDefault.Dispose()
+	If Not dsDefault Is Nothing Then dsDefault.Dispose()
 	End Sub
 
 	Private Sub Initialize()
