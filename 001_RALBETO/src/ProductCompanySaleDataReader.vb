@@ -64,6 +64,7 @@ Public Class ProductCompanySaleDataReader
 
 #Region "Initialization init_reader"
     Private Sub init_reader()
+        Dispose()
         Initialize()
         orderString = GetOrderString(Order)
         dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
@@ -109,10 +110,10 @@ Public Class ProductCompanySaleDataReader
         If Not (m_Disposed) Then
             m_Disposed = True
             Try
-                OrdersDetailsSelect3.Close()
+                If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -196,7 +197,7 @@ Public Class ProductCompanySaleDataReader
 
 #Region "Cleanup"
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 #End Region
 
