@@ -61,6 +61,11 @@ Public Class ProductCompanyTypeViewDataReader
 	''' creates the DataStore that Cleanup later disposes.
 	''' </summary>
 	Private Sub init_reader()
+		' Release the reader, connection and DataStore of an earlier Open
+		Dispose()
+		ProductSelect3 = Nothing
+		connDefault = Nothing
+		dsDefault = Nothing
 		Initialize()
 
 		' Order
@@ -110,10 +115,10 @@ Public Class ProductCompanyTypeViewDataReader
 			m_Disposed = True
 
 			Try
-				ProductSelect3.Close()
+				If ProductSelect3 IsNot Nothing Then ProductSelect3.Close()
 			Finally
 				Try
-					connDefault.Close()
+					If connDefault IsNot Nothing Then connDefault.Close()
 				Finally
 					Cleanup()
 				End Try
@@ -198,7 +203,7 @@ Public Class ProductCompanyTypeViewDataReader
 
 	' Perform housekeeping
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 
 	Private Sub Initialize()
