@@ -172,8 +172,8 @@ Public Class ProductDataDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-        Dim dataTable(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(dataTable, dataSet.Tables.Count)
+        Dim dataTable(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(dataTable, 0)
         Return dataTable
     End Function
 
@@ -248,8 +248,14 @@ Public Class ProductDataDataAdapter
     Private cmProductSelect1 As ReadOnlyCommand
     Private ProductSelect1 As IDataReader
     Private Function GetInternalRecordCount() As Integer
-        connProductSelect1 = dsDefault.GetReadOnlyConnection
-        cmProductSelect1 = connProductSelect1.GetCommand("SELECT COUNT(*) FROM ((((((([Product] T1 INNER JOIN [ProductType] T2 ON T2.[ProductTypeID] = T1.[ProductTypeID]) INNER JOIN [ProductPackaging] T3 ON T3.[ProductPackagingID] = T1.[ProductPackagingID]) LEFT JOIN [CompanyType] T4 ON T4.[CompanyTypeID] = T1.[CompanyTypeID]) LEFT JOIN [ProductLocation] T5 ON T5.[ProductLocationID] = T1.[ProductLocationID]) LEFT JOIN [ProductArea] T6 ON T6.[ProductAreaID] = T1.[ProductAreaID]) LEFT JOIN [Specie] T7 ON T7.[SpecieCode] = T1.[SpecieCode]) LEFT JOIN [ProductGroup] T8 ON T8.[ProductGroupID] = T1.[ProductGroupID]) ", False)
+        If Not daCurrentTransaction Is Nothing Then
+            connProductSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
+        Else
+            connProductSelect1 = dsDefault.GetReadOnlyConnection
+        End If
+        ProductSelect1 = Nothing
+        Try
+        cmProductSelect1 = connProductSelect1.GetCommand("SELECT COUNT(*) FROM ((((((([Product] T1 INNER JOIN [ProductType] T2 ON T2.[ProductTypeID] = T1.[ProductTypeID]) INNER JOIN [ProductPackaging] T3 ON T3.[ProductPackagingID] = T1.[ProductPackagingID]) LEFT JOIN [CompanyType] T4 ON T4.[CompanyTypeID] = T1.[CompanyTypeID]) LEFT JOIN [ProductLocation] T5 ON T5.[ProductLocationID] = T1.[ProductLocationID]) LEFT JOIN [ProductArea] T6 ON T6.[ProductAreaID] = T1.[ProductAreaID]) LEFT JOIN [Specie] T7 ON T7.[SpecieCode] = T1.[SpecieCode]) LEFT JOIN [ProductGroup] T8 ON T8.[ProductGroupID] = T1.[ProductGroupID])" & filterString & " ", False)
         cmProductSelect1.ErrorMask = ErrorMask.IgnoreNoDataFound
         ProductSelect1 = cmProductSelect1.FetchData
         If ProductSelect1.IsDBNull(0) Then
@@ -257,8 +263,10 @@ Public Class ProductDataDataAdapter
         Else
             m_RecordCount = ProductSelect1.GetInt32(0)
         End If
-        ProductSelect1.Close()
+        Finally
+        If Not ProductSelect1 Is Nothing Then ProductSelect1.Close()
         dsDefault.CloseConnection(connProductSelect1)
+        End Try
         Return m_RecordCount
     End Function
 
@@ -429,6 +437,7 @@ Public Class ProductDataDataAdapter
 
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowProduct()
@@ -550,7 +559,7 @@ Public Class ProductDataDataAdapter
         m__ProductGroupIDIsNull = False
         m_ProductGroupID = 0
 
-        If (Transaction Is Nothing) Then
+        If (Transaction Is Nothing) OrElse (Transaction.Connection Is Nothing) Then
             Transaction = CType(Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
 
