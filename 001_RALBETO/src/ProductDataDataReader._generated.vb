@@ -66,6 +66,7 @@ Public Class ProductDataDataReader
 	End Sub
 
 	Private Sub init_reader()
+		Dispose()
 		initialize()
 		' The ORDER BY text is rebuilt on each Open, so changes to Order made after construction
 		' take effect on the next Open.
@@ -94,10 +95,10 @@ Public Class ProductDataDataReader
 		If Not Me.m_Disposed Then
 			Me.m_Disposed = true
 			Try
-				Me.ProductSelect3.Close()
+				If Me.ProductSelect3 IsNot Nothing Then Me.ProductSelect3.Close()
 			Finally
 				Try
-					Me.connDefault.Close
+					If Me.connDefault IsNot Nothing Then Me.connDefault.Close
 				Finally
 					cleanup
 				End Try
@@ -207,7 +208,7 @@ Public Class ProductDataDataReader
 	End Function
 	
 	Protected Sub Cleanup()
-		Me.dsDefault.Dispose()
+		If Me.dsDefault IsNot Nothing Then Me.dsDefault.Dispose()
 	End Sub
 	
 	Private Sub Initialize()
