@@ -192,7 +192,11 @@ Public Class ProductGroupDataAdapter
 	Public Overridable Function GetRecordCount() As Integer Implements IProductGroupDataAdapter.GetRecordCount
 		Me.InitializeMembers()
 
-		Return Me.GetInternalRecordCount()
+		Try
+			Return Me.GetInternalRecordCount()
+		Finally
+			Me.Cleanup()
+		End Try
 	End Function
 
 	Private Function GetInternalRecordCount() As Integer
@@ -224,9 +228,14 @@ Public Class ProductGroupDataAdapter
 	Public Overridable Function Update(ByVal dataSet As System.Data.DataSet) As Integer Implements IDataAdapter.Update, IProductGroupDataAdapter.Update
 		Me.InitializeMembers()
 
-		Me.connDefault = Me.dsDefault.GetReadWriteConnection(daCurrentTransaction)
+		Try
+			Me.connDefault = Me.dsDefault.GetReadWriteConnection(daCurrentTransaction)
 
-		Me.ProductGroupSet = CType(dataSet, ProductGroupDataSet)
+			Me.ProductGroupSet = CType(dataSet, ProductGroupDataSet)
+		Catch
+			Me.Cleanup()
+			Throw
+		End Try
 		If Not ProductGroupSet Is Nothing Then
 			Try
 				Me.connDefault.BeginTransaction()
@@ -249,18 +258,19 @@ Public Class ProductGroupDataAdapter
 					End If
 				Next
 
-				' Changes are accepted only after every changed row has been written. Any
-				' exception from a statement or an event handler rolls back the whole batch and
-				' leaves the row states as they were.
-				dataSet.AcceptChanges()
+				' Changes are accepted only after every changed row has been written and the
+				' transaction committed. Any exception from a statement, an event handler or the
+				' commit rolls back the whole batch and leaves the row states as they were.
 				Me.connDefault.Commit()
+				dataSet.AcceptChanges()
 			Catch ex As System.Exception
 				Me.connDefault.Rollback()
-				Throw ex
+				Throw
 			Finally
 				Me.Cleanup()
 			End Try
 		Else
+			Me.Cleanup()
 			Throw New ArgumentException(Me.resourceManager.GetString("nulldset"))
 		End If
 
@@ -647,7 +657,7 @@ Public Class ProductGroupDataAdapter
 		scmdbuf = ""
 		' With no transaction set, the one stored in this thread's "_Deklarit_Transaction" slot is
 		' used. Adapters on the same thread can then share one transaction.
-		If Me.Transaction Is Nothing Then
+		If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
 			Me.Transaction = CType(Threading.Thread.GetData(Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), Data.IDbTransaction)
 		End If
 	End Sub
