@@ -12,6 +12,7 @@ Public Class ProductGroupDataReader
 
 
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Me.Dispose()
 
         Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
@@ -50,10 +51,10 @@ Public Class ProductGroupDataReader
         If Not m_Disposed Then
             m_Disposed = True
             Try
-                ProductGroupSelect5.Close()
+                If ProductGroupSelect5 IsNot Nothing Then ProductGroupSelect5.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -69,7 +70,7 @@ Public Class ProductGroupDataReader
     End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
