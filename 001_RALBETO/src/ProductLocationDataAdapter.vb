@@ -104,10 +104,10 @@ Public Class ProductLocationDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-        ' The array length is dataSet.Tables.Count; the +1 and -1 cancel. The existing tables are
-        ' copied and the database is not queried.
-        Dim schemaTable() As System.Data.DataTable = New System.Data.DataTable((dataSet.Tables.Count + 1) - 1) {}
-        dataSet.Tables.CopyTo(schemaTable, dataSet.Tables.Count)
+        ' The array length is dataSet.Tables.Count (the bound is the upper index). The existing
+        ' tables are copied and the database is not queried.
+        Dim schemaTable() As System.Data.DataTable = New System.Data.DataTable(dataSet.Tables.Count - 1) {}
+        dataSet.Tables.CopyTo(schemaTable, 0)
         Return schemaTable
     End Function
 
@@ -202,22 +202,32 @@ Public Class ProductLocationDataAdapter
 
     Public Overridable Function GetRecordCount() As Integer Implements IProductLocationDataAdapter.GetRecordCount
         InitializeMembers()
-        Return Me.GetInternalRecordCount
+        Try
+            Return Me.GetInternalRecordCount
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCount() As Integer
         connProductLocationSelect1 = dsDefault.GetReadOnlyConnection
-        ' NOLOCK reads without shared locks, so the count can include uncommitted rows.
-        cmProductLocationSelect1 = connProductLocationSelect1.GetCommand("SELECT COUNT(*) FROM [ProductLocation] (NOLOCK) ", False)
-        ProductLocationSelect1 = cmProductLocationSelect1.FetchData
-        ' COUNT(*) returns a number even for an empty table; the DBNull branch then gives 0.
-        If ProductLocationSelect1.IsDBNull(0) Then
-            GetInternalRecordCount = 0
-        Else
-            GetInternalRecordCount = ProductLocationSelect1.GetInt32(0)
-        End If
-        ProductLocationSelect1.Close()
-        dsDefault.CloseConnection(connProductLocationSelect1)
+        ProductLocationSelect1 = Nothing
+        Try
+            ' NOLOCK reads without shared locks, so the count can include uncommitted rows.
+            cmProductLocationSelect1 = connProductLocationSelect1.GetCommand("SELECT COUNT(*) FROM [ProductLocation] (NOLOCK) ", False)
+            ProductLocationSelect1 = cmProductLocationSelect1.FetchData
+            ' COUNT(*) returns a number even for an empty table; the DBNull branch then gives 0.
+            If ProductLocationSelect1.IsDBNull(0) Then
+                GetInternalRecordCount = 0
+            Else
+                GetInternalRecordCount = ProductLocationSelect1.GetInt32(0)
+            End If
+        Finally
+            If Not ProductLocationSelect1 Is Nothing Then
+                ProductLocationSelect1.Close()
+            End If
+            dsDefault.CloseConnection(connProductLocationSelect1)
+        End Try
     End Function
 
 #End Region
@@ -243,13 +253,14 @@ Public Class ProductLocationDataAdapter
 
     Public Overridable Function Update(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Update, IProductLocationDataAdapter.Update
         Dim rowProductLocation As ProductLocationDataSet.ProductLocationRow
+        Dim typedSet As ProductLocationDataSet = dataSet
 
         InitializeMembers()
-        ' Passing daCurrentTransaction lets this update run on a caller's transaction, set through
-        ' Transaction or the thread slot.
-        Me.connDefault = Me.dsDefault.GetReadWriteConnection(daCurrentTransaction)
-        ProductLocationSet = dataSet
+        ProductLocationSet = typedSet
         If Not ProductLocationSet Is Nothing Then
+            ' Passing daCurrentTransaction lets this update run on a caller's transaction, set through
+            ' Transaction or the thread slot.
+            Me.connDefault = Me.dsDefault.GetReadWriteConnection(daCurrentTransaction)
             Try
                 ' Every changed row is written in one transaction. Any exception, including one
                 ' thrown by an event handler, rolls back all rows and reaches the caller.
@@ -275,17 +286,18 @@ Public Class ProductLocationDataAdapter
                         End If
                     End If
                 Next
-                ' AcceptChanges runs only after every row has been written, so a failed batch
-                ' leaves the row states as they were.
-                dataSet.AcceptChanges()
+                ' AcceptChanges runs only after every row has been written and committed, so a
+                ' failed batch leaves the row states as they were.
                 Me.connDefault.Commit()
+                dataSet.AcceptChanges()
             Catch e As Exception
                 Me.connDefault.Rollback()
-                Throw (e)
+                Throw
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New ArgumentException(Me.resManager.GetString("nulldset"))
         End If
         Return 0
@@ -751,7 +763,7 @@ End Class
         ' Only when no transaction was set explicitly, one stored in the "_Deklarit_Transaction"
         ' named thread slot is picked up. This lets code on the same thread share a transaction
         ' without passing it in.
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction"))
         End If
     End Sub
