@@ -23,6 +23,7 @@ Public Class ProductLocationDataReader
 
 	' Initialize the DataStore, ReadLock and Command variables.
 	Private Sub init_reader()
+		Me.Dispose()
 		Me.Initialize()
 		dsDefault = New DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
 		m_Disposed = False
@@ -61,10 +62,10 @@ Public Class ProductLocationDataReader
 			' The nested Finally blocks make each later step run even if an earlier close
 			' throws. The data store is always disposed last.
 			Try
-				ProductLocationSelect5.Close()
+				If ProductLocationSelect5 IsNot Nothing Then ProductLocationSelect5.Close()
 			Finally
 				Try
-					connDefault.Close()
+					If connDefault IsNot Nothing Then connDefault.Close()
 				Finally
 					Cleanup()
 				End Try
@@ -79,7 +80,7 @@ Public Class ProductLocationDataReader
 
 	' Custom cleanup code.
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 
 	' Custom initialization code.
