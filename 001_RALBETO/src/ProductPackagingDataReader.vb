@@ -25,6 +25,7 @@ Public Class ProductPackagingDataReader
 
     Private Sub init_reader()
 		
+		Dispose()
 		Initialize()
 
         dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
@@ -83,11 +84,11 @@ cmProductPackagingSelect5.IDbCommand.Parameters.Add(new SqlClient.SqlParameter("
             ' The nested Finally blocks still close the connection and dispose the data store when
             ' an earlier close throws. The flag is set first, so a second call does nothing.
             Try
-                ProductPackagingSelect5.Close()
+                If ProductPackagingSelect5 IsNot Nothing Then ProductPackagingSelect5.Close()
 
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
 
                 Finally
 					Cleanup()
@@ -104,7 +105,7 @@ cmProductPackagingSelect5.IDbCommand.Parameters.Add(new SqlClient.SqlParameter("
 
 	Protected Sub Cleanup()
 		
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 	' Cleanup
 	
