@@ -39,9 +39,11 @@ Public Class ProductSearchViewDataReader
     '                 of the ProductSearchViewDataReader.
     '------------------------------------------------------------------------------
     Private Sub init_reader()
+        ' The DataStore, connection and reader of an earlier Open are released first.
+        Dispose()
         Initialize()
 
-        ' Open creates a new DataStore on every call. Only the latest one is released by Cleanup.
+        ' Open creates a new DataStore on every call, which Cleanup releases.
         dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
         m_Disposed = False
     End Sub
@@ -127,9 +129,9 @@ Public Class ProductSearchViewDataReader
             If String.Compare("".TrimEnd(" "c), sWhereString.TrimEnd(" "c), False, System.Globalization.CultureInfo.CurrentCulture) <> 0 Then
                 ' The barcode goes in as an unquoted numeric literal with no decimals, not as a
                 ' LIKE pattern.
-                sWhereString = sWhereString & " and " & "(T1.[ProductEANBarcode] = " + StringUtil.Str(CDec(lngProductEANBarcode), 12, 0) + ")"
+                sWhereString = sWhereString & " and " & "(T1.[ProductEANBarcode] = " + lngProductEANBarcode.ToString(System.Globalization.CultureInfo.InvariantCulture) + ")"
             Else
-                sWhereString = sWhereString & "T1.[ProductEANBarcode] = " + StringUtil.Str(CDec(lngProductEANBarcode), 12, 0)
+                sWhereString = sWhereString & "T1.[ProductEANBarcode] = " + lngProductEANBarcode.ToString(System.Globalization.CultureInfo.InvariantCulture)
             End If
         End If
 
@@ -175,10 +177,10 @@ Public Class ProductSearchViewDataReader
             ' The nested Finally blocks still close the connection and dispose the DataStore when
             ' an earlier close throws.
             Try
-                ProductSelect3.Close()
+                If ProductSelect3 IsNot Nothing Then ProductSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -211,7 +213,7 @@ Public Class ProductSearchViewDataReader
     '                 The datastore created in init_reader is disposed.
     '------------------------------------------------------------------------------
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     '------------------------------------------------------------------------------
