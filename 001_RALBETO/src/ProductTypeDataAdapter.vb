@@ -62,8 +62,8 @@ Public Class ProductTypeDataAdapter
 	End Property
 
 	Public Overridable Function FillSchema(dataSet As DataSet, schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-		Dim oSchemaTable()  As DataTable = New DataTable(dataSet.Tables.Count) {}
-		dataSet.Tables.CopyTo(oSchemaTable, dataSet.Tables.Count)
+		Dim oSchemaTable()  As DataTable = New DataTable(dataSet.Tables.Count - 1) {}
+		dataSet.Tables.CopyTo(oSchemaTable, 0)
 		return oSchemaTable
 	End Function
 
@@ -153,7 +153,11 @@ Public Class ProductTypeDataAdapter
 
 	Public Overridable Function GetRecordCount() As Integer Implements IProductTypeDataAdapter.GetRecordCount
 		Call InitializeMembers()
-		Return GetInternalRecordCount()
+		Try
+			Return GetInternalRecordCount()
+		Finally
+			Call Cleanup()
+		End Try
 	End Function
 
 	Private Function GetInternalRecordCount() As Integer
@@ -186,8 +190,13 @@ Public Class ProductTypeDataAdapter
 	Public Overridable Function Update(dataSet As DataSet) As Integer Implements IDataAdapter.Update, IProductTypeDataAdapter.Update
 		Dim rowProductType As ProductTypeDataSet.ProductTypeRow
 		Call InitializeMembers()
-		connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-		ProductTypeSet = CType(dataSet, ProductTypeDataSet)
+		Try
+			connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+			ProductTypeSet = CType(dataSet, ProductTypeDataSet)
+		Catch
+			Call Cleanup()
+			Throw
+		End Try
 		If Not ProductTypeSet Is Nothing Then
 			Dim rowProductEnumerator as IEnumerator = Nothing
 			Try
@@ -223,15 +232,16 @@ Public Class ProductTypeDataAdapter
 						Call TryCast(rowProductEnumerator, IDisposable).Dispose()
 					End If
 				End Try
-				dataSet.AcceptChanges
 				connDefault.Commit
+				dataSet.AcceptChanges
 			Catch varException As Exception
 				connDefault.Rollback
-				Throw varException
+				Throw
 			Finally
 				Call Cleanup()
 			End Try
 		Else
+			Call Cleanup()
 			Throw New ArgumentException(resourceManager.GetString("nulldset"))
 		End If
 		Return 0
@@ -661,7 +671,7 @@ Public Class ProductTypeDataAdapter
 		' An explicitly set Transaction wins. Otherwise the one stored in the thread's
 		' "_Deklarit_Transaction" named data slot is used, so it applies only to the calling
 		' thread.
-		If Transaction Is Nothing Then
+		If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
 			Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 		End If
 	End Sub
@@ -702,6 +712,7 @@ Public Class ProductTypeDataReader
 	End Function
 
 	Private Sub init_reader()
+		If dsDefault IsNot Nothing Then Call Dispose()
 		Call Initialize()
 		dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 		m_Disposed = false
@@ -715,10 +726,10 @@ Public Class ProductTypeDataReader
 		If Not m_Disposed Then
 			m_Disposed =  True
 			Try 
-				ProductTypeSelect5.Close
+				If ProductTypeSelect5 IsNot Nothing Then ProductTypeSelect5.Close
 			Finally
 				Try
-					connDefault.Close
+					If connDefault IsNot Nothing Then connDefault.Close
 				Finally
 					Call Cleanup
 				End Try
@@ -731,7 +742,7 @@ Public Class ProductTypeDataReader
 	End Sub
 
 	Protected Sub Cleanup()
-		dsDefault.Dispose
+		If dsDefault IsNot Nothing Then dsDefault.Dispose
 	End Sub
 
 	Private Sub Initialize()
