@@ -25,6 +25,7 @@ Public Class ProductViewDataReader
     end sub
 
    private sub init_reader()
+      Dispose()
       Initialize()
       dsDefault = new DataStore(new SqlServerHandler, Configuration.ConnectionString)
         m_Disposed = False
@@ -43,11 +44,11 @@ Public Class ProductViewDataReader
         ' goes into the LIKE pattern, and the trailing '%' padding up to the column width keeps
         ' the match open-ended.
         If strProductPLUCode.Length<>0 Then sWhereString = sWhereString & " and (T1.[ProductPLUCode] like '%' + '" & PadRight(RTrim(StringReplace(strProductPLUCode, "'", "''")), 16, "%") & "' + '%')"
-        If lngProductEANBarcode<>0 Then sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & Str(CDec(lngProductEANBarcode),12,0) & ")"
+        If lngProductEANBarcode<>0 Then sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & lngProductEANBarcode.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         If strProductDescription.Length<>0 Then sWhereString = sWhereString & " and (T1.[ProductDescription] like '%' + '" & PadRight(RTrim(StringReplace(strProductDescription, "'", "''")), 500, "%") & "' + '%')"
         ' There is no leading '%' here, so the accounting code matches only as a prefix.
         If strProductAccountingCode.Length<>0 Then sWhereString = sWhereString & " and (T1.[ProductAccountingCode] like '" & PadRight(RTrim(StringReplace(strProductAccountingCode, "'", "''")), 20, "%") & "')"
-        If intProductType<>0 Then sWhereString = sWhereString & " and (T1.[ProductTypeID] = " & Str(CDec(intProductType),5,0) & ")"
+        If intProductType<>0 Then sWhereString = sWhereString & " and (T1.[ProductTypeID] = " & intProductType.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         scmdbuf = scmdbuf & sWhereString
         scmdbuf = If(scmdbuf,"")
         cmProductSelect3 = connDefault.GetCommand(scmdbuf, False)
@@ -63,10 +64,10 @@ Public Class ProductViewDataReader
             m_Disposed = True
             ' Nested Finally blocks make each release step run even when an earlier one throws.
             Try
-                ProductSelect3.Close()
+                If ProductSelect3 IsNot Nothing Then ProductSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -79,7 +80,7 @@ Public Class ProductViewDataReader
 	end sub
 
     protected sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     end sub
 
     private sub Initialize()
