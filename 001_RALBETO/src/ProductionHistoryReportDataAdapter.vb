@@ -316,8 +316,8 @@ Public Class ProductionHistoryReportDataAdapter
 
 
     ''' <summary>
-    ''' The count uses the same joins and date range as the fills, but it neither applies Filter
-    ''' nor passes the dates through ResetMilliseconds. Paging, too, has no effect on it.
+    ''' The count uses the same joins, Filter, transaction and date range as the fills, and passes
+    ''' the dates through ResetMilliseconds too. Paging has no effect on it.
     ''' </summary>
     Public Overridable Function GetRecordCount(dteStartCheckoutDate As DateTime, _
                dteEndCheckoutDate As DateTime) As Integer Implements IProductionHistoryReportDataAdapter.GetRecordCount
@@ -331,7 +331,13 @@ Public Class ProductionHistoryReportDataAdapter
                dteEndCheckoutDate As DateTime) As Integer
 
         ' GET CONNECTION
-        connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+        OrdersDetailsSelect1 = Nothing
+        If Not daCurrentTransaction Is Nothing Then
+            connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
+        Else
+            connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+        End If
+        Try
 
         ' GET COMMAND
         cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand(
@@ -341,7 +347,7 @@ Public Class ProductionHistoryReportDataAdapter
               "ctAreaID]) INNER JOIN [ProductType] T5 ON T5.[ProductTypeID] = T2.[ProductTypeID]) INNE" &
               "R JOIN [Orders] T6 ON T6.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T7 ON T7.[Compa" &
               "nyID] = T6.[CompanyID]) LEFT JOIN [CompanyType] T8 ON T8.[CompanyTypeID] = T7.[Company" &
-              "TypeID]) WHERE T6.[OrderCheckoutDate] >= @dteStartCheckoutDate and T6.[OrderCheckoutDat" &
+              "TypeID]) WHERE " & filterString & " T6.[OrderCheckoutDate] >= @dteStartCheckoutDate and T6.[OrderCheckoutDat" &
               "e] <= @dteEndCheckoutDate ", False)
 
         ' BIND PARAMETERS
@@ -349,8 +355,8 @@ Public Class ProductionHistoryReportDataAdapter
             cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dteStartCheckoutDate", System.Data.SqlDbType.DateTime))
             cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dteEndCheckoutDate", System.Data.SqlDbType.DateTime))
         End If
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dteStartCheckoutDate)
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
+        cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+        cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
 
         ' Set before FetchData, so it applies to this select.
         cmOrdersDetailsSelect1.ErrorMask = ErrorMask.SqlNoDataFoundException
@@ -366,11 +372,17 @@ Public Class ProductionHistoryReportDataAdapter
             m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
         End If
 
+        Finally
         ' The reader is closed before the connection is returned.
-        OrdersDetailsSelect1.Close()
+        If Not OrdersDetailsSelect1 Is Nothing Then
+            OrdersDetailsSelect1.Close()
+        End If
 
         ' CLOSE CONNECTION
         dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        ' Cleanup Resources
+        Cleanup()
+        End Try
 
         Return m_RecordCount
 
@@ -554,9 +566,10 @@ Public Class ProductionHistoryReportDataAdapter
 
 
     Protected Sub Cleanup()
-        ' Releases the data store. The dates, the Order list and the Filter stay on the
-        ' adapter.
+        ' Releases the data store and creates a new one for the next call. The dates, the Order
+        ' list and the Filter stay on the adapter.
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowOrdersdetails()
@@ -681,8 +694,8 @@ Public Class ProductionHistoryReportDataAdapter
 
         ' If no transaction was assigned, this picks up whatever is stored in the thread's
         ' "_Deklarit_Transaction" data slot. Once set, it stays on the adapter for later
-        ' fills.
-        If (Transaction Is Nothing) Then
+        ' fills until that transaction has completed.
+        If (Transaction Is Nothing) OrElse (Transaction.Connection Is Nothing) Then
             Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
 
