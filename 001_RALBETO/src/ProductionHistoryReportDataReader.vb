@@ -17,6 +17,8 @@ Public Class ProductionHistoryReportDataReader
 
     'InitData method to initialize data store, but doesn't open it
     Private Sub init_reader()
+        'release anything left open by a previous Open call
+        Dispose()
         Initialize()
         'init the order by string, needs to be done here, instead of constructor, since
         'order could have change just before the InitData was call (an edit from previous
@@ -55,10 +57,10 @@ Public Class ProductionHistoryReportDataReader
             m_Disposed = True
 
             Try
-                Call OrdersDetailsSelect3.Close()
+                If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -197,7 +199,7 @@ Public Class ProductionHistoryReportDataReader
 
     Protected Sub Cleanup()
         ' dispose of an internally maintained data store
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
