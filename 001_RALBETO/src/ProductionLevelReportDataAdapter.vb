@@ -214,8 +214,8 @@ Public Class ProductionLevelReportDataAdapter
 	''' Not Implemented.
 	''' </summary>
 	Public Overridable Overloads Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements IDataAdapter.FillSchema
-		Dim arr() As DataTable = New DataTable(dataSet.Tables.Count) {}
-		dataSet.Tables.CopyTo(arr, dataSet.Tables.Count)
+		Dim arr() As DataTable = New DataTable(dataSet.Tables.Count - 1) {}
+		dataSet.Tables.CopyTo(arr, 0)
 		Return arr
 	End Function
 
@@ -301,7 +301,7 @@ Public Class ProductionLevelReportDataAdapter
 	''' Return the computed number for recors for a given set of criteria.
 	''' </summary>
 	Public Overridable Overloads Function GetRecordCount(ByVal dteStartCheckoutDate As DateTime, ByVal dteEndCheckoutDate As DateTime) As Integer Implements IProductionLevelReportDataAdapter.GetRecordCount
-		' Filter, Order and Transaction play no part in this count.
+		' Order plays no part in this count; Filter and Transaction are applied as in the fills.
 		Return GetInternalRecordCount(dteStartCheckoutDate, dteEndCheckoutDate)
 	End Function
 
@@ -309,30 +309,37 @@ Public Class ProductionLevelReportDataAdapter
 	''' Return the number of raws for the give SQL query.
 	''' </summary>
 	Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As DateTime, ByVal dteEndCheckoutDate As DateTime) As Integer
-		connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
-		' The count uses the same joins and fixed conditions as the select, but no Filter and
-		' no ordering. The dates go in as passed, without ResetMilliseconds, and it always
-		' opens its own connection regardless of Transaction. CompanyName is compared with <>
+		If Not daCurrentTransaction Is Nothing Then
+			connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
+		Else
+			connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+		End If
+		' The count uses the same joins, fixed conditions and Filter as the select, but no
+		' ordering. The dates go through ResetMilliseconds as in the fills, and it runs on the
+		' Transaction's connection when one is set. CompanyName is compared with <>
 		' after a LEFT JOIN, so a line whose order has no Company row gets NULL, fails the
 		' test and is dropped, here and in the select.
-		cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [ProductLocation] T3 ON T3.[ProductLocationID] = T2.[ProductLocationID]) LEFT JOIN [ProductArea] T4 ON T4.[ProductAreaID] = T2.[ProductAreaID]) INNER JOIN [ProductType] T5 ON T5.[ProductTypeID] = T2.[ProductTypeID]) INNER JOIN [Orders] T6 ON T6.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T7 ON T7.[CompanyID] = T6.[CompanyID]) LEFT JOIN [CompanyType] T8 ON T8.[CompanyTypeID] = T7.[CompanyTypeID]) WHERE (T6.[OrderCheckoutDate] >= @dteStartCheckoutDate and T6.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T1.[ProductPick] = 0) AND (T7.[CompanyName] <> 'RETAIL CHRISTMAS ORDERS') ", False)
+		cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [ProductLocation] T3 ON T3.[ProductLocationID] = T2.[ProductLocationID]) LEFT JOIN [ProductArea] T4 ON T4.[ProductAreaID] = T2.[ProductAreaID]) INNER JOIN [ProductType] T5 ON T5.[ProductTypeID] = T2.[ProductTypeID]) INNER JOIN [Orders] T6 ON T6.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T7 ON T7.[CompanyID] = T6.[CompanyID]) LEFT JOIN [CompanyType] T8 ON T8.[CompanyTypeID] = T7.[CompanyTypeID]) WHERE " & filterString & " (T6.[OrderCheckoutDate] >= @dteStartCheckoutDate and T6.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T1.[ProductPick] = 0) AND (T7.[CompanyName] <> 'RETAIL CHRISTMAS ORDERS') ", False)
 		If cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0 Then
 			cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dteStartCheckoutDate", SqlDbType.DateTime))
 			cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dteEndCheckoutDate", SqlDbType.DateTime))
 		End If
-		cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dteStartCheckoutDate)
-		cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
+		cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+		cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
 		cmOrdersDetailsSelect1.ErrorMask = ErrorMask.LogError
-		OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData
-		' COUNT(*) without GROUP BY always returns one value, and the null check maps a DBNull
-		' to 0.
-		If (OrdersDetailsSelect1.IsDBNull(0)) Then
-			m_RecordCount = 0
-		Else
-			m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
-		End If
-		OrdersDetailsSelect1.Close()
-		dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		Try
+			OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData
+			' COUNT(*) without GROUP BY always returns one value, and the null check maps a DBNull
+			' to 0.
+			If (OrdersDetailsSelect1.IsDBNull(0)) Then
+				m_RecordCount = 0
+			Else
+				m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
+			End If
+		Finally
+			If Not OrdersDetailsSelect1 Is Nothing Then OrdersDetailsSelect1.Close()
+			dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		End Try
 		Return (m_RecordCount)
 	End Function
 
@@ -614,8 +621,9 @@ Public Class ProductionLevelReportDataAdapter
 	''' Cleanup and release resources.
 	''' </summary>
 	Protected Sub Cleanup()
-		' Disposes the DataStore that this adapter created when it was constructed.
+		' Disposes the current DataStore and creates a new one for the next call.
 		dsDefault.Dispose()
+		dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
 	End Sub
 
 	''' <summary>
@@ -756,8 +764,9 @@ Public Class ProductionLevelReportDataAdapter
 		m_OrderCheckoutDate = Date.MinValue
 		' A Transaction set explicitly takes precedence. Otherwise one is taken from the
 		' thread's named data slot "_Deklarit_Transaction". Once set it remains for later
-		' fills on this adapter, because this step runs only when Transaction is Nothing.
-		If Transaction Is Nothing Then
+		' fills on this adapter until it has completed, because this step runs only when
+		' Transaction is Nothing or finished.
+		If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
 			Transaction = CType(Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 		End If
 	End Sub
