@@ -85,6 +85,7 @@ Public Class ProductionLevelReportDataReader
 		Me.orderString = Me.GetOrderString(Me.Order)
 	End Sub
 	Private Sub init_reader()
+		Me.Dispose()
 		Me.Initialize()
 		' The order string is rebuilt on each Open, so changes to Order made after construction
 		' take effect here.
@@ -144,12 +145,12 @@ Public Class ProductionLevelReportDataReader
 			' The nested Finally blocks make sure the connection close and the store disposal
 			' still run if an earlier close throws.
 			Try
-				OrdersDetailsSelect3.Close()
+				If Not OrdersDetailsSelect3 Is Nothing Then OrdersDetailsSelect3.Close()
 			Finally
 				Try
-					connDefault.Close()
+					If Not connDefault Is Nothing Then connDefault.Close()
 				Finally
-					Me.Cleanup()
+					If Not dsDefault Is Nothing Then Me.Cleanup()
 				End Try
 			End Try
 		End If
