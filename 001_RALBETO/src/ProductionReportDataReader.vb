@@ -61,6 +61,7 @@ Public Class ProductionReportDataReader
  End Sub
 	
 	Private Sub init_reader()
+		Dispose()
 		Initialize()
  ' The sort is rebuilt at each Open, so an Order list changed after construction still applies.
  orderString = GetOrderString(Order)
@@ -105,10 +106,10 @@ Public Class ProductionReportDataReader
 			' Nested Finally blocks make the connection close and Cleanup run even if closing the
 			' reader throws.
 			Try
-			 OrdersDetailsSelect3.Close()
+			 If Not OrdersDetailsSelect3 Is Nothing Then OrdersDetailsSelect3.Close()
 			Finally
 			 Try
-			  connDefault.Close()
+			  If Not connDefault Is Nothing Then connDefault.Close()
 			 Finally
 			 
 			  Cleanup()
@@ -202,7 +203,7 @@ Public Class ProductionReportDataReader
 
 
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If Not dsDefault Is Nothing Then dsDefault.Dispose()
 	End Sub
 
 	Private Sub Initialize()
