@@ -92,6 +92,7 @@ Public Class ProductionRetailReportDataReader
 	End Sub
 
 	Public Function Open(ByVal dteStartCheckoutDate As Date, ByVal dteEndCheckoutDate As Date) As IDataReader
+           Dispose()
            init_reader()
 		connDefault = dsDefault.GetReadWriteConnection()
 		cmOrdersDetailsSelect3 = connDefault.GetCommand("SELECT T2.[ProductPLUCode], T2.[ProductDescription], T2.[ProductTypeID], T5.[ProductType], T1.[OrderItemType], T1.[ItemQuantity], T1.[OrderItemNote], T3.[ProductLocationDescription], T4.[ProductAreaDescription], T7.[CompanyTypeID], T8.[CompanyTypeDesc], T7.[CompanyTruckRunNo], T7.[CompanyDeliveryPriority], T6.[CompanyID], T7.[CompanyName], T1.[OrderID], T6.[OrderNo], T6.[OrderInstructions], T1.[ProductID], T2.[ProductLocationID], T2.[ProductAreaID], T1.[ProductPick], T6.[OrderCheckoutDate] FROM ((((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [ProductLocation] T3 ON T3.[ProductLocationID] = T2.[ProductLocationID]) LEFT JOIN [ProductArea] T4 ON T4.[ProductAreaID] = T2.[ProductAreaID]) INNER JOIN [ProductType] T5 ON T5.[ProductTypeID] = T2.[ProductTypeID]) INNER JOIN [Orders] T6 ON T6.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T7 ON T7.[CompanyID] = T6.[CompanyID]) LEFT JOIN [CompanyType] T8 ON T8.[CompanyTypeID] = T7.[CompanyTypeID]) WHERE " + filterString + " " & _
@@ -112,10 +113,14 @@ Public Class ProductionRetailReportDataReader
 		If Not m_Disposed Then
 			m_Disposed = True
 			Try
-				 OrdersDetailsSelect3.Close()
+				If OrdersDetailsSelect3 IsNot Nothing Then
+					OrdersDetailsSelect3.Close()
+				End If
 			Finally
 				Try
-					connDefault.Close()
+					If connDefault IsNot Nothing Then
+						connDefault.Close()
+					End If
 				Finally
 					Cleanup()
 				End Try
@@ -175,7 +180,9 @@ Public Class ProductionRetailReportDataReader
 	End Function
 
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then
+			dsDefault.Dispose()
+		End If
 	End Sub
 
 	Private Sub Initialize()
