@@ -177,7 +177,7 @@ Public Class SearchOrderItemsDataAdapter
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
 
-        Dim schemaTables(dataSet.Tables.Count) As System.Data.DataTable
+        Dim schemaTables(dataSet.Tables.Count - 1) As System.Data.DataTable
         dataSet.Tables.CopyTo(schemaTables, 0)
         Return schemaTables
     End Function
@@ -266,7 +266,7 @@ Public Class SearchOrderItemsDataAdapter
     Private Function GetInternalRecordCount(ByVal strSearchData As String, ByVal strProductCode As String, ByVal dteStartCheckoutDate As DateTime, ByVal dteEndCheckoutDate As DateTime) As Integer
         connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
 
-        cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Orders] T3 ON T3.[OrderID] = T1.[OrderID]) INNER JOIN [Employee] T4 ON T4.[EmployeeID] = T3.[EmployeeID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T3.[CompanyID]) WHERE (T1.[OrderItemNote] like '%' + @strSearchData + '%') AND (T2.[ProductPLUCode] like '%' + @strProductCode + '%') AND (T3.[OrderCheckoutDate] >= @dteStartCheckoutDate and T3.[OrderCheckoutDate] <= @dteEndCheckoutDate) ", False)
+        cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Orders] T3 ON T3.[OrderID] = T1.[OrderID]) INNER JOIN [Employee] T4 ON T4.[EmployeeID] = T3.[EmployeeID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T3.[CompanyID]) WHERE " + filterString + " (T1.[OrderItemNote] like '%' + @strSearchData + '%') AND (T2.[ProductPLUCode] like '%' + @strProductCode + '%') AND (T3.[OrderCheckoutDate] >= @dteStartCheckoutDate and T3.[OrderCheckoutDate] <= @dteEndCheckoutDate) ", False)
 
         If (cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0) Then
 			cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New System.Data.SqlClient.SqlParameter("@strSearchData", System.Data.SqlDbType.VarChar, 500))
@@ -278,21 +278,26 @@ Public Class SearchOrderItemsDataAdapter
 		lV9strProd = Deklarit.Utils.StringUtil.PadRight(Deklarit.Utils.StringUtil.RTrim(strProductCode), 16, "%")
 		cmOrdersDetailsSelect1.SetParameter(0, lV8strSear)
 		cmOrdersDetailsSelect1.SetParameter(1, lV9strProd)
-		cmOrdersDetailsSelect1.SetParameterDateTimeObject(2, dteStartCheckoutDate)
-		cmOrdersDetailsSelect1.SetParameterDateTimeObject(3, dteEndCheckoutDate)
+		cmOrdersDetailsSelect1.SetParameterDateTimeObject(2, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+		cmOrdersDetailsSelect1.SetParameterDateTimeObject(3, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
 		cmOrdersDetailsSelect1.ErrorMask = Deklarit.Data.ErrorMask.NodataToErrCodeMap
 
-		OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
+		OrdersDetailsSelect1 = Nothing
+		Try
+			OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
 
-		If (OrdersDetailsSelect1.IsDBNull(0)) Then
-			m_RecordCount = 0
-		Else
-			m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
-        End If
+			If (OrdersDetailsSelect1.IsDBNull(0)) Then
+				m_RecordCount = 0
+			Else
+				m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
+			End If
+		Finally
+			If Not OrdersDetailsSelect1 Is Nothing Then
+				OrdersDetailsSelect1.Close()
+			End If
 
-        OrdersDetailsSelect1.Close()
-
-        dsDefault.CloseConnection(connOrdersDetailsSelect1)
+			dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		End Try
 
         Return m_RecordCount
     End Function
@@ -461,10 +466,12 @@ Public Class SearchOrderItemsDataAdapter
 	End Sub
 
     ''' <summary>
-    ''' Release the ReadonlyConnection object which is used by the command object and hold by the dsDefault object.
+    ''' Release the ReadonlyConnection object which is used by the command object and hold by the dsDefault object,
+    ''' and create a new dsDefault for the next call.
     ''' </summary>
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
     End Sub
 
     ''' <summary>
@@ -546,7 +553,7 @@ Public Class SearchOrderItemsDataAdapter
 		m__ProductIDIsNull = False
         m_ProductID = 0
 
-        If (Transaction Is Nothing) Then
+        If (Transaction Is Nothing) OrElse (Transaction.Connection Is Nothing) Then
             Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
         End If
     End Sub
