@@ -66,6 +66,7 @@ OrderItemNote
 		'
 		' set some defaults
 		'
+		Dispose()
 		Initialize()
 		'
 		' clear order string (we generate the string at open time)
@@ -147,11 +148,11 @@ OrderItemNote
 			' closing the reader throws.
 			Try
 				' close cursor
-				OrdersDetailsSelect3.Close()
+				If Not OrdersDetailsSelect3 Is Nothing Then OrdersDetailsSelect3.Close()
 			Finally
 				Try
 					' close connection
-					connDefault.Close()
+					If Not connDefault Is Nothing Then connDefault.Close()
 				Finally
 					Cleanup()
 				End Try
@@ -244,7 +245,7 @@ OrderItemNote
 	'
 	Protected Sub Cleanup()
 		' Open creates a new data store each time, and this disposes the current one.
-		dsDefault.Dispose()
+		If Not dsDefault Is Nothing Then dsDefault.Dispose()
 	End Sub
 	'
 	' Cleans up the other variables
