@@ -271,7 +271,11 @@ Public Class SecurityLevelDataAdapter
 
     Public Overridable Function GetRecordCount() As Integer Implements ISecurityLevelDataAdapter.GetRecordCount
         InitializeMembers()
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     ''' <summary>
@@ -329,9 +333,14 @@ Public Class SecurityLevelDataAdapter
     Public Overridable Function Update(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Update, ISecurityLevelDataAdapter.Update
         InitializeMembers()
 
-        ' Determine the connection
-        connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-        SecurityLevelSet = CType(dataSet, SecurityLevelDataSet)
+        Try
+            ' Determine the connection
+            connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+            SecurityLevelSet = CType(dataSet, SecurityLevelDataSet)
+        Catch
+            Cleanup()
+            Throw
+        End Try
 
         If Not SecurityLevelSet Is Nothing Then
             Try
@@ -366,16 +375,16 @@ Public Class SecurityLevelDataAdapter
                         End If
                     Next
 
+                    ' Commit the data.
+                    connDefault.Commit()
+
                     ' Runs only after every row has been written. On any failure the rows keep
                     ' their states and the dataset can be saved again after the rollback.
                     dataSet.AcceptChanges()
-
-                    ' Commit the data.
-                    connDefault.Commit()
                 Catch ex As Exception
                     ' Rollback the transaction on any errors.
                     connDefault.Rollback()
-                    Throw ex
+                    Throw
                 End Try
             Finally
                 ' Cleanup any state
@@ -384,6 +393,7 @@ Public Class SecurityLevelDataAdapter
         Else
             ' Reached only for Nothing. A DataSet of another type already fails in the CType
             ' above with InvalidCastException.
+            Cleanup()
             Throw New ArgumentException(ResourceManager.GetString("nulldset"))
         End If
 
@@ -1259,7 +1269,7 @@ Public Class SecurityLevelDataAdapter
         m__SecurityLevelActiveOriginal = New Object
         scmdbuf = ""
         ' Failsafe for a null transaction coming in
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             ' A transaction stored in the thread's "_Deklarit_Transaction" slot is used only
             ' when none was set through the Transaction property. Because data slots are per
             ' thread, a transaction stored on another thread is not seen.
