@@ -16,6 +16,7 @@ Public Class SecurityLevelDataReader
 
     Dim SecurityLevelSelect5 As IDataReader
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
 
         Initialize()
 
@@ -65,10 +66,10 @@ Public Class SecurityLevelDataReader
             ' The nested Finally blocks still close the connection and dispose the store when
             ' an earlier close throws.
             Try
-                SecurityLevelSelect5.Close()
+                If SecurityLevelSelect5 IsNot Nothing Then SecurityLevelSelect5.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
 
                     Cleanup()
@@ -85,7 +86,7 @@ Public Class SecurityLevelDataReader
 
     Protected Sub Cleanup()
 
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
