@@ -237,7 +237,11 @@ Public Class SpecialsDataAdapter
     Public Overridable Function GetRecordCount() As Integer Implements ISpecialsDataAdapter.GetRecordCount
         ' The count uses NOLOCK, so it can include uncommitted changes of other transactions.
         InitializeMembers()
-        Return (GetInternalRecordCount())
+        Try
+            Return (GetInternalRecordCount())
+        Finally
+            Cleanup()
+        End Try
     End Function 'GetRecordCount
     Private Function GetInternalRecordCount() As Integer
         connSpecialsSelect1 = dsDefault.GetReadOnlyConnection
@@ -245,13 +249,16 @@ Public Class SpecialsDataAdapter
         "FROM [Specials] (NOLOCK) ", False)
         SpecialsSelect1 = cmSpecialsSelect1.FetchData
         Dim _RecordCount As Integer
-        If SpecialsSelect1.IsDBNull(0) Then
-            _RecordCount = 0
-        Else
-            _RecordCount = SpecialsSelect1.GetInt32(0)
-        End If
-        SpecialsSelect1.Close()
-        dsDefault.CloseConnection(connSpecialsSelect1)
+        Try
+            If SpecialsSelect1.IsDBNull(0) Then
+                _RecordCount = 0
+            Else
+                _RecordCount = SpecialsSelect1.GetInt32(0)
+            End If
+        Finally
+            SpecialsSelect1.Close()
+            dsDefault.CloseConnection(connSpecialsSelect1)
+        End Try
         Return _RecordCount
     End Function 'GetInternalRecordCount
     ' Fill Parameters
@@ -272,10 +279,15 @@ Public Class SpecialsDataAdapter
         ' SpecialsCompany and SpecialsProducts rows are written through their parent's insert,
         ' update or delete.
         InitializeMembers()
-        Me.connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-        ' CType throws InvalidCastException for a DataSet that is not a SpecialsDataSet, so the
-        ' ArgumentException branch is reached only for Nothing.
-        Me.SpecialsSet = CType(dataSet, SpecialsDataSet)
+        Try
+            Me.connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+            ' CType throws InvalidCastException for a DataSet that is not a SpecialsDataSet, so the
+            ' ArgumentException branch is reached only for Nothing.
+            Me.SpecialsSet = CType(dataSet, SpecialsDataSet)
+        Catch
+            Cleanup()
+            Throw
+        End Try
         If Not (Me.SpecialsSet Is Nothing) Then
             Try
                 Me.connDefault.BeginTransaction()
@@ -294,18 +306,19 @@ Public Class SpecialsDataAdapter
                         End If
                     End If
                 Next
-                ' AcceptChanges runs only after every row has been written. When an exception
-                ' skips it, the rows keep their pending state, so the same DataSet can be passed
-                ' to Update again after the rollback.
-                dataSet.AcceptChanges()
+                ' AcceptChanges runs only after every row has been written and committed. When an
+                ' exception skips it, the rows keep their pending state, so the same DataSet can be
+                ' passed to Update again after the rollback.
                 Me.connDefault.Commit()
+                dataSet.AcceptChanges()
             Catch e As Exception
                 Me.connDefault.Rollback()
-                Throw e
+                Throw
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New ArgumentException(resourceManager.GetString("nulldset"))
         End If
         Return 0
@@ -1516,7 +1529,7 @@ Public Class SpecialsDataAdapter
         scmdbuf = ""
         ' When no transaction was assigned, the one stored in the thread's "_Deklarit_Transaction"
         ' named data slot is taken. Update then passes it to GetReadWriteConnection.
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
         End If
     End Sub
