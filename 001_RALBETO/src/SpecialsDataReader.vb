@@ -24,6 +24,7 @@ Public Class SpecialsDataReader
 	End Sub
 	
 	Private Sub init_reader()
+		Dispose()
 		Initialize()
 	dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 	m_Disposed = False 
@@ -69,12 +70,12 @@ Return SpecialsSelect5
 			' Setting the flag first makes repeated Close or Dispose calls do nothing.
 			m_Disposed = True
 			Try
-				SpecialsSelect5.Close()
+				If SpecialsSelect5 IsNot Nothing Then SpecialsSelect5.Close()
 			Finally
 				' Nested Finally blocks still close the connection and dispose the store if an
 				' earlier close throws.
 				Try
-					connDefault.Close()
+					If connDefault IsNot Nothing Then connDefault.Close()
 				Finally
 					Cleanup()
 				End Try
@@ -87,7 +88,7 @@ Return SpecialsSelect5
 	End Sub
 
 	Protected Sub Cleanup()
-			dsDefault.Dispose()
+			If dsDefault IsNot Nothing Then dsDefault.Dispose()
 	End Sub
 
 	#End Region
