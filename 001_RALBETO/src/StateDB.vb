@@ -88,11 +88,10 @@ Public Class StateDataAdapter
         End Get
     End Property
 
-    ' Returns an array holding the tables of the data set passed in,
-    ' with one extra slot at the end.
+    ' Returns an array holding the tables of the data set passed in.
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-        ' Create a table array of one more size than is passed in
-        Dim tblArr(dataSet.Tables.Count) As DataTable
+        ' Create a table array of the same size as is passed in
+        Dim tblArr(dataSet.Tables.Count - 1) As DataTable
         ' Copy the current table(s) into tblArr
         dataSet.Tables.CopyTo(tblArr, 0)
         Return tblArr
@@ -338,7 +337,11 @@ Public Class StateDataAdapter
 
     Public Overridable Function GetRecordCount() As Integer Implements IStateDataAdapter.GetRecordCount
         InitializeMembers()
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCount() As Integer
@@ -379,12 +382,17 @@ Public Class StateDataAdapter
 
     Public Overridable Function Update(ByVal dataSet As System.Data.DataSet) As Integer Implements System.Data.IDataAdapter.Update, IStateDataAdapter.Update
         InitializeMembers()
-        connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
         ' A dataset that is not a StateDataSet makes CType throw InvalidCastException. Passing
         ' Nothing goes to the ArgumentException branch.
-        StateSet = CType(dataSet, StateDataSet)
+        Try
+            StateSet = CType(dataSet, StateDataSet)
+        Catch
+            Cleanup()
+            Throw
+        End Try
         If StateSet IsNot Nothing Then
             Try
+                connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
                 Try
                     connDefault.BeginTransaction()
                     ' Deleted rows are still enumerated here. Unchanged rows are skipped, and rows
@@ -405,18 +413,20 @@ Public Class StateDataAdapter
                             End If
                         End If
                     Next
-                    ' This runs only after every row has succeeded. When any row throws, the rows
-                    ' keep their pending states, and the whole batch is rolled back below.
-                    dataSet.AcceptChanges()
+                    ' This runs only after every row has succeeded and been committed. When any row
+                    ' throws, the rows keep their pending states, and the whole batch is rolled back
+                    ' below.
                     connDefault.Commit()
+                    dataSet.AcceptChanges()
                 Catch ex As Exception
                     connDefault.Rollback()
-                    Throw ex
+                    Throw
                 End Try
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New ArgumentException(resourceManager.GetString("nulldset"))
         End If
         Return 0
@@ -803,7 +813,7 @@ Public Class StateDataAdapter
         scmdbuf = ""
         ' This applies only when no transaction was set on the adapter. An IDbTransaction stored
         ' in the named thread slot "_Deklarit_Transaction" lets adapters on that thread join it.
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType(Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub
@@ -829,6 +839,7 @@ Public Class StateDataReader
     Private StateSelect5 As IDataReader
 
     Private Sub init_reader()
+        Dispose()
         Initialize()
         dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
         m_Disposed = False
@@ -877,16 +888,16 @@ Public Class StateDataReader
 
     ''' <summary>
     ''' The m_Disposed flag makes repeated calls do nothing. Each step runs in Finally, so the later
-    ''' steps still run if an earlier one throws. This assumes Open or OpenByStateID has run.
+    ''' steps still run if an earlier one throws. Before Open or OpenByStateID nothing is closed.
     ''' </summary>
     Public Sub Dispose() Implements System.IDisposable.Dispose
         If Not m_Disposed Then
             m_Disposed = True
             Try
-                StateSelect5.Close()
+                If StateSelect5 IsNot Nothing Then StateSelect5.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -902,7 +913,7 @@ Public Class StateDataReader
     End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
