@@ -19,6 +19,7 @@ Public Class SuburbDataReader
 
     End Sub
     Private Sub init_reader()
+        Me.Dispose() 'release anything left from an earlier Open or OpenBySuburbID
         Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
         m_Disposed = False
@@ -58,10 +59,10 @@ Public Class SuburbDataReader
         If Not Me.m_Disposed Then
             m_Disposed = True 'prevents recursion
             Try
-                SuburbSelect5.Close()   'make sure the underlying data reader is always closed
+                If SuburbSelect5 IsNot Nothing Then SuburbSelect5.Close()   'make sure the underlying data reader is always closed
             Finally
                 Try
-                    connDefault.Close() 'make sure the connection is always closed
+                    If connDefault IsNot Nothing Then connDefault.Close() 'make sure the connection is always closed
                 Finally
                     Cleanup() 'cleanup this object
                 End Try
@@ -77,7 +78,7 @@ Public Class SuburbDataReader
     End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
 
     End Sub
 
