@@ -168,9 +168,9 @@ Public Class SuburbSearchDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-        Dim tablesReturn(dataSet.Tables.Count) As System.Data.DataTable
+        Dim tablesReturn(dataSet.Tables.Count - 1) As System.Data.DataTable
 
-        dataSet.Tables.CopyTo(tablesReturn, dataSet.Tables.Count)
+        dataSet.Tables.CopyTo(tablesReturn, 0)
         Return tablesReturn
     End Function
 
@@ -230,7 +230,7 @@ Public Class SuburbSearchDataAdapter
     End Function
 
     ''' <summary>
-    ''' Counts by name only. Filter plays no part in this count.
+    ''' Counts by name and Filter, as the fill does.
     ''' </summary>
     Public Overridable Function GetRecordCount(ByVal txtSearchSuburb As System.String) As System.Int32 Implements RALBETO.ISuburbSearchDataAdapter.GetRecordCount
         GetRecordCount = GetInternalRecordCount(txtSearchSuburb)
@@ -238,10 +238,12 @@ Public Class SuburbSearchDataAdapter
 
     Private Function GetInternalRecordCount(ByVal txtSearchSuburb As System.String) As System.Int32
 
+        SuburbSelect1 = Nothing
         connSuburbSelect1 = dsDefault.GetReadOnlyConnection
+        Try
 
 
-        cmSuburbSelect1 = connSuburbSelect1.GetCommand("SELECT COUNT(*) FROM [Suburb] WHERE [SuburbName] like '%' + @txtSearchSuburb + '%' ", False)
+        cmSuburbSelect1 = connSuburbSelect1.GetCommand("SELECT COUNT(*) FROM [Suburb] WHERE " + filterString + " [SuburbName] like '%' + @txtSearchSuburb + '%' ", False)
 
         ' The parameter is added only when the command has none, so a command returned with its
         ' parameter already in place does not get a second one.
@@ -266,8 +268,12 @@ Public Class SuburbSearchDataAdapter
             m_RecordCount = SuburbSelect1.GetInt32(0)
         End If
 
-        SuburbSelect1.Close()
-        dsDefault.CloseConnection(connSuburbSelect1)
+        Finally
+            If Not SuburbSelect1 Is Nothing Then
+                SuburbSelect1.Close()
+            End If
+            dsDefault.CloseConnection(connSuburbSelect1)
+        End Try
 
         Return m_RecordCount
 
@@ -419,6 +425,8 @@ Public Class SuburbSearchDataAdapter
 
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New Deklarit.Data.DataStore(New SqlServerHandler, _
+            Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowSuburb()
@@ -462,8 +470,8 @@ Public Class SuburbSearchDataAdapter
         m_SuburbPostcode = ""
 
         ' When no transaction was assigned, the one stored in the thread's "_Deklarit_Transaction"
-        ' slot is used. Once set, it is kept for later fills.
-        If Transaction Is Nothing Then
+        ' slot is used. Once set, it is kept for later fills until it has completed.
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType( _
                 System.Threading.Thread.GetData( _
                     System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), _
@@ -506,6 +514,7 @@ Public Class SuburbSearchDataReader
     ''' A new DataStore is made on each Open because Dispose disposes the previous one.
     ''' </summary>
     Private Sub init_reader()
+        If Not dsDefault Is Nothing Then Dispose()
         Initialize()
         orderString = GetOrderString(Me.Order)
         dsDefault = New Deklarit.Data.DataStore(New SqlServerHandler, _
@@ -548,10 +557,10 @@ Public Class SuburbSearchDataReader
             m_Disposed = True
 
             Try
-                SuburbSelect3.Close()
+                If Not SuburbSelect3 Is Nothing Then SuburbSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If Not connDefault Is Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -647,7 +656,7 @@ Public Class SuburbSearchDataReader
     End Function
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If Not dsDefault Is Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
