@@ -17,6 +17,7 @@ Public Class VehicleDataReader
     ''' after Close.
     ''' </summary>
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
 		Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
         m_Disposed = False
@@ -52,10 +53,10 @@ Public Class VehicleDataReader
             ' Nested Try/Finally blocks ensure the connection close and data store disposal still
             ' run when an earlier close throws.
             Try
-                VehicleSelect5.Close()
+                If VehicleSelect5 IsNot Nothing Then VehicleSelect5.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -69,7 +70,7 @@ Public Class VehicleDataReader
 
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
