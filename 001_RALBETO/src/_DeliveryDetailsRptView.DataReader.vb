@@ -16,6 +16,7 @@ Public Class DeliveryDetailsRptViewDataReader
     End Sub
 
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize()
         ' This is rebuilt here so that changes made to Order after construction take effect at
         ' Open.
@@ -64,12 +65,12 @@ Public Class DeliveryDetailsRptViewDataReader
             ' The nested Finally blocks still close the connection and clean up.
             m_Disposed = True
             Try
-                DeliveryDetailsSelect3.Close()
+                If DeliveryDetailsSelect3 IsNot Nothing Then DeliveryDetailsSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
-                    Cleanup()
+                    If dsDefault IsNot Nothing Then Cleanup()
                 End Try
             End Try
         End If
