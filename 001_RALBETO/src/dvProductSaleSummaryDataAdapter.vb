@@ -234,24 +234,34 @@ Public Class dvProductSaleSummaryDataAdapter
 		sWhereString = ""
 		' A company ID of 0 means all companies.
 		If (lngCompanyID <> 0) Then
-			sWhereString += " and (T2.[CompanyID] = " & Deklarit.Utils.StringUtil.Str(lngCompanyID, 5, 0) & ")"
+			sWhereString += " and (T2.[CompanyID] = " & lngCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 		End If
 		scmdbuf += sWhereString
 
 		scmdbuf = scmdbuf & ""
 
-		connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
-		cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand(scmdbuf, False)
-		cmOrdersDetailsSelect1.ErrorMask = ErrorMask.Read
-		OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
-		' COUNT(*) returns a single row, and a DBNull there is read as 0.
-		If OrdersDetailsSelect1.IsDBNull(0) Then
-			m_RecordCount = 0
+		If daCurrentTransaction IsNot Nothing Then
+			connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection( daCurrentTransaction.Connection, daCurrentTransaction )
 		Else
-			m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
+			connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
 		End If
-		OrdersDetailsSelect1.Close()
-		dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		OrdersDetailsSelect1 = Nothing
+		Try
+			cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand(scmdbuf, False)
+			cmOrdersDetailsSelect1.ErrorMask = ErrorMask.Read
+			OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
+			' COUNT(*) returns a single row, and a DBNull there is read as 0.
+			If OrdersDetailsSelect1.IsDBNull(0) Then
+				m_RecordCount = 0
+			Else
+				m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
+			End If
+		Finally
+			If OrdersDetailsSelect1 IsNot Nothing Then
+				OrdersDetailsSelect1.Close()
+			End If
+			dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		End Try
 		Return m_RecordCount
 	End Function
 
@@ -327,7 +337,7 @@ Public Class dvProductSaleSummaryDataAdapter
 		sDynWhereString += " WHERE (T2.[OrderedDate] >= " & IIf(AV8dteStar > Deklarit.Utils.DateTimeUtil.YMDToD(1753, 1, 1), "convert( DATETIME,'" & Deklarit.Utils.DateTimeUtil.TToC(AV8dteStar, 10, 8, 0, 0) & "',120)", "convert( DATETIME, '17530101', 112 )") & " and T2.[OrderedDate] <= " & IIf(AV9dteEndD > Deklarit.Utils.DateTimeUtil.YMDToD(1753, 1, 1), "convert( DATETIME,'" & Deklarit.Utils.DateTimeUtil.TToC(AV9dteEndD, 10, 8, 0, 0) & "',120)", "convert( DATETIME, '17530101', 112 )") & ")"
 		sWhereString = ""
 		If (AV10lngCom <> 0) Then
-			sWhereString += " and (T2.[CompanyID] = " & Deklarit.Utils.StringUtil.Str(AV10lngCom, 5, 0) & ")"
+			sWhereString += " and (T2.[CompanyID] = " & AV10lngCom.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 		End If
 		sDynWhereString += sWhereString
 
@@ -453,6 +463,7 @@ Public Class dvProductSaleSummaryDataAdapter
 
 	Protected Sub Cleanup()
         	dsDefault.Dispose()
+		dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
 	End Sub
 
 	''' <summary>
@@ -526,8 +537,8 @@ Public Class dvProductSaleSummaryDataAdapter
 		m_ItemTotalPrice = 0
 		' When the caller has not set Transaction, the transaction stored in the thread's
 		' "_Deklarit_Transaction" slot is used. Once found, it stays on this instance for later
-		' calls.
-		If (Transaction Is Nothing) Then
+		' calls until that transaction has completed.
+		If (Transaction Is Nothing) OrElse (Transaction.Connection Is Nothing) Then
 			Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 		End If
 	End Sub
