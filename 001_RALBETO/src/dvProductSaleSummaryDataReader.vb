@@ -20,6 +20,7 @@ Public Class dvProductSaleSummaryDataReader
 
 #Region "Main Entry Point (constructor)"
     Private Sub init_reader()
+        Dispose()
         Initialize()
         dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
         m_Disposed = False
@@ -60,7 +61,7 @@ Public Class dvProductSaleSummaryDataReader
         ' A company ID of zero leaves out the company filter, so lines for every company are
         ' returned.
         If lngCompanyID <> 0 Then
-            sWhereString = sWhereString + " and (T2.[CompanyID] = " + StringUtil.Str(CDec(lngCompanyID), 5, 0) + ")"
+            sWhereString = sWhereString + " and (T2.[CompanyID] = " + lngCompanyID.ToString(System.Globalization.CultureInfo.InvariantCulture) + ")"
         End If
 
         scmdbuf = scmdbuf + sWhereString
@@ -86,10 +87,10 @@ Public Class dvProductSaleSummaryDataReader
             Try
                 ' The nested Try blocks make the connection close and the data store disposal run
                 ' even if an earlier step throws.
-                OrdersDetailsSelect3.Close()
+                If OrdersDetailsSelect3 IsNot Nothing Then OrdersDetailsSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -102,7 +103,7 @@ Public Class dvProductSaleSummaryDataReader
     End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 #End Region
 
