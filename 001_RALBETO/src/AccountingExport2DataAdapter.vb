@@ -242,8 +242,8 @@ Public Class AccountingExport2DataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-        Dim tables(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(tables, dataSet.Tables.Count)
+        Dim tables(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(tables, 0)
         Return tables
     End Function
 
@@ -315,12 +315,14 @@ Public Class AccountingExport2DataAdapter
     ''' </summary>
     Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As Date, ByVal dteEndCheckoutDate As Date) As Integer
         Me.connOrdersSelect1 = Me.dsDefault.GetReadOnlyConnection()
-        ' Company is LEFT JOINed, but orders with no company row or a NULL CompanyCustomText5
-        ' still drop out, because NULL <> 'Y' is not true.
+        Me.OrdersSelect1 = Nothing
+        Try
+        ' Company is LEFT JOINed, and orders with no company row or a NULL CompanyCustomText5
+        ' are counted too.
         Me.cmOrdersSelect1 = Me.connOrdersSelect1.GetCommand("SELECT COUNT(*) FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[Emplo" + _
                 "yeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) WHERE (T1.[Or" + _
                 "derCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndC" + _
-                "heckoutDate) AND (T3.[CompanyCustomText5] <> 'Y') ", False)
+                "heckoutDate) AND (T3.[CompanyCustomText5] IS NULL OR T3.[CompanyCustomText5] <> 'Y') ", False)
         If Me.cmOrdersSelect1.IDbCommand.Parameters.Count = 0 Then
             Me.cmOrdersSelect1.IDbCommand.Parameters.Add(New System.Data.SqlClient.SqlParameter("@dteStartCheckoutDate", System.Data.SqlDbType.DateTime))
             Me.cmOrdersSelect1.IDbCommand.Parameters.Add(New System.Data.SqlClient.SqlParameter("@dteEndCheckoutDate", System.Data.SqlDbType.DateTime))
@@ -334,8 +336,12 @@ Public Class AccountingExport2DataAdapter
         Else
             Me.m_RecordCount = Me.OrdersSelect1.GetInt32(0)
         End If
-        Me.OrdersSelect1.Close()
-        Me.dsDefault.CloseConnection(Me.connOrdersSelect1)
+        Finally
+            If Me.OrdersSelect1 IsNot Nothing Then
+                Me.OrdersSelect1.Close()
+            End If
+            Me.dsDefault.CloseConnection(Me.connOrdersSelect1)
+        End Try
         Return Me.m_RecordCount
     End Function
 
@@ -415,7 +421,7 @@ Public Class AccountingExport2DataAdapter
                     ", T1.[OrderExported], T1.[EmployeeID], T1.[CompanyID], T3.[CompanyCustomText5] " & _
                     "FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID" & _
                     "]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) WHERE " & Me.filterString & " (T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[Or" & _
-                    "derCheckoutDate] <= @dteEndCheckoutDate) AND (T3.[CompanyCustomText5] <> 'Y')" & Me.orderString & ""
+                    "derCheckoutDate] <= @dteEndCheckoutDate) AND (T3.[CompanyCustomText5] IS NULL OR T3.[CompanyCustomText5] <> 'Y')" & Me.orderString & ""
             Else
                 ' For startRow > 0, the page is the first maxRows order IDs that are not among
                 ' the first startRow. Both are picked with the same filter and date range. For
@@ -431,11 +437,11 @@ Public Class AccountingExport2DataAdapter
                     "IN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 O" & _
                     "N T3.[CompanyID] = T1.[CompanyID]) WHERE T1.[OrderID] IN ( SELECT TOP " & maxRows.ToString & " T1.[OrderID]  FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] " & _
                     "= T1.[CompanyID]) WHERE " & Me.filterString & " (T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheck" & _
-                    "outDate] <= @dteEndCheckoutDate) AND (T3.[CompanyCustomText5] <> 'Y') AND T1.[O" & _
+                    "outDate] <= @dteEndCheckoutDate) AND (T3.[CompanyCustomText5] IS NULL OR T3.[CompanyCustomText5] <> 'Y') AND T1.[O" & _
                     "rderID] NOT IN ( SELECT TOP " & startRow.ToString & " T1.[OrderID]  FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[Emplo" & _
                     "yeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[Compan" & _
                     "yID]) WHERE " & Me.filterString & " (T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndCh" & _
-                    "eckoutDate) AND (T3.[CompanyCustomText5] <> 'Y')" & Me.orderString & ")" & Me.orderString & ")" & Me.orderString & ""
+                    "eckoutDate) AND (T3.[CompanyCustomText5] IS NULL OR T3.[CompanyCustomText5] <> 'Y')" & Me.orderString & ")" & Me.orderString & ")" & Me.orderString & ""
                 ' The query has already left out the first startRow orders.
                 startRow = 0
             End If
@@ -447,7 +453,7 @@ Public Class AccountingExport2DataAdapter
                 "yeeID], T1.[CompanyID], T3.[CompanyCustomText5] FROM (([Orders] T1 INNER JOIN [E" & _
                 "mployee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[" & _
                 "CompanyID] = T1.[CompanyID]) WHERE " & Me.filterString & " (T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderChe" & _
-                "ckoutDate] <= @dteEndCheckoutDate) AND (T3.[CompanyCustomText5] <> 'Y')" & Me.orderString & " "
+                "ckoutDate] <= @dteEndCheckoutDate) AND (T3.[CompanyCustomText5] IS NULL OR T3.[CompanyCustomText5] <> 'Y')" & Me.orderString & " "
         End If
 
         Me.cmOrdersSelect2 = Me.connOrdersSelect2.GetCommand(scmdbuf, False)
@@ -574,6 +580,7 @@ Public Class AccountingExport2DataAdapter
     Protected Sub Cleanup()
         ' Dispose Datastore to close all connections
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowOrders()
@@ -656,8 +663,8 @@ Public Class AccountingExport2DataAdapter
         m_ItemTotalPrice = 0
 
         ' An explicitly set Transaction wins over the thread slot. Once taken from the slot,
-        ' it stays on this instance for later fills.
-        If Me.Transaction Is Nothing Then
+        ' it stays on this instance for later fills until it has completed.
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             Me.Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub

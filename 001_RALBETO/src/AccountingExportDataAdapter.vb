@@ -47,7 +47,8 @@ Public Class AccountingExportDataAdapter
     Private m_OrderedDate, m_OrderCheckoutDate As DateTime
 
     ''' <summary>
-    ''' One data store per adapter instance. Cleanup disposes it at the end of every fill.
+    ''' One data store per adapter instance. Cleanup disposes it at the end of every fill and
+    ''' creates a new one.
     ''' </summary>
     Private dsDefault As New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
     Private resourceManager As System.Resources.ResourceManager
@@ -180,9 +181,8 @@ Public Class AccountingExportDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements System.Data.IDataAdapter.FillSchema
-        ' A VB array bound is the last index, so this array holds Tables.Count + 1 slots. The
-        ' final slot stays Nothing.
-        Dim table(dataSet.Tables.Count) As DataTable
+        ' A VB array bound is the last index, so this array holds Tables.Count slots.
+        Dim table(dataSet.Tables.Count - 1) As DataTable
         dataSet.Tables.CopyTo(table, 0)
         Return table
     End Function
@@ -270,6 +270,8 @@ Public Class AccountingExportDataAdapter
         Dim cardinality = "SELECT COUNT(*) FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) WHERE T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndCheckoutDate "
 
         connOrdersSelect1 = dsDefault.GetReadOnlyConnection
+        OrdersSelect1 = Nothing
+        Try
 
         cmOrdersSelect1 = connOrdersSelect1.GetCommand(cardinality, False)
         ' Parameters are added only when the command has none, so a command that comes back
@@ -291,8 +293,12 @@ Public Class AccountingExportDataAdapter
 
         End If
 
-        OrdersSelect1.Close()
-        dsDefault.CloseConnection(connOrdersSelect1)
+        Finally
+            If OrdersSelect1 IsNot Nothing Then
+                OrdersSelect1.Close()
+            End If
+            dsDefault.CloseConnection(connOrdersSelect1)
+        End Try
 
         Return m_RecordCount
     End Function
@@ -533,6 +539,7 @@ Public Class AccountingExportDataAdapter
 
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
     End Sub
 
 #End Region
@@ -660,8 +667,8 @@ Public Class AccountingExportDataAdapter
         m_OrderTotalWeight = 0
         m_ItemTotalPrice = 0
         ' Joins a transaction stored in the thread's named data slot when none was assigned.
-        ' Once set, it stays for later fills on this adapter.
-        If Me.Transaction Is Nothing Then
+        ' Once set, it stays for later fills on this adapter until it has completed.
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             Me.Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
         End If
     End Sub

@@ -157,8 +157,8 @@ Public Class AccountingExportGroupProductDataAdapter
     ' Methods
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-        Dim tables(dataSet.Tables.Count) As System.Data.DataTable
-        dataSet.Tables.CopyTo(tables, dataSet.Tables.Count)
+        Dim tables(dataSet.Tables.Count - 1) As System.Data.DataTable
+        dataSet.Tables.CopyTo(tables, 0)
         Return tables
     End Function
 
@@ -233,6 +233,8 @@ Public Class AccountingExportGroupProductDataAdapter
     , ByVal lngGroupID As Int32) As Integer
 
         connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+        Me.OrdersDetailsSelect1 = Nothing
+        Try
         cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) LEFT JOIN [ProductGroup] T4 ON T4.[ProductGroupID] = T2.[ProductGroupID]) INNER JOIN [Orders] T5 ON T5.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T6 ON T6.[CompanyID] = T5.[CompanyID]) WHERE (T5.[OrderCheckoutDate] >= @dteStartCheckoutDate and T5.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T2.[ProductGroupID] = @lngGroupID) ", False)
 
         If Me.cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0 Then
@@ -251,8 +253,12 @@ Public Class AccountingExportGroupProductDataAdapter
         Else
             Me.m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
         End If
-        Me.OrdersDetailsSelect1.Close()
-        dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        Finally
+            If Me.OrdersDetailsSelect1 IsNot Nothing Then
+                Me.OrdersDetailsSelect1.Close()
+            End If
+            dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        End Try
         Return Me.m_RecordCount
     End Function
 
@@ -428,6 +434,7 @@ Public Class AccountingExportGroupProductDataAdapter
 
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowOrdersdetails()
@@ -571,7 +578,7 @@ Public Class AccountingExportGroupProductDataAdapter
         m_ItemUnitPrice = Nothing
         m_ItemTotalPrice = Nothing
 
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub

@@ -336,8 +336,8 @@ Public Class AccountingExportProductGroupDataAdapter
     ' data table and copy the results of this method to it.
     ' See System.Data.IDataAdapter interface
     Public Overridable Function FillSchema(ByVal dataSet as DataSet, ByVal schemaType as SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim aTables(dataSet.Tables.Count) as DataTable
-        dataSet.Tables.CopyTo(aTables, dataSet.Tables.Count)
+        Dim aTables(dataSet.Tables.Count - 1) as DataTable
+        dataSet.Tables.CopyTo(aTables, 0)
         Return aTables
     End Function
     
@@ -418,6 +418,8 @@ Public Class AccountingExportProductGroupDataAdapter
     Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As DateTime, ByVal dteEndCheckoutDate As DateTime, ByVal lngGroupID As Integer) As Integer
         
         connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+        OrdersDetailsSelect1 = Nothing
+        Try
         ' Uses the same joins and fixed conditions as the data query. It uses neither Filter nor
         ' Transaction, so with a filter set the count can differ from the rows Fill loads.
         cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [Specie] T3 ON T3.[SpecieCode] = T2.[SpecieCode]) INNER JOIN [Orders] T4 ON T4.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T5 ON T5.[CompanyID] = T4.[CompanyID]) LEFT JOIN [Group] T6 ON T6.[GroupID] = T5.[GroupID]) WHERE (T4.[OrderCheckoutDate] >= @dteStartCheckoutDate and T4.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T5.[GroupID] = @lngGroupID) ", False)
@@ -442,9 +444,13 @@ Public Class AccountingExportProductGroupDataAdapter
             m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
         End If
     
-        OrdersDetailsSelect1.Close()
+        Finally
+            If OrdersDetailsSelect1 IsNot Nothing Then
+                OrdersDetailsSelect1.Close()
+            End If
         
-        dsDefault.CloseConnection(connOrdersDetailsSelect1)
+            dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        End Try
         
         Return m_RecordCount
     End Function
@@ -693,6 +699,7 @@ end if
     ' releases DataStore resources
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     ' adds the newly loaded data row to the DataSet's table
@@ -795,7 +802,7 @@ end if
 	    
         ' An explicitly set Transaction wins. Only when none is set is one taken from the thread's
         ' "_Deklarit_Transaction" slot, and an empty slot leaves Transaction as Nothing.
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction) 
         End If
     End Sub
