@@ -147,9 +147,9 @@ Public Class ConfigDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim dtReturnTables(dataSet.Tables.Count) As DataTable
+        Dim dtReturnTables(dataSet.Tables.Count - 1) As DataTable
 
-        dataSet.Tables.CopyTo(dtReturnTables, dataSet.Tables.Count)
+        dataSet.Tables.CopyTo(dtReturnTables, 0)
 
         Return dtReturnTables
     End Function
@@ -251,7 +251,11 @@ Public Class ConfigDataAdapter
 
     Public Overridable Function GetRecordCount() As Integer Implements IConfigDataAdapter.GetRecordCount
         InitializeMembers()
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCount() As Integer
@@ -293,9 +297,14 @@ Public Class ConfigDataAdapter
     Overridable Function Update(ByVal dataSet As DataSet) As Integer Implements System.Data.IDataAdapter.Update, IConfigDataAdapter.Update
         InitializeMembers()
 
-        connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+        Try
+            connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
 
-        ConfigSet = CType(dataSet, ConfigDataSet)
+            ConfigSet = CType(dataSet, ConfigDataSet)
+        Catch
+            Cleanup()
+            Throw
+        End Try
 
         If Not (ConfigSet Is Nothing) Then
             Try
@@ -318,16 +327,17 @@ Public Class ConfigDataAdapter
                     End If
                 Next
 
-                dataSet.AcceptChanges()
-
                 connDefault.Commit()
+
+                dataSet.AcceptChanges()
             Catch ex As Exception
                 connDefault.Rollback()
-                Throw ex
+                Throw
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New ArgumentException(resManager.GetString("nulldset"))
         End If
         Return 0
@@ -697,7 +707,7 @@ Public Class ConfigDataAdapter
         m__fldConfigValueOriginal = New Object()
 
         scmdbuf = ""
-        If Me.Transaction Is Nothing Then
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             Me.Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub

@@ -27,6 +27,7 @@ Public Class GroupDataReader : Implements IDisposable
     ''' Initialize member variables by creating instances of the related classes
     ''' </summary>
     Private Sub init_reader()
+        Me.Dispose()
         Me.Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
         Me.m_Disposed = False
@@ -77,15 +78,15 @@ Public Class GroupDataReader : Implements IDisposable
     ''' </summary>
     Public Overloads Sub Dispose() Implements IDisposable.Dispose
         ' The flag makes repeated Dispose or Close calls do nothing. The nested Finally blocks
-        ' dispose the store even if closing the reader or the connection throws. Call this
-        ' only after Open, since the reader and store are Nothing before it.
+        ' dispose the store even if closing the reader or the connection throws. Before Open
+        ' the reader and store are Nothing, and nothing is closed.
         If Not Me.m_Disposed Then
             Me.m_Disposed = True
             Try
-                Me.GroupSelect5.Close()
+                If Me.GroupSelect5 IsNot Nothing Then Me.GroupSelect5.Close()
             Finally
                 Try
-                    Me.connDefault.Close()
+                    If Me.connDefault IsNot Nothing Then Me.connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -101,7 +102,7 @@ Public Class GroupDataReader : Implements IDisposable
     End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()

@@ -20,14 +20,15 @@ Public Class UnitOfMeasureDataReader
     End Sub
 
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
         m_Disposed = False
     End Sub
 
     Public Function Open() As IDataReader
-        ' Every Open call builds a new data store and resets the disposed flag, so Dispose
-        ' releases only what the latest Open created.
+        ' Every Open call first releases what an earlier Open created, then builds a new data
+        ' store and resets the disposed flag.
         init_reader()
 
         connDefault = dsDefault.GetReadWriteConnection()
@@ -71,13 +72,13 @@ Public Class UnitOfMeasureDataReader
             m_Disposed = True
             Try
 
-                UnitOfMeasureSelect5.Close() 
+                If UnitOfMeasureSelect5 IsNot Nothing Then UnitOfMeasureSelect5.Close() 
 
             Finally
                 ' The nested Finally blocks still close the connection and dispose the data store
                 ' when an earlier close throws.
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -93,7 +94,7 @@ Public Class UnitOfMeasureDataReader
 	End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()

@@ -102,8 +102,8 @@ Public Class SpecieDataAdapter
 	End Property
 	
 	Public Overridable Overloads Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim tbls(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(tbls, dataSet.Tables.Count)
+        Dim tbls(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(tbls, 0)
 		Return tbls
 	End Function
 	
@@ -201,7 +201,11 @@ Public Class SpecieDataAdapter
 	
 	Public Overridable Function GetRecordCount() As Integer Implements ISpecieDataAdapter.GetRecordCount
 		InitializeMembers()
-		Return GetInternalRecordCount()
+		Try
+			Return GetInternalRecordCount()
+		Finally
+			Cleanup()
+		End Try
 	End Function
 	
 	Private Function GetInternalRecordCount() As Integer
@@ -233,9 +237,14 @@ Public Class SpecieDataAdapter
 	Public Overridable Overloads Function Update(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Update, ISpecieDataAdapter.Update
 		InitializeMembers()
 		
-		connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+		Try
+			connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
 
-        SpecieSet = CType(dataSet, SpecieDataSet)
+			SpecieSet = CType(dataSet, SpecieDataSet)
+		Catch
+			Cleanup()
+			Throw
+		End Try
 		
 		If Not SpecieSet Is Nothing Then
 			Try
@@ -261,17 +270,18 @@ Public Class SpecieDataAdapter
                     End If
                 Next
 			    
-                dataSet.AcceptChanges()
 				connDefault.Commit()
+                dataSet.AcceptChanges()
 			Catch e As Exception
                 connDefault.Rollback()
-				Throw e
+				Throw
 			Finally
 				Cleanup()
 			End Try
             Return 0
         End If
 
+		Cleanup()
 		Throw New ArgumentException(resourceManager.GetString("nulldset"))
 	End Function
 	
@@ -615,7 +625,7 @@ Public Class SpecieDataAdapter
         ' If no transaction was set, the one stored in this thread's named data slot is used. This
         ' lets adapters called on the same thread share it. It must run before Update asks for the
         ' read-write connection.
-        If (Transaction Is Nothing) Then
+        If (Transaction Is Nothing OrElse Transaction.Connection Is Nothing) Then
             Transaction = Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction"))
         End If
 	End Sub

@@ -92,8 +92,8 @@ Public Class SuburbDataAdapter
     End Property
     
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim dataTableArray As DataTable() = New DataTable(dataSet.Tables.Count) {}
-        dataSet.Tables.CopyTo(dataTableArray, dataSet.Tables.Count)
+        Dim dataTableArray As DataTable() = New DataTable(dataSet.Tables.Count - 1) {}
+        dataSet.Tables.CopyTo(dataTableArray, 0)
         Return dataTableArray
     End Function
     
@@ -189,7 +189,11 @@ Public Class SuburbDataAdapter
     
     Public Overridable Function GetRecordCount() As Integer Implements ISuburbDataAdapter.GetRecordCount
         InitializeMembers()
-        Return GetInternalRecordCount
+        Try
+            Return GetInternalRecordCount
+        Finally
+            Cleanup()
+        End Try
     End Function
     
     ' Used By The GetRecordCount Public Method
@@ -222,10 +226,15 @@ Public Class SuburbDataAdapter
     
     Public Overridable Function Update(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Update, ISuburbDataAdapter.Update
         InitializeMembers()
-        ' The connection uses daCurrentTransaction, which may have been taken from the thread slot
-        ' during InitializeMembers.
-        connDefault = dsDefault.GetReadWriteConnection(Me.daCurrentTransaction)
-        SuburbSet = CType(dataSet, SuburbDataSet)
+        Try
+            ' The connection uses daCurrentTransaction, which may have been taken from the thread
+            ' slot during InitializeMembers.
+            connDefault = dsDefault.GetReadWriteConnection(Me.daCurrentTransaction)
+            SuburbSet = CType(dataSet, SuburbDataSet)
+        Catch
+            Cleanup()
+            Throw
+        End Try
         
         If Not (SuburbSet Is Nothing) Then
             ' All changed rows are written in one transaction. Any exception rolls back every
@@ -250,16 +259,17 @@ Public Class SuburbDataAdapter
                         End If
                     End If
                 Next _r_
-                ' Changes are accepted only after every row succeeds, and before the commit.
-                dataSet.AcceptChanges()
+                ' Changes are accepted only after every row succeeds, and after the commit.
                 connDefault.Commit()
+                dataSet.AcceptChanges()
             Catch ex As Exception
                 connDefault.Rollback()
-                Throw ex
+                Throw
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New ArgumentException(resourceManager.GetString("nulldset"))
         End If
         Return 0
@@ -602,7 +612,7 @@ Public Class SuburbDataAdapter
         ' A transaction set explicitly takes precedence. Otherwise one stored in the thread's
         ' named data slot is picked up, so this adapter can join work begun elsewhere on the same
         ' thread.
-        If (Transaction Is Nothing) Then
+        If (Transaction Is Nothing OrElse Transaction.Connection Is Nothing) Then
            Transaction = DirectCast(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub

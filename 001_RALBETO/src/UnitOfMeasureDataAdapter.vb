@@ -162,7 +162,11 @@ Public Class UnitOfMeasureDataAdapter
 
     Public Overridable Function GetRecordCount() As Integer Implements IUnitOfMeasureDataAdapter.GetRecordCount
         InitializeMembers()
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
     End Function
     Private Function GetInternalRecordCount() As Integer
         connUnitOfMeasureSelect1 = dsDefault.GetReadOnlyConnection()
@@ -193,9 +197,15 @@ Public Class UnitOfMeasureDataAdapter
         InitializeMembers()
         ' The connection joins daCurrentTransaction when one was set, or when one was taken from
         ' the thread slot in Initialize.
-        connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-        UnitOfMeasureSet = CType(dataSet, UnitOfMeasureDataSet)
+        Try
+            connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+            UnitOfMeasureSet = CType(dataSet, UnitOfMeasureDataSet)
+        Catch
+            Cleanup()
+            Throw
+        End Try
         If UnitOfMeasureSet Is Nothing Then
+            Cleanup()
             Throw New System.ArgumentException(Me.resourceManager.GetString("nulldset"))
         End If
         Try
@@ -221,15 +231,15 @@ Public Class UnitOfMeasureDataAdapter
                     End If
 
                 Next
-                ' Any exception from any row, or from AcceptChanges, rolls back the whole batch
+                ' Any exception from any row, or from the commit, rolls back the whole batch
                 ' and is rethrown.
-                dataSet.AcceptChanges()
                 connDefault.Commit()
+                dataSet.AcceptChanges()
 
             Catch ex As System.Exception
 
                 connDefault.Rollback()
-                Throw ex
+                Throw
             End Try
         Finally
             Cleanup()
@@ -549,7 +559,7 @@ Public Class UnitOfMeasureDataAdapter
         m__UnitOfMeasureDescriptionOriginal = New Object
         m__UnitOfMeasureActiveOriginal = New Object
         scmdbuf = ""
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             ' When no transaction was set, the one stored in the thread's named slot
             ' "_Deklarit_Transaction" is used, so work on the same thread can share it.
             Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
