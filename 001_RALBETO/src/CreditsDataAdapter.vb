@@ -149,9 +149,7 @@ Public Class CreditsDataAdapter
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As System.Data.SchemaType) As DataTable() Implements System.Data.IDataAdapter.FillSchema
         Dim addedSchema As DataTable()
 
-        ' ReDim with an upper bound of Count gives Count+1 slots, so the last element stays
-        ' Nothing. For example, 2 tables give an array of length 3.
-        ReDim addedSchema(dataSet.Tables.Count)
+        ReDim addedSchema(dataSet.Tables.Count - 1)
         dataSet.Tables.CopyTo(addedSchema, 0)
 
         Return addedSchema
@@ -294,7 +292,11 @@ Public Class CreditsDataAdapter
     ''' </summary>
     Public Overridable Function GetRecordCountByApprovedByID(ByVal approvedByID As Integer) As Integer Implements ICreditsDataAdapter.GetRecordCountByApprovedByID
         InitializeMembers()
-        Return GetInternalRecordCountByApprovedByID(approvedByID)
+        Try
+            Return GetInternalRecordCountByApprovedByID(approvedByID)
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByApprovedByID(ByVal approvedByID As Integer) As Integer
@@ -374,7 +376,11 @@ Public Class CreditsDataAdapter
     ''' </summary>
     Public Overridable Function GetRecordCountByOrderID(ByVal orderID As Integer) As Integer Implements ICreditsDataAdapter.GetRecordCountByOrderID
         InitializeMembers()
-        Return GetInternalRecordCountByOrderID(orderID)
+        Try
+            Return GetInternalRecordCountByOrderID(orderID)
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByOrderID(ByVal orderID As Integer) As Integer
@@ -445,7 +451,11 @@ Public Class CreditsDataAdapter
     Public Overridable Function GetRecordCount() As Integer Implements ICreditsDataAdapter.GetRecordCount
         InitializeMembers()
 
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCount() As Integer
@@ -490,9 +500,14 @@ Public Class CreditsDataAdapter
     Public Overridable Function Update(ByVal dataSet As DataSet) As Integer Implements System.Data.IDataAdapter.Update, ICreditsDataAdapter.Update
         InitializeMembers()
 
-        connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+        Try
+            connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
 
-        CreditsSet = dataSet
+            CreditsSet = dataSet
+        Catch
+            Cleanup()
+            Throw
+        End Try
         If Not CreditsSet Is Nothing Then
             Try
                 ' The UPDLOCK reads and every write run inside this transaction, so the locks last
@@ -526,16 +541,17 @@ Public Class CreditsDataAdapter
                     Next
 
                     ' Reached only after every row has been written without an exception.
-                    dataSet.AcceptChanges()
                     connDefault.Commit()
+                    dataSet.AcceptChanges()
                 Catch e As Exception
                     connDefault.Rollback()
-                    Throw e
+                    Throw
                 End Try
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New ArgumentException(resourceManager.GetString("nulldset"))
         End If
         Return 0
@@ -1648,9 +1664,9 @@ Public Class CreditsDataAdapter
         m__OrderIDOriginal = New Object()
         m__ApprovedByIDOriginal = New Object()
         scmdbuf = ""
-        ' A transaction set earlier through the Transaction property is kept. Only when none is
-        ' set is the thread slot read.
-        If (Transaction Is Nothing) Then
+        ' A transaction set earlier through the Transaction property is kept while it is open.
+        ' Only when none is set, or it has completed, is the thread slot read.
+        If (Transaction Is Nothing OrElse Transaction.Connection Is Nothing) Then
             Transaction = System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction"))
         End If
     End Sub

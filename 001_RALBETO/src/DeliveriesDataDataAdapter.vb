@@ -172,8 +172,8 @@ Public Class DeliveriesDataDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim dataTables(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(dataTables, dataSet.Tables.Count)
+        Dim dataTables(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(dataTables, 0)
         Return dataTables
     End Function
     ''' <summary>
@@ -256,6 +256,8 @@ Public Class DeliveriesDataDataAdapter
     Private Function GetInternalRecordCount(ByVal dteStartDate As Date, ByVal dteEndDate As Date) As Integer
 
         connDeliverySelect1 = dsDefault.GetReadOnlyConnection()
+        DeliverySelect1 = Nothing
+        Try
 
         cmDeliverySelect1 = connDeliverySelect1.GetCommand( _
         "SELECT COUNT(*) " & _
@@ -263,7 +265,7 @@ Public Class DeliveriesDataDataAdapter
         "INNER JOIN [Vehicle] T2 " & _
         "ON T2.[VehicleID] = T1.[VehicleID]" & _
         ") " & _
-        "WHERE " & _
+        "WHERE " & filterString & _
         "T1.[DeliveryDate] >= @dteStartDate " & _
         "and T1.[DeliveryDate] <= @dteEndDate " & _
         "", _
@@ -289,9 +291,11 @@ Public Class DeliveriesDataDataAdapter
         Else
              m_RecordCount = DeliverySelect1.GetInt32(0)
         End If
-        DeliverySelect1.Close()
+        Finally
+            If DeliverySelect1 IsNot Nothing Then DeliverySelect1.Close()
 
-        dsDefault.CloseConnection(connDeliverySelect1)
+            dsDefault.CloseConnection(connDeliverySelect1)
+        End Try
 
         Return m_RecordCount
 
@@ -550,6 +554,7 @@ Public Class DeliveriesDataDataAdapter
 
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub ' Cleanup
 
 
@@ -673,7 +678,7 @@ Public Class DeliveriesDataDataAdapter
         m__ProductWeightIsNull = False
         m_ProductWeight = 0
         ' Obtain this Thread's Transaction.
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             ' Falls back to a transaction stored in this thread's named data slot. A Transaction
             ' set explicitly takes precedence, and an empty slot leaves it Nothing.
             Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)

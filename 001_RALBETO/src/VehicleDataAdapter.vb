@@ -73,8 +73,8 @@ Public Class VehicleDataAdapter
 	#Region "IDataAdapter"		
 		
 		Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-			Dim dataTables(dataSet.Tables.Count) As DataTable
-			dataSet.Tables.CopyTo(dataTables, dataSet.Tables.Count)
+			Dim dataTables(dataSet.Tables.Count - 1) As DataTable
+			dataSet.Tables.CopyTo(dataTables, 0)
 			Return dataTables		
 		End Function
 
@@ -171,7 +171,11 @@ Public Class VehicleDataAdapter
 
 		Public Overridable Function GetRecordCount() As Integer Implements IVehicleDataAdapter.GetRecordCount
 			InitializeMembers()
-			Return GetInternalRecordCount()
+			Try
+				Return GetInternalRecordCount()
+			Finally
+				Cleanup()
+			End Try
 		End Function	
 
 		Private Function GetInternalRecordCount() As Integer
@@ -205,8 +209,13 @@ Public Class VehicleDataAdapter
 			InitializeMembers()
 			' The read-write connection is tied to daCurrentTransaction, which may come from the
 			' thread slot read in Initialize.
-			connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-			VehicleSet = CType(dataSet, VehicleDataSet)
+			Try
+				connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
+				VehicleSet = CType(dataSet, VehicleDataSet)
+			Catch
+				Cleanup()
+				Throw
+			End Try
 			If VehicleSet IsNot Nothing Then
 				Try
 					' Every changed row is written inside this one transaction. Any failure, such
@@ -233,16 +242,17 @@ Public Class VehicleDataAdapter
 					' AcceptChanges runs only after every row has been written. It removes deleted
 					' rows and marks the rest Unchanged, so the same DataSet can be updated again
 					' without repeating these statements.
-					dataSet.AcceptChanges()
 					connDefault.Commit()
+					dataSet.AcceptChanges()
 				Catch ex As Exception
 					connDefault.Rollback()
-					Throw ex
+					Throw
 				Finally
 					Cleanup()
 				End Try
 			Else
             ' Reached when dataSet is Nothing.
+            Cleanup()
             Throw New ArgumentException(resourceManager.GetString("nulldset"))
             End If
 			Return 0
@@ -635,7 +645,7 @@ Public Class VehicleDataAdapter
             m__VehicleCapacityOriginal = new Object()
             m__VehicleInactiveOriginal = new Object()
             scmdbuf = ""
-            If Transaction Is Nothing Then
+            If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
                 ' With no transaction assigned, the adapter picks up one stored in the thread's
                 ' "_Deklarit_Transaction" slot. Work on that thread can then join a transaction
                 ' started elsewhere.
