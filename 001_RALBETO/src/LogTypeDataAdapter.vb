@@ -168,9 +168,9 @@ Public Class LogTypeDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim dtReturnTables(dataSet.Tables.Count) As DataTable
+        Dim dtReturnTables(dataSet.Tables.Count - 1) As DataTable
 
-        dataSet.Tables.CopyTo(dtReturnTables, dataSet.Tables.Count)
+        dataSet.Tables.CopyTo(dtReturnTables, 0)
 
         Return dtReturnTables
     End Function
@@ -272,7 +272,11 @@ Public Class LogTypeDataAdapter
 
     Public Overridable Function GetRecordCount() As Integer Implements ILogTypeDataAdapter.GetRecordCount
         InitializeMembers()
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCount() As Integer
@@ -312,11 +316,13 @@ Public Class LogTypeDataAdapter
     ''' whole batch back.
     ''' </summary>
     Overridable Function Update(ByVal dataSet As DataSet) As Integer Implements System.Data.IDataAdapter.Update, ILogTypeDataAdapter.Update
+        Dim typedSet As LogTypeDataSet = CType(dataSet, LogTypeDataSet)
+
         InitializeMembers()
 
         connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
 
-        LogTypeSet = CType(dataSet, LogTypeDataSet)
+        LogTypeSet = typedSet
 
         If Not (LogTypeSet Is Nothing) Then
             Try
@@ -339,16 +345,17 @@ Public Class LogTypeDataAdapter
                     End If
                 Next
 
-                dataSet.AcceptChanges()
-
                 connDefault.Commit()
+
+                dataSet.AcceptChanges()
             Catch ex As Exception
                 connDefault.Rollback()
-                Throw ex
+                Throw
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New ArgumentException(resManager.GetString("nulldset"))
         End If
         Return 0
@@ -748,7 +755,7 @@ Public Class LogTypeDataAdapter
         m__fldLogTypeDescriptionOriginal = New Object()
 
         scmdbuf = ""
-        If Me.Transaction Is Nothing Then
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             Me.Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub

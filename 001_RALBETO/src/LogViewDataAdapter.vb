@@ -14,7 +14,8 @@ Public Class LogViewDataAdapter
     ''' The default constructor
     ''' </summary>
     Public Sub New()
-     ' The data store is created only here, and Cleanup disposes it at the end of each fill.
+     ' The data store is created here, and Cleanup disposes it at the end of each fill and creates
+     ' a new one for the next call.
      dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
@@ -68,8 +69,8 @@ Public Class LogViewDataAdapter
     ''' Not implemented method
     ''' </summary>
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements Data.IDataAdapter.FillSchema
-        Dim tables(dataSet.Tables.Count) As DataTable
-        Dataset.Tables.CopyTo(tables, dataSet.Tables.Count)
+        Dim tables(dataSet.Tables.Count - 1) As DataTable
+        Dataset.Tables.CopyTo(tables, 0)
         Return tables
     End Function
 
@@ -162,7 +163,7 @@ Public Class LogViewDataAdapter
         sWhereString = ""
         ' Zero means every log type.
         If intType <> 0 Then
-            sWhereString = sWhereString & " and (T1.[fldLogTypeID] = " & StringUtil.Str(intType, 5, 0) & ")"
+            sWhereString = sWhereString & " and (T1.[fldLogTypeID] = " & intType.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         End If
         ' A Nothing note throws here. An empty note means no text filter.
         If strNote.Length <> 0 Then
@@ -175,19 +176,28 @@ Public Class LogViewDataAdapter
         scmdbuf = scmdbuf & sWhereString
         scmdbuf = scmdbuf & ""
 
+        LogSelect1 = Nothing
         connLogSelect1 = dsDefault.GetReadOnlyConnection()
-        cmLogSelect1 = connLogSelect1.GetCommand(scmdbuf, False)
-        cmLogSelect1.ErrorMask = ErrorMask.DbmsError
+        Try
+            cmLogSelect1 = connLogSelect1.GetCommand(scmdbuf, False)
+            cmLogSelect1.ErrorMask = ErrorMask.DbmsError
 
-        LogSelect1 = cmLogSelect1.FetchData()
-        ' A DBNull result is treated as zero.
-        If LogSelect1.IsDBNull(0) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = LogSelect1.GetInt32(0)
-        End If
-        LogSelect1.Close()
-        dsDefault.CloseConnection(connLogSelect1)
+            LogSelect1 = cmLogSelect1.FetchData()
+            ' A DBNull result is treated as zero.
+            If LogSelect1.IsDBNull(0) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = LogSelect1.GetInt32(0)
+            End If
+        Finally
+            Try
+                If Not LogSelect1 Is Nothing Then
+                    LogSelect1.Close()
+                End If
+            Finally
+                dsDefault.CloseConnection(connLogSelect1)
+            End Try
+        End Try
 
         Return m_RecordCount
     End Function
@@ -259,7 +269,7 @@ Public Class LogViewDataAdapter
        sDynWhereString = sDynWhereString & " WHERE (T1.[fldLogDateTime] >= " & IIf(AV8dteStar > DateTimeUtil.YMDToD(1753, 1, 1), "convert( DATETIME,'" & DateTimeUtil.TToC(AV8dteStar, 10, 8, 0, 0) & "',120)", "convert( DATETIME, '17530101', 112 )") & " and T1.[fldLogDateTime] <= " & IIf(AV9dteEndD > DateTimeUtil.YMDToD(1753, 1, 1), "convert( DATETIME,'" & DateTimeUtil.TToC(AV9dteEndD, 10, 8, 0, 0) & "',120)", "convert( DATETIME, '17530101', 112 )") & ")"
        sWhereString = ""
        If AV10intTyp <> 0 Then
-          sWhereString = sWhereString & " and (T1.[fldLogTypeID] = " & StringUtil.Str(AV10intTyp, 5, 0) & ")"
+          sWhereString = sWhereString & " and (T1.[fldLogTypeID] = " & AV10intTyp.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
        End If
        If AV11strNot.Length <> 0 Then
           sWhereString = sWhereString & " and (T1.[fldLogDescription] like '%' + '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(AV11strNot, "'", "''")), 200, "%") & "' + '%')"
@@ -355,6 +365,7 @@ Public Class LogViewDataAdapter
 
     Protected Sub Cleanup()
       dsDefault.Dispose()
+      dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowLog()
@@ -447,9 +458,9 @@ Public Class LogViewDataAdapter
       m__EmployeeLastNameIsNull = False
       m_EmployeeLastName = ""
 
-      ' When no transaction was set, the one stored in the thread's "_Deklarit_Transaction" slot
-      ' is used. Initialize never clears it, so it stays for later fills.
-      If Transaction Is Nothing Then
+      ' When no transaction was set, or the one set has finished, the one stored in the thread's
+      ' "_Deklarit_Transaction" slot is used. An open one stays for later fills.
+      If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
          Transaction = System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction"))
       End If
     End Sub

@@ -113,7 +113,7 @@ Public Class OrderTemplatesDataAdapter
   End Property
 
   Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-    Dim table(dataSet.Tables.Count) As DataTable
+    Dim table(dataSet.Tables.Count - 1) As DataTable
     dataSet.Tables.CopyTo(table, 0)
     Return table
   End Function
@@ -221,7 +221,11 @@ Public Class OrderTemplatesDataAdapter
   ''' </summary>
   Public Overridable Function GetRecordCountByCompanyID(ByVal companyID As Int32) As Integer Implements IOrderTemplatesDataAdapter.GetRecordCountByCompanyID
     InitializeMembers()
-    Return GetInternalRecordCountByCompanyID(companyID)
+    Try
+      Return GetInternalRecordCountByCompanyID(companyID)
+    Finally
+      Cleanup()
+    End Try
   End Function
 
   Private Function GetInternalRecordCountByCompanyID(ByVal companyID As Int32) As Integer
@@ -295,7 +299,11 @@ Public Class OrderTemplatesDataAdapter
 
   Public Overridable Function GetRecordCount() As Integer Implements IOrderTemplatesDataAdapter.GetRecordCount
     InitializeMembers()
-    Return GetInternalRecordCount()
+    Try
+      Return GetInternalRecordCount()
+    Finally
+      Cleanup()
+    End Try
   End Function
 
   Private Function GetInternalRecordCount() As Integer
@@ -329,9 +337,10 @@ Public Class OrderTemplatesDataAdapter
   End Function
 
   Public Overridable Function Update(ByVal dataSet As DataSet) As Integer
+    Dim typedSet As OrderTemplatesDataSet = CType(dataSet, OrderTemplatesDataSet)
     InitializeMembers()
     connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-    OrderTemplatesSet = dataSet
+    OrderTemplatesSet = typedSet
     If Not OrderTemplatesSet Is Nothing Then
       Try
         Dim currRow As OrderTemplatesDataSet.OrderTemplatesRow
@@ -356,18 +365,19 @@ Public Class OrderTemplatesDataAdapter
               End If
             End If
           Next
-          dataSet.AcceptChanges()
           connDefault.Commit()
+          dataSet.AcceptChanges()
         Catch ex As Exception
           connDefault.Rollback()
-          Throw ex
+          Throw
         End Try
       Finally
         Cleanup()
       End Try
     Else
-      ' A null DataSet is refused. Note that the read-write connection is already taken at this
-      ' point.
+      ' A null DataSet is refused. The read-write connection is already taken at this point, so
+      ' the store is released first.
+      Cleanup()
       Throw New ArgumentException(resourceManager.GetString("nulldset"))
     End If
     Return 0
@@ -1240,7 +1250,7 @@ Public Class OrderTemplatesDataAdapter
     m__OrderTemplateActiveOriginal = New Object
     m__CompanyIDOriginal = New Object
     scmdbuf = ""
-    If Transaction Is Nothing Then
+    If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
       ' With no transaction set, the one stored in the thread's "_Deklarit_Transaction" data
       ' slot is picked up. Update then opens its read-write connection with it.
       Transaction = DirectCast(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)

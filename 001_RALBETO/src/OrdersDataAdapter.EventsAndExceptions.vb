@@ -609,11 +609,11 @@ Partial Public Class OrdersDataAdapter
 #End If
 
         ' Use the transaction stored in the thread's named data slot "_Deklarit_Transaction", but
-        ' only when none has been assigned yet. This lets work on this adapter join a transaction
-        ' opened elsewhere on the same thread. Named data slots are per thread, so a value stored
-        ' from another thread is not seen here. If the slot was never set, GetData returns Nothing
-        ' and Transaction stays Nothing.
-        If Me.Transaction Is Nothing Then
+        ' only when none has been assigned yet or it has completed. This lets work on this adapter
+        ' join a transaction opened elsewhere on the same thread. Named data slots are per thread, so
+        ' a value stored from another thread is not seen here. If the slot was never set, GetData
+        ' returns Nothing and Transaction stays Nothing.
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             Me.Transaction = Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction"))
         End If
 

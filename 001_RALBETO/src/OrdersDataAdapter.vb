@@ -281,7 +281,11 @@ Partial Public Class OrdersDataAdapter
         ' InitializeMembers must run before the count so that dsDefault exists. This holds for
         ' every GetRecordCount method.
         InitializeMembers()
-        Return GetInternalRecordCountByFreightCompanyID(freightCompanyID)
+        Try
+            Return GetInternalRecordCountByFreightCompanyID(freightCompanyID)
+        Finally
+            Cleanup()
+        End Try
     End Function
     Private Overloads Function GetInternalRecordCountByFreightCompanyID(ByVal freightCompanyID As Integer) As Integer
         Dim intReturnCount As Integer
@@ -339,7 +343,11 @@ Partial Public Class OrdersDataAdapter
     End Function
     Public Overridable Overloads Function GetRecordCountBySalesRepID(ByVal salesRepID As Integer) As Integer Implements IOrdersDataAdapter.GetRecordCountBySalesRepID
         InitializeMembers()
-        Return GetInternalRecordCountBySalesRepID(salesRepID)
+        Try
+            Return GetInternalRecordCountBySalesRepID(salesRepID)
+        Finally
+            Cleanup()
+        End Try
     End Function
     Private Overloads Function GetInternalRecordCountBySalesRepID(ByVal salesRepID As Integer) As Integer
         Dim intReturnCount As Integer
@@ -390,7 +398,11 @@ Partial Public Class OrdersDataAdapter
     End Function
     Public Overridable Overloads Function GetRecordCountByCreditReasonID(ByVal creditReasonID As Integer) As Integer Implements IOrdersDataAdapter.GetRecordCountByCreditReasonID
         InitializeMembers()
-        Return GetInternalRecordCountByCreditReasonID(creditReasonID)
+        Try
+            Return GetInternalRecordCountByCreditReasonID(creditReasonID)
+        Finally
+            Cleanup()
+        End Try
     End Function
     Private Overloads Function GetInternalRecordCountByCreditReasonID(ByVal creditReasonID As Integer) As Integer
         Dim intReturnCount As Integer
@@ -441,7 +453,11 @@ Partial Public Class OrdersDataAdapter
     End Function
     Public Overridable Overloads Function GetRecordCountByOrdersLocationID(ByVal ordersLocationID As Integer) As Integer Implements IOrdersDataAdapter.GetRecordCountByOrdersLocationID
         InitializeMembers()
-        Return GetInternalRecordCountByOrdersLocationID(ordersLocationID)
+        Try
+            Return GetInternalRecordCountByOrdersLocationID(ordersLocationID)
+        Finally
+            Cleanup()
+        End Try
     End Function
     Private Overloads Function GetInternalRecordCountByOrdersLocationID(ByVal ordersLocationID As Integer) As Integer
         Dim intReturnCount As Integer
@@ -492,7 +508,11 @@ Partial Public Class OrdersDataAdapter
     End Function
     Public Overridable Overloads Function GetRecordCountByCompanyID(ByVal companyID As Integer) As Integer Implements IOrdersDataAdapter.GetRecordCountByCompanyID
         InitializeMembers()
-        Return GetInternalRecordCountByCompanyID(companyID)
+        Try
+            Return GetInternalRecordCountByCompanyID(companyID)
+        Finally
+            Cleanup()
+        End Try
     End Function
     Private Overloads Function GetInternalRecordCountByCompanyID(ByVal companyID As Integer) As Integer
         Dim intReturnCount As Integer
@@ -543,7 +563,11 @@ Partial Public Class OrdersDataAdapter
     End Function
     Public Overridable Overloads Function GetRecordCountByEmployeeID(ByVal employeeID As Integer) As Integer Implements IOrdersDataAdapter.GetRecordCountByEmployeeID
         InitializeMembers()
-        Return GetInternalRecordCountByEmployeeID(employeeID)
+        Try
+            Return GetInternalRecordCountByEmployeeID(employeeID)
+        Finally
+            Cleanup()
+        End Try
     End Function
     Private Overloads Function GetInternalRecordCountByEmployeeID(ByVal employeeID As Integer) As Integer
         Dim intReturnCount As Integer
@@ -599,7 +623,11 @@ Partial Public Class OrdersDataAdapter
     End Function
     Public Overridable Overloads Function GetRecordCount() As Integer Implements IOrdersDataAdapter.GetRecordCount
         InitializeMembers()
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
     End Function
     Private Overloads Function GetInternalRecordCount() As Integer
         Dim intReturnCount As Integer
@@ -631,11 +659,12 @@ Partial Public Class OrdersDataAdapter
         Return fillDataParameters
     End Function
     Public Overridable Overloads Function Update(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Update, IOrdersDataAdapter.Update
+        Dim typedSet As OrdersDataSet = CType(dataSet, OrdersDataSet)
         InitializeMembers()
         ' The connection is obtained before the null check. When Transaction was set, the
         ' connection is tied to it.
         connDefault = dsDefault.GetReadWriteConnection(daCurrentTransaction)
-        OrdersSet = CType(dataSet, OrdersDataSet)
+        OrdersSet = typedSet
         Dim recOrders As OrdersDataSet.OrdersRow
         ' Only a null argument reaches the Else branch, since CType throws for any object that
         ' is not an OrdersDataSet.
@@ -665,19 +694,20 @@ Partial Public Class OrdersDataAdapter
                     End If
                 Next recOrders
 
-                ' Changes are accepted before the commit. Once Commit runs, the data set shows
-                ' no pending rows.
-                dataSet.AcceptChanges()
+                ' Changes are accepted only after the commit, so a failed commit leaves the data
+                ' set's pending rows in place.
                 connDefault.Commit()
+                dataSet.AcceptChanges()
             Catch e As Exception
                 ' The rollback comes before the rethrow so that nothing from a partial save
                 ' stays in the database. Cleanup in Finally still runs afterwards.
                 connDefault.Rollback()
-                Throw e
+                Throw
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             ' The message is the "nulldset" resource.
             Throw New ArgumentException(resourceManager.GetString("nulldset"))
         End If

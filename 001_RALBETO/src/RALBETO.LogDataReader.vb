@@ -24,6 +24,7 @@ Public Class LogDataReader
 #Region "Methods"
     ' Methods
     Private Sub init_reader()
+        If Not m_Disposed AndAlso dsDefault IsNot Nothing Then Me.Dispose()
         Me.Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), RALBETO.Configuration.ConnectionString)
 
@@ -87,12 +88,12 @@ Public Class LogDataReader
             ' Set before closing, so a second call does nothing even if a close below throws.
             m_Disposed = True
             Try
-                LogSelect6.Close()
+                If LogSelect6 IsNot Nothing Then LogSelect6.Close()
             Finally
                 ' The nested Finally blocks still close the connection and dispose the data store
                 ' when closing the reader throws.
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Me.Cleanup()
                 End Try
@@ -108,7 +109,7 @@ Public Class LogDataReader
     End Sub
 
     Protected Sub Cleanup()
-        dsDefault.Dispose()
+        If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()
