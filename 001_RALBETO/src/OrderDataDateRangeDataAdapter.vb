@@ -105,8 +105,8 @@ Public Class OrderDataDateRangeDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim dataTables(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(dataTables, dataSet.Tables.Count)
+        Dim dataTables(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(dataTables, 0)
         Return dataTables
     End Function
 
@@ -174,9 +174,9 @@ Public Class OrderDataDateRangeDataAdapter
 
     Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As System.DateTime, ByVal dteEndCheckoutDate As System.DateTime) As Integer
         connOrdersSelect1 = dsDefault.GetReadOnlyConnection()
-        ' The count uses the same joins and date bounds as the fetch. An order without a matching
-        ' Employee row is left out of both, while a missing Company still counts.
-        cmOrdersSelect1 = connOrdersSelect1.GetCommand("SELECT COUNT(*) FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) WHERE T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndCheckoutDate ", False)
+        ' The count uses the same joins, Filter and date bounds as the fetch. An order without a
+        ' matching Employee row is left out of both, while a missing Company still counts.
+        cmOrdersSelect1 = connOrdersSelect1.GetCommand("SELECT COUNT(*) FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) WHERE " & filterString & " T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndCheckoutDate ", False)
         ' Parameters are added only when the command has none, so a command that already has them
         ' only gets new values. Values are set by position: 0 is the start date and 1 is the end
         ' date, matching the order they are added.
@@ -184,18 +184,22 @@ Public Class OrderDataDateRangeDataAdapter
             cmOrdersSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dteStartCheckoutDate", SqlDbType.DateTime))
             cmOrdersSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dteEndCheckoutDate", SqlDbType.DateTime))
         End If
-        cmOrdersSelect1.SetParameterDateTimeObject(0, DirectCast(dteStartCheckoutDate, Object))
-        cmOrdersSelect1.SetParameterDateTimeObject(1, DirectCast(dteEndCheckoutDate, Object))
+        cmOrdersSelect1.SetParameterDateTimeObject(0, DirectCast(Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate), Object))
+        cmOrdersSelect1.SetParameterDateTimeObject(1, DirectCast(Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate), Object))
         cmOrdersSelect1.ErrorMask = 1
-        OrdersSelect1 = cmOrdersSelect1.FetchData
-        ' A DBNull count is reported as 0.
-        If OrdersSelect1.IsDBNull(0) Then
-            m_RecordCount = 0
-        Else
-            m_RecordCount = OrdersSelect1.GetInt32(0)
-        End If
-        OrdersSelect1.Close()
-        dsDefault.CloseConnection(connOrdersSelect1)
+        OrdersSelect1 = Nothing
+        Try
+            OrdersSelect1 = cmOrdersSelect1.FetchData
+            ' A DBNull count is reported as 0.
+            If OrdersSelect1.IsDBNull(0) Then
+                m_RecordCount = 0
+            Else
+                m_RecordCount = OrdersSelect1.GetInt32(0)
+            End If
+        Finally
+            If Not OrdersSelect1 Is Nothing Then OrdersSelect1.Close()
+            dsDefault.CloseConnection(connOrdersSelect1)
+        End Try
         Return m_RecordCount
 
     End Function
@@ -393,6 +397,7 @@ Public Class OrderDataDateRangeDataAdapter
             GetOrderTotalCost(m_OrderID)
             ' The discount is an amount subtracted from the cost, not a percentage. A cost of
             ' 120.00 with a discount of 15.00 gives 105.00.
+            m_OrderTotalCostWithDiscount = 0
             If Not m__OrderTotalCostIsNull AndAlso Not m__OrderDiscountIsNull Then
                 m_OrderTotalCostWithDiscount = m_OrderTotalCost - m_OrderDiscount
             End If
@@ -466,6 +471,7 @@ Public Class OrderDataDateRangeDataAdapter
 
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New Deklarit.Data.DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowOrders()
@@ -613,9 +619,9 @@ Public Class OrderDataDateRangeDataAdapter
         m_OrderTotalCost = 0
         m_OrderTotalWeight = 0
         m_ItemTotalPrice = 0
-        ' When no transaction has been assigned, one is taken from the thread's
+        ' When no open transaction has been assigned, one is taken from the thread's
         ' "_Deklarit_Transaction" named data slot, if the slot holds one.
-        If Me.Transaction Is Nothing Then
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             Me.Transaction = DirectCast(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub

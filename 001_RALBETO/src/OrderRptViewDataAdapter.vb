@@ -211,8 +211,7 @@ Public Class OrderRptViewDataAdapter
 		' This query always opens its own read-only connection and ignores Transaction, whereas
 		' executePrivate uses the transaction's connection when one is set.
 		Me.connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
-		' This count uses the same joins and conditions as the fill query but leaves out Filter.
-		' With a filter set, the count can be higher than the rows a Fill returns.
+		' This count uses the same joins, conditions and Filter as the fill query.
 		Me.cmOrdersDetailsSelect1 = Me.connOrdersDetailsSelect1.GetCommand(
 			"SELECT COUNT(*) FROM " +
 			"((((([OrdersDetails] T1 " +
@@ -221,7 +220,7 @@ Public Class OrderRptViewDataAdapter
 			"INNER JOIN [ProductPackaging] T4 ON T4.[ProductPackagingID] = T2.[ProductPackagingID]) " +
 			"INNER JOIN [Orders] T5 ON T5.[OrderID] = T1.[OrderID]) " +
 			"LEFT JOIN [Company] T6 ON T6.[CompanyID] = T5.[CompanyID]) " +
-			"WHERE (T5.[CompanyID] = @intCompanyID) AND (T5.[OrderedDate] = @dtOrderedDate) " +
+			"WHERE " + filterString + " (T5.[CompanyID] = @intCompanyID) AND (T5.[OrderedDate] = @dtOrderedDate) " +
 			"", False)
 
 		' The check implies GetCommand can return a command that already has its parameters.
@@ -231,18 +230,21 @@ Public Class OrderRptViewDataAdapter
 			Me.cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlParameter("@dtOrderedDate", SqlDbType.DateTime))
 		End If
 		Me.cmOrdersDetailsSelect1.SetParameter(0, intCompanyID)
-		' The date is passed as given, without the ResetMilliseconds step that Fill applies. The
-		' equality test then has to match the stored value including milliseconds.
-		Me.cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dtOrderedDate)
+		' The date goes through the same ResetMilliseconds step that Fill applies.
+		Me.cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dtOrderedDate))
 		Me.cmOrdersDetailsSelect1.ErrorMask = ErrorMask.ExecuteReader_ReturnsNoRecords
-		OrdersDetailsSelect1 = Me.cmOrdersDetailsSelect1.FetchData()
-		If OrdersDetailsSelect1.IsDBNull(0) Then
-			m_RecordCount = 0
-		Else
-			m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
-		End If
-		OrdersDetailsSelect1.Close()
-		dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		OrdersDetailsSelect1 = Nothing
+		Try
+			OrdersDetailsSelect1 = Me.cmOrdersDetailsSelect1.FetchData()
+			If OrdersDetailsSelect1.IsDBNull(0) Then
+				m_RecordCount = 0
+			Else
+				m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
+			End If
+		Finally
+			If Not (OrdersDetailsSelect1 Is Nothing) Then OrdersDetailsSelect1.Close()
+			dsDefault.CloseConnection(connOrdersDetailsSelect1)
+		End Try
 		Return Me.m_RecordCount
 
 	End Function
@@ -487,6 +489,7 @@ Public Class OrderRptViewDataAdapter
 	'***************************************************************
 	Protected Sub cleanup()
 		dsDefault.Dispose()
+		dsDefault = New Deklarit.Data.DataStore(New SqlServerHandler, Configuration.ConnectionString)
 	End Sub
 
 	Private Sub addRowOrdersdetails()
@@ -600,9 +603,9 @@ Public Class OrderRptViewDataAdapter
 		m__OrderItemQuantityIsNull = False
 		m_OrderItemQuantity = 0
 		m_ItemTotalPrice = 0
-		' A transaction is taken from the thread's named data slot only when none has been set.
-		' Once set, it is never cleared here and carries over to later fills on this instance.
-		If Me.Transaction Is Nothing Then
+		' A transaction is taken from the thread's named data slot only when none has been set or
+		' the one set has completed. Until then it carries over to later fills on this instance.
+		If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
 			Me.Transaction = CType(System.Threading.Thread.GetData( _
 			System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 		End If

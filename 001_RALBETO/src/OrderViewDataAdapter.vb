@@ -37,8 +37,8 @@ Public Class OrderViewDataAdapter
 	' Fill Schema Methods    '
 	
 	Public Overridable Overloads Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As System.Data.SchemaType) As DataTable( ) Implements System.Data.IDataAdapter.FillSchema
-		Dim tables (dataSet.Tables.Count) As DataTable
-		dataSet.Tables.CopyTo( tables, dataSet.Tables.Count )
+		Dim tables (dataSet.Tables.Count - 1) As DataTable
+		dataSet.Tables.CopyTo( tables, 0 )
 		Return tables
 	End Function
 	
@@ -227,11 +227,11 @@ Public Class OrderViewDataAdapter
 		End If
 		If intOrderLocation <> 0 Then
 			' intOrderLocation
-			sWhereString = sWhereString & " and (T1.[OrdersLocationID] = " & StringUtil.Str(CDec(intOrderLocation), 5, 0) & ")"
+			sWhereString = sWhereString & " and (T1.[OrdersLocationID] = " & intOrderLocation.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 		End If
 		If lngOrderID <> 0 Then
 			' lngOrderID
-			sWhereString = sWhereString & " and (T1.[OrderID] = " & StringUtil.Str(CDec(lngOrderID), 5, 0) & ")"
+			sWhereString = sWhereString & " and (T1.[OrderID] = " & lngOrderID.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 		End If
 		scmdbuf = scmdbuf + sWhereString
 		scmdbuf = scmdbuf & ""
@@ -240,17 +240,21 @@ Public Class OrderViewDataAdapter
 		AddSearchParameters(cmOrdersSelect1, strCompanyName, strOrderNo, strInvoiceNo)
 		cmOrdersSelect1.ErrorMask = ErrorMask.Database
 		
-		OrdersSelect1 = cmOrdersSelect1.FetchData
-		' A NULL count is read as 0.
-		If OrdersSelect1.IsDBNull(0) Then
-			m_RecordCount = 0
-		Else
-			' m_RecordCount
-			m_RecordCount = OrdersSelect1.GetInt32(0)
-		End If
-		OrdersSelect1.Close()
-		
-		dsDefault.CloseConnection(connOrdersSelect1)
+		OrdersSelect1 = Nothing
+		Try
+			OrdersSelect1 = cmOrdersSelect1.FetchData
+			' A NULL count is read as 0.
+			If OrdersSelect1.IsDBNull(0) Then
+				m_RecordCount = 0
+			Else
+				' m_RecordCount
+				m_RecordCount = OrdersSelect1.GetInt32(0)
+			End If
+		Finally
+			If Not (OrdersSelect1 Is Nothing) Then OrdersSelect1.Close()
+			
+			dsDefault.CloseConnection(connOrdersSelect1)
+		End Try
 		Return m_RecordCount
 	End Function
 	
@@ -365,11 +369,11 @@ Public Class OrderViewDataAdapter
 		End If
 		If AV21intOrd <> 0 Then
 			' intOrderLocation
-			sWhereString = sWhereString & " and (T1.[OrdersLocationID] = " & StringUtil.Str(CDec(AV21intOrd), 5, 0) & ")"
+			sWhereString = sWhereString & " and (T1.[OrdersLocationID] = " & AV21intOrd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 		End If
 		If AV8lngOrde <> 0 Then
 			' lngOrderID
-			sWhereString = sWhereString & " and (T1.[OrderID] = " & StringUtil.Str(CDec(AV8lngOrde), 5, 0) & ")"
+			sWhereString = sWhereString & " and (T1.[OrderID] = " & AV8lngOrde.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 		End If
 		sDynWhereString = sDynWhereString + sWhereString
 		sDynOrderString = ""
@@ -480,9 +484,10 @@ Public Class OrderViewDataAdapter
 			' read-only connection, even when a transaction was supplied.
 			GetOrderTotalItemOrdered(m_OrderID)
 			GetOrderTotalCost(m_OrderID)
+			m_OrderTotalCostWithDiscount = 0
 			If Not m__OrderTotalCostIsNull AndAlso Not m__OrderDiscountIsNull Then
-				' Cost after discount, e.g. 120.00 - 15.00 = 105.00. It is only recomputed when
-				' the discount column is not NULL.
+				' Cost after discount, e.g. 120.00 - 15.00 = 105.00. It stays 0 when the
+				' discount column is NULL.
 				m_OrderTotalCostWithDiscount = m_OrderTotalCost - m_OrderDiscount
 			End If
 			rowOrders = OrderViewSet.Orders.NewOrdersRow
@@ -621,11 +626,12 @@ Public Class OrderViewDataAdapter
 	End Sub
 	
 	''' <summary>
-	''' Disposes the shared DataStore. It runs at the end of executePrivate and again in the Finally
-	''' of Fill and FillPage.
+	''' Disposes the shared DataStore and creates a new one for the next call. It runs at the end
+	''' of executePrivate and again in the Finally of Fill and FillPage.
 	''' </summary>
 	Protected Sub Cleanup()
 		dsDefault.Dispose()
+		dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
 	End Sub
 	
 	Private rowOrders As OrderViewDataSet.OrdersRow
@@ -799,10 +805,9 @@ Public Class OrderViewDataAdapter
 		m_OrderTotalWeight = 0
 		m_OrderTotalItemPickedWeight = 0
 		m_OrderTotalItemPicked = 0
-        ' When no transaction was set, one is taken from the thread's "_Deklarit_Transaction" data
-        ' slot. Nothing here clears Transaction, so it stays in use for later fills on this
-        ' instance.
-        If (Transaction Is Nothing) Then
+        ' When no open transaction is set, one is taken from the thread's "_Deklarit_Transaction"
+        ' data slot. It stays in use for later fills on this instance until it has completed.
+        If (Transaction Is Nothing) OrElse (Transaction.Connection Is Nothing) Then
             Transaction = DirectCast(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
         End If
 	End Sub

@@ -237,8 +237,8 @@ Public Class OrdersZeroValueDataAdapter
     End Function
 
     ''' <summary>
-    ''' Counts every order in the date range, whatever its total and ignoring Filter. The result
-    ''' can therefore exceed the number of rows Fill returns. It also opens its own connection
+    ''' Counts every order in the date range and Filter, whatever its total. The result can
+    ''' therefore exceed the number of rows Fill returns. It also opens its own connection
     ''' rather than using Transaction.
     ''' </summary>
     Public Overridable Function GetRecordCount(ByVal dteStartCheckoutDate As Date, ByVal dteEndCheckoutDate As Date) As Integer Implements IOrdersZeroValueDataAdapter.GetRecordCount
@@ -247,23 +247,27 @@ Public Class OrdersZeroValueDataAdapter
 
     Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As Date, ByVal dteEndCheckoutDate As Date) As Integer
         Me.connOrdersSelect1 = Me.dsDefault.GetReadOnlyConnection()
-        Me.cmOrdersSelect1 = Me.connOrdersSelect1.GetCommand("SELECT COUNT(*) FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) WHERE T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndCheckoutDate ", False)
+        Me.cmOrdersSelect1 = Me.connOrdersSelect1.GetCommand("SELECT COUNT(*) FROM (([Orders] T1 INNER JOIN [Employee] T2 ON T2.[EmployeeID] = T1.[EmployeeID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) WHERE " & filterString & " T1.[OrderCheckoutDate] >= @dteStartCheckoutDate and T1.[OrderCheckoutDate] <= @dteEndCheckoutDate ", False)
         If Me.cmOrdersSelect1.IDbCommand.Parameters.Count = 0 Then
             Me.cmOrdersSelect1.IDbCommand.Parameters.Add(New System.Data.SqlClient.SqlParameter("@dteStartCheckoutDate", System.Data.SqlDbType.DateTime))
             Me.cmOrdersSelect1.IDbCommand.Parameters.Add(New System.Data.SqlClient.SqlParameter("@dteEndCheckoutDate", System.Data.SqlDbType.DateTime))
         End If
 
-        Me.cmOrdersSelect1.SetParameterDateTimeObject(0, dteStartCheckoutDate)
-        Me.cmOrdersSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
+        Me.cmOrdersSelect1.SetParameterDateTimeObject(0, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+        Me.cmOrdersSelect1.SetParameterDateTimeObject(1, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
         Me.cmOrdersSelect1.ErrorMask = CType(1, Deklarit.Data.ErrorMask)
-        Me.OrdersSelect1 = Me.cmOrdersSelect1.FetchData()
-        If Me.OrdersSelect1.IsDBNull(0) Then
-            Me.m_RecordCount = 0
-        Else
-            Me.m_RecordCount = Me.OrdersSelect1.GetInt32(0)
-        End If
-        Me.OrdersSelect1.Close()
-        Me.dsDefault.CloseConnection(Me.connOrdersSelect1)
+        Me.OrdersSelect1 = Nothing
+        Try
+            Me.OrdersSelect1 = Me.cmOrdersSelect1.FetchData()
+            If Me.OrdersSelect1.IsDBNull(0) Then
+                Me.m_RecordCount = 0
+            Else
+                Me.m_RecordCount = Me.OrdersSelect1.GetInt32(0)
+            End If
+        Finally
+            If Not Me.OrdersSelect1 Is Nothing Then Me.OrdersSelect1.Close()
+            Me.dsDefault.CloseConnection(Me.connOrdersSelect1)
+        End Try
 
         Return m_RecordCount
     End Function
@@ -470,8 +474,9 @@ Public Class OrdersZeroValueDataAdapter
 
     '#Region "##_BEGIN_SECTION - Cleanup code (called after every fill and update)"
     Protected Sub Cleanup()
-        ' Close the DataStore handler
+        ' Close the DataStore handler and create a new one for the next call
         Me.dsDefault.Dispose()
+        Me.dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
     End Sub
 
     '#End Region
@@ -590,9 +595,10 @@ Public Class OrdersZeroValueDataAdapter
         m_ItemTotalPrice = Nothing
 
 
-        If Me.Transaction Is Nothing Then
-            ' A transaction stored in the thread's named data slot is used only when none is
-            ' set. Once it is assigned, it stays in place for later fills on this instance.
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
+            ' A transaction stored in the thread's named data slot is used only when no open one
+            ' is set. Once it is assigned, it stays in place for later fills on this instance
+            ' until it has completed.
             Me.Transaction = System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction"))
         End If
     End Sub
