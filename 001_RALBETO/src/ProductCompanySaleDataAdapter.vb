@@ -219,8 +219,8 @@ Public Class ProductCompanySaleDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        Dim tables(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(tables, dataSet.Tables.Count)
+        Dim tables(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(tables, 0)
         Return tables
     End Function
 
@@ -309,13 +309,19 @@ Public Class ProductCompanySaleDataAdapter
 
     Private Function GetInternalRecordCount(ByVal lngProductID As Integer, ByVal dteStartDate As DateTime,
         ByVal dteEndDate As DateTime) As Integer
-        connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+        If Not daCurrentTransaction Is Nothing Then
+            connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
+        Else
+            connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+        End If
+        OrdersDetailsSelect1 = Nothing
+        Try
 
-        ' The count uses only the date and product condition. It ignores Filter, does not drop
-        ' milliseconds, and always opens its own connection instead of the current transaction's,
-        ' so it can differ from the rows a filtered Fill loads.
+        ' The count uses the date and product condition and the Filter, drops milliseconds, and
+        ' runs on the current transaction's connection, like Fill, so it matches the rows Fill
+        ' loads.
         cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((([OrdersDetails] T1 INNER JOIN [Orders] T2 ON T2.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T3 ON T3.[CompanyID] = T2.[CompanyID]) INNER JOIN [Product] T4 ON " +
-                                                             "T4.[ProductID] = T1.[ProductID]) WHERE (T2.[OrderedDate] >= @dteStartDate and T2.[OrderedDate] <= @dteEndDate) AND (T1.[ProductID] = @lngProductID) ", False)
+                                                             "T4.[ProductID] = T1.[ProductID]) WHERE " + filterString + " (T2.[OrderedDate] >= @dteStartDate and T2.[OrderedDate] <= @dteEndDate) AND (T1.[ProductID] = @lngProductID) ", False)
 
         If cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0 Then
             cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlClient.SqlParameter("@dteStartDate", SqlDbType.DateTime))
@@ -324,8 +330,8 @@ Public Class ProductCompanySaleDataAdapter
         End If
 
 
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dteStartDate)
-        cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndDate)
+        cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteStartDate))
+        cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteEndDate))
         cmOrdersDetailsSelect1.SetParameter(2, lngProductID)
 
         cmOrdersDetailsSelect1.ErrorMask = ErrorMask.NoRows
@@ -340,9 +346,11 @@ Public Class ProductCompanySaleDataAdapter
             m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
         End If
 
-        OrdersDetailsSelect1.Close()
+        Finally
+        If Not OrdersDetailsSelect1 Is Nothing Then OrdersDetailsSelect1.Close()
 
         dsDefault.CloseConnection(connOrdersDetailsSelect1)
+        End Try
 
         Return m_RecordCount
 
@@ -531,6 +539,7 @@ Public Class ProductCompanySaleDataAdapter
 
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
     End Sub
 
 #End Region
@@ -611,7 +620,7 @@ Public Class ProductCompanySaleDataAdapter
         m__OrderIDIsNull = False
         m_OrderID = Nothing
 
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             ' This runs before every fill. An explicitly set Transaction is kept; otherwise the
             ' value in the thread's "_Deklarit_Transaction" slot is taken, which may be Nothing.
             Transaction = System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction"))

@@ -234,8 +234,8 @@ Public Class ProductCompanyTypeViewDataAdapter
 
 	' Adds the result table to the DataSet if required.
 	Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-		Dim listTables(dataSet.Tables.Count) As DataTable
-		dataSet.Tables.CopyTo(listTables, dataSet.Tables.Count)
+		Dim listTables(dataSet.Tables.Count - 1) As DataTable
+		dataSet.Tables.CopyTo(listTables, 0)
 		Return listTables
 	End Function
 
@@ -326,12 +326,18 @@ Public Class ProductCompanyTypeViewDataAdapter
 
 	Private Function GetInternalRecordCount(ByVal strCompanyType As String) As Integer
 
-		' The count always opens its own read-only connection, whatever Transaction holds.
-		connProductSelect1 = dsDefault.GetReadOnlyConnection()
+		' Like the fill, the count runs on the Transaction's connection when one is set.
+		If Not (daCurrentTransaction Is Nothing) Then
+			connProductSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
+		Else
+			connProductSelect1 = dsDefault.GetReadOnlyConnection()
+		End If
+		ProductSelect1 = Nothing
+		Try
 
 		' The LEFT JOIN still drops products that have no company type row, because NULL LIKE
 		' a pattern is never true.
-		cmProductSelect1 = connProductSelect1.GetCommand("SELECT COUNT(*) FROM ((([Product] T1 INNER JOIN [ProductType] T2 ON T2.[ProductTypeID] = T1.[ProductTypeID]) INNER JOIN [ProductPackaging] T3 ON T3.[ProductPackagingID] = T1.[ProductPackagingID]) LEFT JOIN [CompanyType] T4 ON T4.[CompanyTypeID] = T1.[CompanyTypeID]) WHERE (T4.[CompanyTypeDesc] like '%' + @strCompanyType + '%') AND (T1.[ProductInactive] = 0) ", False)
+		cmProductSelect1 = connProductSelect1.GetCommand("SELECT COUNT(*) FROM ((([Product] T1 INNER JOIN [ProductType] T2 ON T2.[ProductTypeID] = T1.[ProductTypeID]) INNER JOIN [ProductPackaging] T3 ON T3.[ProductPackagingID] = T1.[ProductPackagingID]) LEFT JOIN [CompanyType] T4 ON T4.[CompanyTypeID] = T1.[CompanyTypeID]) WHERE " + filterString + " (T4.[CompanyTypeDesc] like '%' + @strCompanyType + '%') AND (T1.[ProductInactive] = 0) ", False)
 
 		If cmProductSelect1.IDbCommand.Parameters.Count = 0 Then
 
@@ -356,8 +362,10 @@ Public Class ProductCompanyTypeViewDataAdapter
 			m_RecordCount = ProductSelect1.GetInt32(0)
 		End If
 
-		ProductSelect1.Close()
+		Finally
+		If Not ProductSelect1 Is Nothing Then ProductSelect1.Close()
 		dsDefault.CloseConnection(connProductSelect1)
+		End Try
 
 		Return m_RecordCount
 
@@ -532,6 +540,7 @@ Public Class ProductCompanyTypeViewDataAdapter
 	' Perform housekeeping
 	Protected Sub Cleanup()
 		dsDefault.Dispose()
+		dsDefault = New DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
 	End Sub
 
 	Private Sub AddRowProduct()
@@ -608,10 +617,9 @@ Public Class ProductCompanyTypeViewDataAdapter
 		m_CompanyTypeID = 0
 		' Initialize the dataadapter's transaction from the thread-static
 		' variable
-		If Me.Transaction Is Nothing Then
-			' The thread slot is consulted only when no transaction is set. Initialize never
-			' clears Transaction, so one taken from the slot stays on this adapter for later
-			' calls.
+		If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
+			' The thread slot is consulted only when no transaction is set or it has completed.
+			' Until then, one taken from the slot stays on this adapter for later calls.
 			Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
 		End If
 	End Sub

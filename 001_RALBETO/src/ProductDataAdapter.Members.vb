@@ -17,7 +17,7 @@ Partial Public Class ProductDataAdapter
         scmdbuf = ""
         ' An explicitly set Transaction wins; otherwise the one the caller's thread holds in the
         ' "_Deklarit_Transaction" slot is used.
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub

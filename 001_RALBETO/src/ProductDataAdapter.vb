@@ -96,10 +96,10 @@ Partial Public Class ProductDataAdapter
 
 
     Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-        ' A VB array bound is the upper index, so this array has Count + 1 slots. For example,
-        ' three tables give four slots.
-        Dim DataTableBuilder(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(DataTableBuilder, dataSet.Tables.Count)
+        ' A VB array bound is the upper index, so this array has Count slots. For example,
+        ' three tables give three slots.
+        Dim DataTableBuilder(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(DataTableBuilder, 0)
         Return DataTableBuilder
     End Function
 
@@ -214,7 +214,11 @@ Partial Public Class ProductDataAdapter
 
     Public Overridable Function GetRecordCountByUnitOfMeasureID(ByVal unitOfMeasureID As Integer) As Integer Implements IProductDataAdapter.GetRecordCountByUnitOfMeasureID
         Me.InitializeMembers()
-        Return Me.GetInternalRecordCountByUnitOfMeasureID(unitOfMeasureID)
+        Try
+            Return Me.GetInternalRecordCountByUnitOfMeasureID(unitOfMeasureID)
+        Finally
+            Me.Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByUnitOfMeasureID(ByVal unitOfMeasureID As Integer) As Integer
@@ -274,7 +278,11 @@ Partial Public Class ProductDataAdapter
 
     Public Overridable Function GetRecordCountByProductGroupID(ByVal productGroupID As Integer) As Integer Implements IProductDataAdapter.GetRecordCountByProductGroupID
         Me.InitializeMembers()
-        Return Me.GetInternalRecordCountByProductGroupID(productGroupID)
+        Try
+            Return Me.GetInternalRecordCountByProductGroupID(productGroupID)
+        Finally
+            Me.Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByProductGroupID(ByVal productGroupID As Integer) As Integer
@@ -325,7 +333,11 @@ Partial Public Class ProductDataAdapter
 
     Public Overridable Function GetRecordCountByProductAreaID(ByVal productAreaID As Integer) As Integer Implements IProductDataAdapter.GetRecordCountByProductAreaID
         Me.InitializeMembers()
-        Return Me.GetInternalRecordCountByProductAreaID(productAreaID)
+        Try
+            Return Me.GetInternalRecordCountByProductAreaID(productAreaID)
+        Finally
+            Me.Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByProductAreaID(ByVal productAreaID As Integer) As Integer
@@ -376,7 +388,11 @@ Partial Public Class ProductDataAdapter
 
     Public Overridable Function GetRecordCountBySpecieCode(ByVal specieCode As Short) As Integer Implements IProductDataAdapter.GetRecordCountBySpecieCode
         Me.InitializeMembers()
-        Return Me.GetInternalRecordCountBySpecieCode(specieCode)
+        Try
+            Return Me.GetInternalRecordCountBySpecieCode(specieCode)
+        Finally
+            Me.Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountBySpecieCode(ByVal specieCode As Short) As Integer
@@ -428,7 +444,11 @@ Partial Public Class ProductDataAdapter
 
     Public Overridable Function GetRecordCountByProductLocationID(ByVal productLocationID As Integer) As Integer Implements IProductDataAdapter.GetRecordCountByProductLocationID
         Me.InitializeMembers()
-        Return Me.GetInternalRecordCountByProductLocationID(productLocationID)
+        Try
+            Return Me.GetInternalRecordCountByProductLocationID(productLocationID)
+        Finally
+            Me.Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByProductLocationID(ByVal productLocationID As Integer) As Integer
@@ -479,7 +499,11 @@ Partial Public Class ProductDataAdapter
 
     Public Overridable Function GetRecordCountByCyhperType(ByVal cyhperType As String) As Integer Implements IProductDataAdapter.GetRecordCountByCyhperType
         Me.InitializeMembers()
-        Return Me.GetInternalRecordCountByCyhperType(cyhperType)
+        Try
+            Return Me.GetInternalRecordCountByCyhperType(cyhperType)
+        Finally
+            Me.Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByCyhperType(ByVal cyhperType As String) As Integer
@@ -532,7 +556,11 @@ Partial Public Class ProductDataAdapter
 
     Public Overridable Function GetRecordCountByCompanyTypeID(ByVal companyTypeID As Short) As Integer Implements IProductDataAdapter.GetRecordCountByCompanyTypeID
         Me.InitializeMembers()
-        Return Me.GetInternalRecordCountByCompanyTypeID(companyTypeID)
+        Try
+            Return Me.GetInternalRecordCountByCompanyTypeID(companyTypeID)
+        Finally
+            Me.Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByCompanyTypeID(ByVal companyTypeID As Short) As Integer
@@ -584,7 +612,11 @@ Partial Public Class ProductDataAdapter
 
     Public Overridable Function GetRecordCountByProductTypeID(ByVal productTypeID As Integer) As Integer Implements IProductDataAdapter.GetRecordCountByProductTypeID
         Me.InitializeMembers()
-        Return Me.GetInternalRecordCountByProductTypeID(productTypeID)
+        Try
+            Return Me.GetInternalRecordCountByProductTypeID(productTypeID)
+        Finally
+            Me.Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByProductTypeID(ByVal productTypeID As Integer) As Integer
@@ -635,7 +667,11 @@ Partial Public Class ProductDataAdapter
 
     Public Overridable Function GetRecordCountByProductPackagingID(ByVal productPackagingID As Integer) As Integer Implements IProductDataAdapter.GetRecordCountByProductPackagingID
         Me.InitializeMembers()
-        Return Me.GetInternalRecordCountByProductPackagingID(productPackagingID)
+        Try
+            Return Me.GetInternalRecordCountByProductPackagingID(productPackagingID)
+        Finally
+            Me.Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCountByProductPackagingID(ByVal productPackagingID As Integer) As Integer
@@ -688,7 +724,11 @@ Partial Public Class ProductDataAdapter
 
     Public Overridable Function GetRecordCount() As Integer Implements IProductDataAdapter.GetRecordCount
         Me.InitializeMembers()
-        Return Me.GetInternalRecordCount()
+        Try
+            Return Me.GetInternalRecordCount()
+        Finally
+            Me.Cleanup()
+        End Try
     End Function
 
     Private Function GetInternalRecordCount() As Integer
@@ -717,10 +757,15 @@ Partial Public Class ProductDataAdapter
 
     Public Overridable Function Update(ByVal dataSet As DataSet) As Integer Implements IDataAdapter.Update, IProductDataAdapter.Update
         Me.InitializeMembers()
-        Me.connDefault = dsDefault.GetReadWriteConnection(Me.daCurrentTransaction)
-        ' A DataSet that is not a ProductDataSet fails this cast with InvalidCastException. Only
-        ' Nothing reaches the ArgumentException below.
-        Me.ProductSet = CType(dataSet, ProductDataSet)
+        Try
+            Me.connDefault = dsDefault.GetReadWriteConnection(Me.daCurrentTransaction)
+            ' A DataSet that is not a ProductDataSet fails this cast with InvalidCastException. Only
+            ' Nothing reaches the ArgumentException below.
+            Me.ProductSet = CType(dataSet, ProductDataSet)
+        Catch
+            Me.Cleanup()
+            Throw
+        End Try
         Dim row As ProductDataSet.ProductRow
         If (Not Me.ProductSet Is Nothing) Then
             Try
@@ -746,19 +791,20 @@ Partial Public Class ProductDataAdapter
                             End If
                         End If
                     Next
-                    ' AcceptChanges runs on the whole dataset before Commit, so unchanged and
+                    ' AcceptChanges runs on the whole dataset after Commit, so unchanged and
                     ' skipped rows are also marked accepted.
-                    dataSet.AcceptChanges()
                     Me.connDefault.Commit()
+                    dataSet.AcceptChanges()
                 Catch e As Exception
                     Me.connDefault.Rollback()
-                    Throw e
+                    Throw
                 End Try
             Finally
                 Me.Cleanup()
             End Try
         Else
             ' This is reached only when the argument is Nothing.
+            Me.Cleanup()
             Throw New ArgumentException(Me.resourceManager.GetString("nulldset"))
         End If
         ' This always returns 0, not the number of rows written.

@@ -39,10 +39,11 @@ Public Class ProductDataReader
     ''' Configuration.ConnectionString on each call and marks the instance as not disposed.
     ''' </summary>
     Private Sub init_reader()
+        ' The store, connection and reader of an earlier Open are released before the fields are
+        ' overwritten.
+        Dispose()
         Initialize()
 
-		' The fields are overwritten by each Open, so Dispose reaches only the store, connection
-		' and reader from the latest call. Close the instance between Open calls.
 		dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 		m_Disposed = False
 	End Sub
@@ -1229,8 +1230,7 @@ Public Class ProductDataReader
 
 	''' <summary>
 	''' Releases the reader, the connection and the data store from the latest Open, in that order.
-	''' It should be called only after an Open method has run, because these fields are assigned
-	''' only there.
+	''' A field that no Open has assigned is skipped.
 	''' </summary>
 	Public Sub Dispose() Implements IDisposable.Dispose
 		' A repeated Dispose or Close does nothing once the first one has started.
@@ -1244,12 +1244,12 @@ Public Class ProductDataReader
 		' even when closing the reader throws. If more than one step throws, the exception from
 		' the last step is the one that reaches the caller.
 		Try
-            ProductSelect6.Close()
+            If ProductSelect6 IsNot Nothing Then ProductSelect6.Close()
 		Finally
 			' The reader was opened with CloseConnection, so closing it has already closed the
 			' connection. This call closes the wrapper kept in connDefault.
 			Try
-				connDefault.Close()
+				If connDefault IsNot Nothing Then connDefault.Close()
 			Finally
 				Cleanup()
 			End Try
@@ -1270,7 +1270,7 @@ Public Class ProductDataReader
 	''' Last step of Dispose. It disposes the DataStore built by the latest init_reader call.
 	''' </summary>
 	Protected Sub Cleanup()
-		dsDefault.Dispose()
+		If dsDefault IsNot Nothing Then dsDefault.Dispose()
 		
 	End Sub
 

@@ -243,9 +243,15 @@ Public Class ProductExceptionsDataAdapter
         Return GetInternalRecordCount()
     End Function
     Private Function GetInternalRecordCount() As Integer
-        Me.connProductExceptionSelect1 = Me.dsDefault.GetReadOnlyConnection
+        If (Me.daCurrentTransaction Is Nothing) Then
+            Me.connProductExceptionSelect1 = Me.dsDefault.GetReadOnlyConnection
+        Else
+            Me.connProductExceptionSelect1 = Me.dsDefault.GetReadOnlyExternalConnection(Me.daCurrentTransaction.Connection, Me.daCurrentTransaction)
+        End If
+        Me.ProductExceptionSelect1 = Nothing
+        Try
         ' The inner joins mean only exceptions with an existing Product and Company are counted.
-        Me.cmProductExceptionSelect1 = Me.connProductExceptionSelect1.GetCommand("SELECT COUNT(*) FROM (([ProductException] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID]) ", False)
+        Me.cmProductExceptionSelect1 = Me.connProductExceptionSelect1.GetCommand("SELECT COUNT(*) FROM (([ProductException] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) INNER JOIN [Company] T3 ON T3.[CompanyID] = T1.[CompanyID])" & filterString & " ", False)
         Me.cmProductExceptionSelect1.ErrorMask = Deklarit.Data.ErrorMask.EOFIgnore
         Me.ProductExceptionSelect1 = Me.cmProductExceptionSelect1.FetchData
         ' A DBNull count is reported as 0.
@@ -254,9 +260,11 @@ Public Class ProductExceptionsDataAdapter
         Else
             Me.m_RecordCount = Me.ProductExceptionSelect1.GetInt32(0)
         End If
+        Finally
         ' The reader is closed before its connection is handed back.
-        Me.ProductExceptionSelect1.Close()
+        If Not Me.ProductExceptionSelect1 Is Nothing Then Me.ProductExceptionSelect1.Close()
         Me.dsDefault.CloseConnection(Me.connProductExceptionSelect1)
+        End Try
         Return Me.m_RecordCount
     End Function
 
@@ -331,11 +339,12 @@ Public Class ProductExceptionsDataAdapter
         Me.Cleanup()
     End Sub
   ''' <summary>
-  ''' Disposes the DataStore. Both executePrivate and the Fill methods call this, so it runs after
-  ''' every read.
+  ''' Disposes the DataStore and creates a new one for the next call. Both executePrivate and the
+  ''' Fill methods call this, so it runs after every read.
   ''' </summary>
   Protected Sub Cleanup()
       Me.dsDefault.Dispose()
+      Me.dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
   End Sub
   Private Sub AddRowProductexception()
       Me.ProductExceptionsSet.ProductException.AddProductExceptionRow(Me.rowProductException)
@@ -390,7 +399,7 @@ Public Class ProductExceptionsDataAdapter
       ' An explicit Transaction always wins. Only when none is set is the one stored in the
       ' thread's "_Deklarit_Transaction" named data slot picked up. That value is Nothing if the
       ' slot was never filled.
-      If Transaction Is Nothing Then
+      If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
           Transaction = System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction"))
       End If
   End Sub
@@ -447,6 +456,7 @@ Public Class ProductExceptionsDataReader
       Me.orderString = GetOrderString(Me.Order)
   End Sub
   Private Sub init_reader()
+      Dispose()
       Initialize()
       Me.orderString = ProductExceptionsDataReader.GetOrderString(Me.Order)
       ' A new DataStore is created on each Open, because Cleanup disposes the previous one.
@@ -465,18 +475,18 @@ Public Class ProductExceptionsDataReader
   End Function
   ''' <summary>
   ''' Disposing more than once does nothing. The nested Finally blocks still close the connection
-  ''' and dispose the store if closing the reader throws. Open must have run first so that the
-  ''' reader and the connection exist.
+  ''' and dispose the store if closing the reader throws. A reader, connection or store that no
+  ''' Open created is skipped.
   ''' </summary>
   Public Sub Dispose() Implements IDisposable.Dispose
       If Not (m_Disposed) Then
           m_Disposed = True
           '-- close a reader
           Try
-              Me.ProductExceptionSelect3.Close()
+              If Me.ProductExceptionSelect3 IsNot Nothing Then Me.ProductExceptionSelect3.Close()
           Finally
               Try
-                  Me.connDefault.Close()
+                  If Me.connDefault IsNot Nothing Then Me.connDefault.Close()
               Finally
                   Cleanup()
               End Try
@@ -535,7 +545,7 @@ Public Class ProductExceptionsDataReader
       Return attributeNames(attributeValue)
   End Function
   Protected Sub Cleanup()
-      Me.dsDefault.Dispose()
+      If Me.dsDefault IsNot Nothing Then Me.dsDefault.Dispose()
   End Sub
 
   Private Sub Initialize()

@@ -229,8 +229,8 @@ Public Class ProductPackagingDataAdapter
 #Region "FillSchema"
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-        Dim tables(dataSet.Tables.Count) As System.Data.DataTable
-        dataSet.Tables.CopyTo(tables, dataSet.Tables.Count)
+        Dim tables(dataSet.Tables.Count - 1) As System.Data.DataTable
+        dataSet.Tables.CopyTo(tables, 0)
         Return tables
     End Function
 
@@ -326,7 +326,11 @@ Public Class ProductPackagingDataAdapter
 
     Public Overridable Function GetRecordCount() As Integer Implements IProductPackagingDataAdapter.GetRecordCount
         InitializeMembers()
-        Return GetInternalRecordCount()
+        Try
+            Return GetInternalRecordCount()
+        Finally
+            Cleanup()
+        End Try
     End Function
 
     'CODEGEN: Generated code may not be modified.
@@ -365,8 +369,13 @@ Public Class ProductPackagingDataAdapter
         InitializeMembers()
         ' Uses the transaction assigned through Transaction, or the one picked up from the thread
         ' slot in Initialize.
-        connDefault = dsDefault.GetReadWriteConnection(Me.daCurrentTransaction)
-        ProductPackagingSet = DirectCast(dataSet, ProductPackagingDataSet)
+        Try
+            connDefault = dsDefault.GetReadWriteConnection(Me.daCurrentTransaction)
+            ProductPackagingSet = DirectCast(dataSet, ProductPackagingDataSet)
+        Catch
+            Cleanup()
+            Throw
+        End Try
         If (Not ProductPackagingSet Is Nothing) Then
 
             Try
@@ -388,18 +397,19 @@ Public Class ProductPackagingDataAdapter
                         End If
                     End If
                 Next row
-                ' AcceptChanges runs only after every row succeeded, so on failure the dataset
-                ' keeps its pending changes and can be resubmitted.
-                dataSet.AcceptChanges()
-
+                ' AcceptChanges runs only after every row succeeded and the commit, so on failure the
+                ' dataset keeps its pending changes and can be resubmitted.
                 Me.connDefault.Commit()
+
+                dataSet.AcceptChanges()
             Catch e As System.Exception
                 Me.connDefault.Rollback()
-                Throw e
+                Throw
             Finally
                 Cleanup()
             End Try
         Else
+            Cleanup()
             Throw New System.ArgumentException(resourceManager.GetString("nulldset"))
         End If
         Return 0
@@ -721,7 +731,7 @@ Public Class ProductPackagingDataAdapter
         scmdbuf = ""
         ' When no transaction was assigned, the one stored in the thread's "_Deklarit_Transaction"
         ' named data slot is used. Adapters on the same thread can then share it.
-        If Transaction Is Nothing Then
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
     End Sub

@@ -197,7 +197,7 @@ Private ProductSelect2 As IDataReader
             sWhereString = sWhereString & " and (T1.[ProductDescription] like '%' + '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(strProductDescription,"'","''")),500,"%") & "' + '%')"
         End If
         If (lngProductEANBarcode<>0) Then
-            sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & StringUtil.Str(lngProductEANBarcode,12,0) & ")"
+            sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & lngProductEANBarcode.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         End If
         If (strProductAccountingCode.Length<>0) Then
             sWhereString = sWhereString & " and (T1.[ProductAccountingCode] like '%' + '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(strProductAccountingCode,"'","''")),20,"%") & "' + '%')"
@@ -212,7 +212,13 @@ Private ProductSelect2 As IDataReader
         scmdbuf = scmdbuf & sWhereString
         scmdbuf = scmdbuf & "" 'Order clause None/Empty
 
-        connProductSelect1 = dsDefault.GetReadOnlyConnection()
+        If Not daCurrentTransaction Is Nothing Then
+            connProductSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
+        Else
+            connProductSelect1 = dsDefault.GetReadOnlyConnection()
+        End If
+        ProductSelect1 = Nothing
+        Try
         cmProductSelect1 = connProductSelect1.GetCommand(scmdbuf, False)
         cmProductSelect1.ErrorMask = Deklarit.Data.ErrorMask.EODStatus
         ProductSelect1 = cmProductSelect1.FetchData()
@@ -222,8 +228,10 @@ Private ProductSelect2 As IDataReader
         Else
           m_RecordCount = ProductSelect1.GetInt32 (0)
         End If
-        ProductSelect1.close()
+        Finally
+        If Not ProductSelect1 Is Nothing Then ProductSelect1.close()
         dsDefault.CloseConnection(connProductSelect1)
+        End Try
         Return Me.m_RecordCount
     End Function
 
@@ -293,7 +301,7 @@ Private ProductSelect2 As IDataReader
             sWhereString = sWhereString & " and (T1.[ProductDescription] like '%' + '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(AV9strProd,"'","''")),500,"%") & "' + '%')"
         End If
         If (AV10lngPro<>0) Then
-            sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & StringUtil.Str(AV10lngPro,12,0) & ")"
+            sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & AV10lngPro.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         End If
         If (AV11strPro.Length<>0) Then
             sWhereString = sWhereString & " and (T1.[ProductAccountingCode] like '%' + '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(AV11strPro,"'","''")),20,"%") & "' + '%')"
@@ -382,6 +390,7 @@ Private ProductSelect2 As IDataReader
 
     Protected Sub Cleanup()
       dsDefault.Dispose()
+      dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowProduct()
@@ -427,7 +436,7 @@ Private ProductSelect2 As IDataReader
       m_ProductPackagingID = CType (0, Integer)
       m__ProductInactiveIsNull = False
       m_ProductInactive = CType (0, Boolean)
-      If Transaction Is Nothing Then
+      If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
         Transaction = CType (System.Threading.Thread.GetData (System.Threading.Thread.GetNamedDataSlot ("_Deklarit_Transaction")), IDbTransaction)
       End If
 
@@ -449,6 +458,7 @@ Implements IDisposable
     End Sub
 
     Private Sub init_reader()
+        Dispose()
         Initialize()
         dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString )
         m_Disposed = False
@@ -479,7 +489,7 @@ Implements IDisposable
             sWhereString = sWhereString & " and (T1.[ProductDescription] like '%' + '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(strProductDescription,"'","''")),500,"%") & "' + '%')"
         End If
         If (lngProductEANBarcode<>0) Then
-            sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & StringUtil.Str(lngProductEANBarcode,12,0) & ")"
+            sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & lngProductEANBarcode.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         End If
         If (strProductAccountingCode.Length<>0) Then
             sWhereString = sWhereString & " and (T1.[ProductAccountingCode] like '%' + '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(strProductAccountingCode,"'","''")),20,"%") & "' + '%')"
@@ -506,10 +516,10 @@ Implements IDisposable
                 ' ... FILTER : (Product.ProductInactive = blnInactive), (Product.ProductPLUCode Contains striProductPLUCode), (Product.ProductDescription Contains striProductDescription), (Product.ProductEANBarcode = lngiProductEANBarcode), (Product.ProductAccountingCode Contains striProductAccountingCode)
                 ' { readnexteq strProd, strProd, lngPro, strPro, blnIna }
                 ' END Original Abstract Data Language source
-                ProductSelect3.Close()
+                If ProductSelect3 IsNot Nothing Then ProductSelect3.Close()
             Finally
                 Try
-                    connDefault.Close()
+                    If connDefault IsNot Nothing Then connDefault.Close()
                 Finally
                     Cleanup()
                 End Try
@@ -523,7 +533,7 @@ Implements IDisposable
     End Sub
 
     Protected Sub Cleanup()
-      dsDefault.Dispose()
+      If dsDefault IsNot Nothing Then dsDefault.Dispose()
     End Sub
 
     Private Sub Initialize()

@@ -107,8 +107,8 @@ Public Class ProductSearchViewDataAdapter
 	
 	Public Sub New()
 		MyBase.New()
-		' The data store is created once per adapter instance, from the configured connection
-		' string.
+		' The data store is created with the adapter instance, from the configured connection
+		' string. Cleanup disposes it and creates a new one for the next call.
 		dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
 	End Sub
 	
@@ -156,9 +156,8 @@ Public Class ProductSearchViewDataAdapter
 	
 	Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
 		Dim returnTables() As System.Data.DataTable
-		' ReDim takes an upper bound, so the array has one more slot than there are tables, and
-		' that last slot stays Nothing.
-		ReDim returnTables(dataSet.Tables.Count)
+		' ReDim takes an upper bound, so the array has one slot per table.
+		ReDim returnTables(dataSet.Tables.Count - 1)
 		dataSet.Tables.CopyTo(returnTables,0)
 		Return returnTables
 	End Function
@@ -235,9 +234,9 @@ Public Class ProductSearchViewDataAdapter
 		End If
 		If lngProductEANBarcode <> 0 Then
 			If String.Compare("".TrimEnd(New Char(){" "c}),sWhereString.TrimEnd(New Char(){" "c}), False,System.Globalization.CultureInfo.CurrentCulture) <> 0 Then
-				sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & StringUtil.Str(lngProductEANBarcode,12,0) & ")"
+				sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & lngProductEANBarcode.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 			Else
-				sWhereString = sWhereString & "T1.[ProductEANBarcode] = " & StringUtil.Str(lngProductEANBarcode,12,0)
+				sWhereString = sWhereString & "T1.[ProductEANBarcode] = " & lngProductEANBarcode.ToString(System.Globalization.CultureInfo.InvariantCulture)
 			End If
 		End If
 		If strProductAccountingCode.Length <> 0 Then
@@ -251,9 +250,15 @@ Public Class ProductSearchViewDataAdapter
 			scmdbuf = scmdbuf & " WHERE " & sWhereString
 		End If
 		scmdbuf = scmdbuf & ""
-		' The count always opens its own read-only connection and ignores Transaction. Rows
-		' written in an open transaction on another connection may not be counted.
-		connProductSelect1 = dsDefault.GetReadOnlyConnection
+		' Like the fill, the count runs on the Transaction's connection when one is set, so rows
+		' written in that open transaction are counted.
+		If (Not daCurrentTransaction Is Nothing) Then
+			connProductSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection(), daCurrentTransaction)
+		Else
+			connProductSelect1 = dsDefault.GetReadOnlyConnection
+		End If
+		ProductSelect1 = Nothing
+		Try
 		cmProductSelect1 = connProductSelect1.GetCommand(scmdbuf, False)
 		cmProductSelect1.ErrorMask = 1
 		ProductSelect1 = cmProductSelect1.FetchData
@@ -264,8 +269,10 @@ Public Class ProductSearchViewDataAdapter
 		Else
 			m_RecordCount = CType(ProductSelect1.GetInt32(0), Integer)
 		End If
-		ProductSelect1.Close
+		Finally
+		If Not ProductSelect1 Is Nothing Then ProductSelect1.Close
 		dsDefault.CloseConnection(connProductSelect1)
+		End Try
 		Return m_RecordCount
 	End Function
 	
@@ -340,9 +347,9 @@ Public Class ProductSearchViewDataAdapter
 				' A barcode of 0 means no barcode filter, so a product whose barcode really is 0
 				' cannot be searched for here. The value is formatted by StringUtil.Str with
 				' length 12 and no decimals before it is written into the SQL text.
-				sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & StringUtil.Str(AV9lngProd,12,0) & ")"
+				sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & AV9lngProd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 			Else
-				sWhereString = sWhereString & "T1.[ProductEANBarcode] = " & StringUtil.Str(AV9lngProd,12,0)
+				sWhereString = sWhereString & "T1.[ProductEANBarcode] = " & AV9lngProd.ToString(System.Globalization.CultureInfo.InvariantCulture)
 			End If
 		End If
 		If AV10strPro.Length <> 0 Then
@@ -486,6 +493,7 @@ Public Class ProductSearchViewDataAdapter
 	
 	Protected Sub Cleanup()
 		dsDefault.Dispose
+		dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler, Configuration.ConnectionString)
 	End Sub
 	
 	Private Sub AddRowProduct()
@@ -571,7 +579,7 @@ Public Class ProductSearchViewDataAdapter
 		m_PriceLvl20 = CType(0, Decimal)
 		m__ProductWeightBasedIsNull = False
 		m_ProductWeightBased = CType(False, Boolean)
-		If (Transaction Is Nothing) Then
+		If (Transaction Is Nothing) OrElse (Transaction.Connection Is Nothing) Then
 			' If no transaction was assigned, one is taken from the thread's
 			' "_Deklarit_Transaction" data slot. This lets callers on the same thread share a
 			' transaction without passing it in. It runs inside Initialize, so it happens on every

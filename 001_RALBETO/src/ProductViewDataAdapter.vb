@@ -60,9 +60,9 @@ Public Class ProductViewDataAdapter
     Private cmProductSelect2 As ReadOnlyCommand
     Private ProductSelect2 As IDataReader
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements IDataAdapter.FillSchema
-        Dim AB(dataSet.Tables.Count) As System.Data.DataTable
+        Dim AB(dataSet.Tables.Count - 1) As System.Data.DataTable
 
-        dataSet.Tables.CopyTo(AB, dataSet.Tables.Count)
+        dataSet.Tables.CopyTo(AB, 0)
 
         Return AB
 
@@ -176,7 +176,7 @@ Public Class ProductViewDataAdapter
             sWhereString = sWhereString & " and (T1.[ProductPLUCode] like '%' + '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(strProductPLUCode, "'", "''")), 16, "%") & "' + '%')"
         End If
         If lngProductEANBarcode <> 0 Then
-            sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & StringUtil.Str(lngProductEANBarcode, 12, 0) & ")"
+            sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & lngProductEANBarcode.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         End If
         If strProductDescription.Length <> 0 Then
             ' The description is a contains match, padded with % up to 500 characters the same way
@@ -189,16 +189,21 @@ Public Class ProductViewDataAdapter
             sWhereString = sWhereString & " and (T1.[ProductAccountingCode] like '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(strProductAccountingCode, "'", "''")), 20, "%") & "')"
         End If
         If intProductType <> 0 Then
-            sWhereString = sWhereString & " and (T1.[ProductTypeID] = " & StringUtil.Str(intProductType, 5, 0) & ")"
+            sWhereString = sWhereString & " and (T1.[ProductTypeID] = " & intProductType.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         End If
         scmdbuf = scmdbuf & sWhereString
         If scmdbuf Is Nothing Then
             Me.scmdbuf = ""
         End If
 
-        ' The count always opens its own read-only connection and does not use the adapter's
-        ' Transaction.
-        connProductSelect1 = dsDefault.GetReadOnlyConnection
+        ' Like the fill, the count runs on the adapter's Transaction when one is set.
+        If daCurrentTransaction IsNot Nothing Then
+            connProductSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
+        Else
+            connProductSelect1 = dsDefault.GetReadOnlyConnection
+        End If
+        ProductSelect1 = Nothing
+        Try
         cmProductSelect1 = connProductSelect1.GetCommand(scmdbuf, False)
         cmProductSelect1.ErrorMask = ErrorMask.RecordNotFound
         ProductSelect1 = cmProductSelect1.FetchData
@@ -208,8 +213,10 @@ Public Class ProductViewDataAdapter
             m_RecordCount = ProductSelect1.GetInt32(0)
         End If
 
-        ProductSelect1.Close()
+        Finally
+        If ProductSelect1 IsNot Nothing Then ProductSelect1.Close()
         dsDefault.CloseConnection(connProductSelect1)
+        End Try
         Return m_RecordCount
     End Function
 
@@ -274,7 +281,7 @@ Public Class ProductViewDataAdapter
             sWhereString = sWhereString & " and (T1.[ProductPLUCode] like '%' + '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(AV8strProd, "'", "''")), 16, "%") & "' + '%')"
         End If
         If AV9lngProd <> 0 Then
-            sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & StringUtil.Str(AV9lngProd, 12, 0) & ")"
+            sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & AV9lngProd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         End If
         If AV10strPro.Length <> 0 Then
             sWhereString = sWhereString & " and (T1.[ProductDescription] like '%' + '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(AV10strPro, "'", "''")), 500, "%") & "' + '%')"
@@ -283,7 +290,7 @@ Public Class ProductViewDataAdapter
             sWhereString = sWhereString & " and (T1.[ProductAccountingCode] like '" & StringUtil.PadRight(StringUtil.RTrim(StringUtil.StringReplace(AV11strPro, "'", "''")), 20, "%") & "')"
         End If
         If AV13intPro <> 0 Then
-            sWhereString = sWhereString & " and (T1.[ProductTypeID] = " & StringUtil.Str(AV13intPro, 5, 0) & ")"
+            sWhereString = sWhereString & " and (T1.[ProductTypeID] = " & AV13intPro.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         End If
         sDynWhereString = sDynWhereString & sWhereString
         sDynOrderString = ""
@@ -391,6 +398,7 @@ Public Class ProductViewDataAdapter
 
     Protected Sub Cleanup()
         dsDefault.Dispose()
+        dsDefault = New DataStore(New SqlServerHandler, Configuration.ConnectionString)
     End Sub
     Private Sub AddRowProduct()
         ProductViewSet.Product.AddProductRow(rowProduct)
@@ -455,8 +463,8 @@ Public Class ProductViewDataAdapter
         ' When no transaction was set, one is taken from the thread's "_Deklarit_Transaction"
         ' slot. An empty slot leaves Transaction as Nothing, and an object in the slot that is not
         ' an IDbTransaction fails the cast. A value found here stays on the adapter for later
-        ' calls.
-        If Transaction Is Nothing Then
+        ' calls until that transaction has completed.
+        If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction"))
         End If
     End Sub

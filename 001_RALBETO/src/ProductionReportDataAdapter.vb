@@ -154,8 +154,8 @@ Public Class ProductionReportDataAdapter
    'the tables of the specified dataset.
    '
    Public Overridable Function FillSchema(ByVal dataSet As DataSet, ByVal schemaType As SchemaType) As DataTable() Implements IDataAdapter.FillSchema
-      Dim dtDefaultTable(dataSet.Tables.Count) As DataTable
-      dataSet.Tables.CopyTo(dtDefaultTable, dataSet.Tables.Count)
+      Dim dtDefaultTable(dataSet.Tables.Count - 1) As DataTable
+      dataSet.Tables.CopyTo(dtDefaultTable, 0)
       Return dtDefaultTable
    End Function
 
@@ -299,18 +299,24 @@ Public Class ProductionReportDataAdapter
    Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As Date, ByVal dteEndCheckoutDate As Date) As Int32
       Dim sT2CCOCI As String
 
-      connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+      If (daCurrentTransaction IsNot Nothing) Then
+         connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
+      Else
+         connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+      End If
+      OrdersDetailsSelect1 = Nothing
+      Try
       sT2CCOCI = "(((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [ProductLocation] T3 ON T3.[ProductLocationID] = T2.[ProductLocationID]) LEFT JOIN [ProductArea] T4 ON T4.[ProductAreaID] = T2.[ProductAreaID]) INNER JOIN [ProductType] T5 ON T5.[ProductTypeID] = T2.[ProductTypeID]) INNER JOIN [Orders] T6 ON T6.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T7 ON T7.[CompanyID] = T6.[CompanyID]) LEFT JOIN [CompanyType] T8 ON T8.[CompanyTypeID] = T7.[CompanyTypeID]"
 
-      cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (" & sT2CCOCI & ") WHERE (T6.[OrderCheckoutDate] >= @dteStartCheckoutDate and T6.[OrderCheckoutDate] <= @dteEndCheckoutDate) " & "AND (T1.[ProductPick] = 0) AND (T7.[CompanyName] <> 'RETAIL CHRISTMAS ORDERS') ", False)
+      cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM (" & sT2CCOCI & ") WHERE " & filterString & " (T6.[OrderCheckoutDate] >= @dteStartCheckoutDate and T6.[OrderCheckoutDate] <= @dteEndCheckoutDate) " & "AND (T1.[ProductPick] = 0) AND (T7.[CompanyName] <> 'RETAIL CHRISTMAS ORDERS') ", False)
 
       If cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0 Then
          cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlClient.SqlParameter("@dteStartCheckoutDate", SqlDbType.DateTime))
          cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New SqlClient.SqlParameter("@dteEndCheckoutDate", SqlDbType.DateTime))
       End If
 
-      cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dteStartCheckoutDate)
-      cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
+      cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+      cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
 
       cmOrdersDetailsSelect1.ErrorMask = CType(ErrorMask.SQLException, ErrorMask)
 
@@ -322,8 +328,10 @@ Public Class ProductionReportDataAdapter
          m_RecordCount = OrdersDetailsSelect1.GetInt32(0)
       End If
 
-      OrdersDetailsSelect1.Close()
+      Finally
+      If OrdersDetailsSelect1 IsNot Nothing Then OrdersDetailsSelect1.Close()
       dsDefault.CloseConnection(connOrdersDetailsSelect1)
+      End Try
       Return m_RecordCount
    End Function
 
@@ -522,10 +530,12 @@ Public Class ProductionReportDataAdapter
    End Sub
 
 
-   'Releases the DataStore and its open database connections.
+   'Releases the DataStore and its open database connections, and creates a new one for the
+   'next call.
    '
    Protected Sub Cleanup()
       dsDefault.Dispose()
+      dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
    End Sub
 
    Private rowOrdersDetails As ProductionReportDataSet.OrdersDetailsRow
@@ -624,7 +634,7 @@ Public Class ProductionReportDataAdapter
       m_ProductPick = Nothing
       m__OrderCheckoutDateIsNull = False
       m_OrderCheckoutDate = Date.MinValue
-      If (Transaction Is Nothing) Then
+      If (Transaction Is Nothing) OrElse (Transaction.Connection Is Nothing) Then
          Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
       End If
    End Sub

@@ -185,8 +185,8 @@ Public Class ProductionRetailReportDataAdapter
     End Property
 
     Public Overridable Function FillSchema(ByVal dataSet As System.Data.DataSet, ByVal schemaType As System.Data.SchemaType) As System.Data.DataTable() Implements System.Data.IDataAdapter.FillSchema
-        Dim dataTable(dataSet.Tables.Count) As DataTable
-        dataSet.Tables.CopyTo(dataTable, dataSet.Tables.Count)
+        Dim dataTable(dataSet.Tables.Count - 1) As DataTable
+        dataSet.Tables.CopyTo(dataTable, 0)
         Return dataTable
     End Function
 
@@ -250,14 +250,20 @@ Public Class ProductionRetailReportDataAdapter
 
     Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As Date, ByVal dteEndCheckoutDate As Date) As Integer
 
-        Me.connOrdersDetailsSelect1 = Me.dsDefault.GetReadOnlyConnection()
-        Me.cmOrdersDetailsSelect1 = Me.connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [ProductLocation] T3 ON T3.[ProductLocationID] = T2.[ProductLocationID]) LEFT JOIN [ProductArea] T4 ON T4.[ProductAreaID] = T2.[ProductAreaID]) INNER JOIN [ProductType] T5 ON T5.[ProductTypeID] = T2.[ProductTypeID]) INNER JOIN [Orders] T6 ON T6.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T7 ON T7.[CompanyID] = T6.[CompanyID]) LEFT JOIN [CompanyType] T8 ON T8.[CompanyTypeID] = T7.[CompanyTypeID]) WHERE (T6.[OrderCheckoutDate] >= @dteStartCheckoutDate and T6.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T1.[ProductPick] = 0) AND (T7.[CompanyName] = 'RETAIL CHRISTMAS ORDERS') ", False)
+        If Not Me.daCurrentTransaction Is Nothing Then
+            Me.connOrdersDetailsSelect1 = Me.dsDefault.GetReadOnlyExternalConnection(Me.daCurrentTransaction.Connection, Me.daCurrentTransaction)
+        Else
+            Me.connOrdersDetailsSelect1 = Me.dsDefault.GetReadOnlyConnection()
+        End If
+        Me.OrdersDetailsSelect1 = Nothing
+        Try
+        Me.cmOrdersDetailsSelect1 = Me.connOrdersDetailsSelect1.GetCommand("SELECT COUNT(*) FROM ((((((([OrdersDetails] T1 INNER JOIN [Product] T2 ON T2.[ProductID] = T1.[ProductID]) LEFT JOIN [ProductLocation] T3 ON T3.[ProductLocationID] = T2.[ProductLocationID]) LEFT JOIN [ProductArea] T4 ON T4.[ProductAreaID] = T2.[ProductAreaID]) INNER JOIN [ProductType] T5 ON T5.[ProductTypeID] = T2.[ProductTypeID]) INNER JOIN [Orders] T6 ON T6.[OrderID] = T1.[OrderID]) LEFT JOIN [Company] T7 ON T7.[CompanyID] = T6.[CompanyID]) LEFT JOIN [CompanyType] T8 ON T8.[CompanyTypeID] = T7.[CompanyTypeID]) WHERE " & filterString & " (T6.[OrderCheckoutDate] >= @dteStartCheckoutDate and T6.[OrderCheckoutDate] <= @dteEndCheckoutDate) AND (T1.[ProductPick] = 0) AND (T7.[CompanyName] = 'RETAIL CHRISTMAS ORDERS') ", False)
         If Me.cmOrdersDetailsSelect1.IDbCommand.Parameters.Count = 0 Then
             Me.cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New System.Data.SqlClient.SqlParameter("@dteStartCheckoutDate", System.Data.SqlDbType.DateTime))
             Me.cmOrdersDetailsSelect1.IDbCommand.Parameters.Add(New System.Data.SqlClient.SqlParameter("@dteEndCheckoutDate", System.Data.SqlDbType.DateTime))
         End If
-        Me.cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, dteStartCheckoutDate)
-        Me.cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, dteEndCheckoutDate)
+        Me.cmOrdersDetailsSelect1.SetParameterDateTimeObject(0, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteStartCheckoutDate))
+        Me.cmOrdersDetailsSelect1.SetParameterDateTimeObject(1, Deklarit.Utils.DateTimeUtil.ResetMilliseconds(dteEndCheckoutDate))
         Me.cmOrdersDetailsSelect1.ErrorMask = Deklarit.Data.ErrorMask.NoErrorOnZeroRowsAffected
 
         Me.OrdersDetailsSelect1 = Me.cmOrdersDetailsSelect1.FetchData
@@ -267,9 +273,11 @@ Public Class ProductionRetailReportDataAdapter
         Else
             Me.m_RecordCount = Me.OrdersDetailsSelect1.GetInt32(0)
         End If
-        Me.OrdersDetailsSelect1.Close()
+        Finally
+        If Not Me.OrdersDetailsSelect1 Is Nothing Then Me.OrdersDetailsSelect1.Close()
 
         Me.dsDefault.CloseConnection(Me.connOrdersDetailsSelect1)
+        End Try
 
         Return Me.m_RecordCount
     End Function
@@ -428,6 +436,7 @@ Public Class ProductionRetailReportDataAdapter
 
     Protected Sub Cleanup()
         Me.dsDefault.Dispose()
+        Me.dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
     End Sub
 
     Private Sub AddRowOrdersdetails()
@@ -508,7 +517,7 @@ Public Class ProductionRetailReportDataAdapter
         m_ProductPick = Nothing
         m__OrderCheckoutDateIsNull = False
         m_OrderCheckoutDate = Nothing
-        If Me.Transaction Is Nothing Then
+        If Me.Transaction Is Nothing OrElse Me.Transaction.Connection Is Nothing Then
             Me.Transaction = CType(System.Threading.Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), System.Data.IDbTransaction)
         End If
     End Sub
