@@ -25,7 +25,7 @@ Public Class AccountingExportTests
         db.Execute("INSERT INTO [" & table & "] (" & String.Join(", ", columns) & ") VALUES (" & String.Join(", ", names) & ")", values.ToArray())
     End Sub
 
-    Private Shared Sub PutCompany(ByVal db As FreshDatabase, ByVal code As String, ByVal name As String, ByVal customText5 As String, ByVal groupID As Integer)
+    Private Shared Sub PutCompany(ByVal db As FreshDatabase, ByVal code As String, ByVal name As String, ByVal customText5 As Object, ByVal groupID As Integer)
         Put(db, "Company", "CompanyCode", code, "CompanyName", name, "CompanyCustomText5", customText5, "GroupID", groupID,
             "CompanyTruckRunNo", 3, "CompanyDeliveryPriority", 0, "CompanyTerminalNo", 0, "CompanyPricingLevel", 1, "CompanyInactive", 0,
             "CompanyAddress", "", "CompanyWebsite", "", "SuburbID", 1, "StateID", 1)
@@ -179,6 +179,21 @@ Public Class AccountingExportTests
         Using db As FreshDatabase = Sales()
             Using reader As New AccountingExport2DataReader()
                 Assert.Equal("A-1,A-3,A-5", Column(reader.Open(Start, [End]), "OrderNo"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AccountingExport2TakesTheCompaniesWithNoMark()
+        Using db As FreshDatabase = Sales()
+            PutCompany(db, "C3", "Gamma", DBNull.Value, 1)
+            PutOrder(db, "A-6", 3, "2024-03-05 10:00:00")
+            PutLine(db, 6, 1, 1, 1, True, 10)
+            Dim ds As New AccountingExport2DataSet()
+            Call New SimpleDataAdapterFactory().GetAccountingExport2DataAdapter().Fill(ds, Start, [End])
+            Assert.Equal("A-1,A-3,A-6", OrderNos(ds.Orders))
+            Using reader As New AccountingExportProduct2DataReader()
+                Assert.Equal("A-1,A-1,A-3,A-3,A-6", Column(reader.Open(Start, [End]), "OrderNo"))
             End Using
         End Using
     End Sub
@@ -507,5 +522,20 @@ Public Class AccountingExportTests
                 Assert.Throws(Of InvalidOperationException)(Sub() adapter.Update(New DataSet()))
             Next
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub FillSchemaReturnsJustTheDataSetsTables()
+        Dim ds As New DataSet()
+        ds.Tables.Add("One")
+        ds.Tables.Add("Two")
+        Dim tables() As DataTable = New AccountingExportProduct2DataAdapter().FillSchema(ds, SchemaType.Source)
+        Assert.Equal(New DataTable() {ds.Tables(0), ds.Tables(1)}, tables)
+    End Sub
+
+    <Fact>
+    Public Sub DisposeOfAReaderThatWasNeverOpenedDoesNothing()
+        Dim reader As New AccountingExportProductDataReader()
+        reader.Dispose()
     End Sub
 End Class

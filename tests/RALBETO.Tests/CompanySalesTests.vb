@@ -219,4 +219,95 @@ Public Class CompanySalesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DailyCallsOrderDetailsViewTakesASixDigitOrder()
+        Using db As New FreshDatabase()
+            PutSales(db)
+            Dim big As Integer = Put(db, "Orders", "OrderID", 100000, "OrderNo", "A-100000", "CompanyID", 1, "EmployeeID", 1, "OrderedDate", "2024-03-05 10:00:00")
+            PutLine(db, big, 2, False, 0, 2, 4)
+            Dim adapter As IDailyCallsOrderDetailsViewDataAdapter = New SimpleDataAdapterFactory().GetDailyCallsOrderDetailsViewDataAdapter()
+
+            Dim lines As New DailyCallsOrderDetailsViewDataSet()
+            adapter.Fill(lines, big)
+            Assert.Equal("Mince 8", Rows(lines.OrdersDetails, "ProductDescription", "ItemTotalPrice"))
+            Assert.Equal(1, adapter.GetRecordCount(big))
+            Using reader As New DailyCallsOrderDetailsViewDataReader()
+                Assert.Equal(New String() {"Mince"}, DeliveryRows.Column(reader.Open(big), "ProductDescription"))
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Each report's count goes by its Filter and by dates without milliseconds, as its fill does:
+    ''' a start at 10:00:00.5 on 1 March keeps that day's 10 o'clock order in both.
+    ''' </summary>
+    <Fact>
+    Public Sub SalesCountsMatchTheFilteredFills()
+        Using db As New FreshDatabase()
+            PutSales(db)
+            Dim start As New DateTime(2024, 3, 1, 10, 0, 0, 500)
+            Dim factory As New SimpleDataAdapterFactory()
+
+            Dim summary As ICustomerSaleSummaryDataAdapter = factory.GetCustomerSaleSummaryDataAdapter()
+            summary.Filter = "T2.[CompanyName] = 'Alpha'"
+            Dim alpha As New CustomerSaleSummaryDataSet()
+            summary.Fill(alpha, start, EndOfMarch)
+            Assert.Equal("A-1|A-5", Rows(alpha.Orders, "OrderNo"))
+            Assert.Equal(2, summary.GetRecordCount(start, EndOfMarch))
+
+            Dim report As ICustomerSalesRptViewDataAdapter = factory.GetCustomerSalesRptViewDataAdapter()
+            report.Filter = "T1.[OrderNo] = 'A-1'"
+            Dim first As New CustomerSalesRptViewDataSet()
+            report.Fill(first, "", start, EndOfMarch)
+            Assert.Equal("A-1", Rows(first.Orders, "OrderNo"))
+            Assert.Equal(1, report.GetRecordCount("", start, EndOfMarch))
+
+            Dim group As ICompanyGroupSalesDataAdapter = factory.GetCompanyGroupSalesDataAdapter()
+            group.Filter = "T1.[ProductID] = 2"
+            Dim north As New CompanyGroupSalesDataSet()
+            group.Fill(north, start, EndOfMarch, 1)
+            Assert.Equal("A-1|A-3|A-5", Rows(north.OrdersDetails, "OrderNo"))
+            Assert.Equal(3, group.GetRecordCount(start, EndOfMarch, 1))
+
+            Dim goverment As IGovermentSalesDataAdapter = factory.GetGovermentSalesDataAdapter()
+            goverment.Filter = "T1.[ProductID] = 2"
+            Dim sold As New GovermentSalesDataSet()
+            goverment.Fill(sold, start, EndOfMarch, 1)
+            Assert.Equal("A-1|A-3|A-5", Rows(sold.OrdersDetails, "OrderNo"))
+            Assert.Equal(3, goverment.GetRecordCount(start, EndOfMarch, 1))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A line added to order A-2 in the caller's open transaction counts in that order's total,
+    ''' as the order itself is read through that transaction.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerSalesTotalsReadInTheCallersTransaction()
+        Using db As New FreshDatabase()
+            PutSales(db)
+            Using conn As IDbConnection = Configuration.GetConnection()
+                conn.Open()
+                Using transaction As IDbTransaction = conn.BeginTransaction()
+                    Using cmd As IDbCommand = conn.CreateCommand()
+                        cmd.CommandText = "INSERT INTO [OrdersDetails] ([OrderID], [ProductID], [InPickingList], [OrderItemWeightBased], [OrderItemType], [ItemUnitPrice], [ItemQuantity], [OrderItemQuantity], [OrderItemWeight], [ProductPick], [PriceChangeReason], [OrderItemNote]) VALUES (2, 2, 0, 0, 'EA', 4, 1, 1, 0, 0, '', '')"
+                        cmd.ExecuteNonQuery()
+                    End Using
+
+                    Dim summary As New CustomerSaleSummaryDataAdapter()
+                    summary.Transaction = transaction
+                    Dim orders As New CustomerSaleSummaryDataSet()
+                    summary.Fill(orders, March, EndOfMarch)
+                    Assert.Equal("A-1 37|A-2 14|A-3 8|A-5 4", Rows(orders.Orders, "OrderNo", "OrderTotalCost"))
+
+                    Dim report As New CustomerSalesRptViewDataAdapter()
+                    report.Transaction = transaction
+                    Dim beta As New CustomerSalesRptViewDataSet()
+                    report.Fill(beta, "beta", March, EndOfMarch)
+                    Assert.Equal("A-2 14", Rows(beta.Orders, "OrderNo", "OrderTotalCost"))
+                End Using
+            End Using
+        End Using
+    End Sub
+
 End Class

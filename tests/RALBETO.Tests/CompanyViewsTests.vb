@@ -190,6 +190,24 @@ Public Class CompanyViewsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CompanyExceptionsFindCompaniesAndProductsWithSixDigitIds()
+        Using db As New FreshDatabase()
+            Put(db, "Company", "CompanyID", 123456, "CompanyName", "Gamma")
+            Put(db, "Product", "ProductID", 234567, "ProductPLUCode", "300", "ProductDescription", "Brisket")
+            Put(db, "ProductException", "CompanyID", 123456, "ProductID", 234567, "ExceptionPrice", 9.5, "ExceptionStartDate", "2024-03-01 00:00:00")
+            Dim adapter As ICompanyExceptionsDataAdapter = New SimpleDataAdapterFactory().GetCompanyExceptionsDataAdapter()
+
+            Dim gamma As New CompanyExceptionsDataSet()
+            adapter.Fill(gamma, 123456, 234567)
+            Assert.Equal("Brisket", Column(gamma.ProductException, "ProductDescription"))
+            Assert.Equal(1, adapter.GetRecordCount(123456, 0))
+            Using reader As New CompanyExceptionsDataReader()
+                Assert.Equal(New String() {"Brisket"}, DeliveryRows.Column(reader.Open(123456, 234567), "ProductDescription"))
+            End Using
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Contacts to call: Ann (Monday and Wednesday, extra call on the 4th), Bob (Monday, extra call on
     ''' the 6th), Cat (Wednesday, completed) and Dan (Monday, inactive, extra call on the 4th).
@@ -258,6 +276,26 @@ Public Class CompanyViewsTests
             Assert.Equal(2, adapter.GetRecordCount(fourth, sixth))
 
             Assert.Equal("Bob", Column(FillPlain(adapter, fourth.AddDays(1), sixth).Tables("CompanyContact"), "CompanyContactFirstName"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CallAndSuburbCountsMatchTheirFills()
+        Using db As New FreshDatabase()
+            PutCallList(db)
+            Dim adapter As IDailyExtraCallDataAdapter = New SimpleDataAdapterFactory().GetDailyExtraCallDataAdapter()
+            Dim start As New DateTime(2024, 3, 4, 10, 0, 0, 500), sixth As New DateTime(2024, 3, 6, 23, 59, 59)
+            Dim week As New DailyExtraCallDataSet()
+            adapter.Fill(week, start, sixth)
+            Assert.Equal(week.CompanyContact.Count, adapter.GetRecordCount(start, sixth))
+            adapter.Filter = "T1.[CompanyContactFirstName] = 'Bob'"
+            Assert.Equal(1, adapter.GetRecordCount(start, sixth))
+
+            Put(db, "Suburb", "SuburbName", "Richmond", "SuburbPostcode", "3121")
+            Put(db, "Suburb", "SuburbName", "North Richmond", "SuburbPostcode", "2754")
+            Dim suburbs As ISuburbSearchDataAdapter = New SimpleDataAdapterFactory().GetSuburbSearchDataAdapter()
+            suburbs.Filter = "SuburbPostcode = '3121'"
+            Assert.Equal(1, suburbs.GetRecordCount("rich"))
         End Using
     End Sub
 

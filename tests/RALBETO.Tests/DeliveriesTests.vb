@@ -324,6 +324,45 @@ Public Class DeliveriesTests
     End Sub
 
     <Fact>
+    Public Sub DeliveryReportPagesInTheOrderItIsGiven()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Dim adapter As New DeliveryRptViewDataAdapter()
+            adapter.Order.Clear()
+            adapter.Order.Add(New DeliveryRptViewDataAdapter.OrderAttribute(DeliveryRptViewDataAdapter.Attribute.DeliveryPriority, False))
+            Dim page As New DeliveryRptViewDataSet()
+            adapter.FillPage(page, "Ann", "", "AAA111", New Date(2024, 3, 5), 1, 1)
+            Assert.Equal(r.Order2, page.DeliveryDetails(0).OrderID)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryViewsCountTheRowsTheirFilterLetsThrough()
+        Using db As New FreshDatabase()
+            Dim r As New Round(db)
+            Put(db, "Company", "CompanyName", "Bakery Due", "SuburbID", 1, "StateID", 1)
+            Dim view As IDeliveryViewDataAdapter = Factory.GetDeliveryViewDataAdapter()
+            view.Filter = "T6.[EmployeeID] = " & r.Bob
+            Assert.Equal(1, view.GetRecordCount())
+            Dim report As IDeliveryRptViewDataAdapter = Factory.GetDeliveryRptViewDataAdapter()
+            report.Filter = "T1.[OrderID] = " & r.Order1
+            Assert.Equal(1, report.GetRecordCount("Ann", "", "AAA111", New Date(2024, 3, 5)))
+            Dim page As New DeliveryRptViewDataSet()
+            report.FillPage(page, "Ann", "", "AAA111", New Date(2024, 3, 5), 1, 5)
+            Assert.Equal(0, page.DeliveryDetails.Count)
+            Dim details As New DeliveryDetailsRptViewDataAdapter()
+            details.Filter = "T1.[OrderID] = " & r.Order1
+            Assert.Equal(1, details.GetRecordCount("AAA111", New Date(2024, 3, 5)))
+            Dim priority As IDeliveryPriorityDetailsDataAdapter = Factory.GetDeliveryPriorityDetailsDataAdapter()
+            priority.Filter = "T1.[CompanyID] = " & r.Cafe
+            Assert.Equal(1, priority.GetRecordCount())
+            Dim range As IDeliveriesDataDataAdapter = Factory.GetDeliveriesDataDataAdapter()
+            range.Filter = "T1.[VehicleID] = " & r.VanA
+            Assert.Equal(2, range.GetRecordCount(New Date(2024, 3, 1), New Date(2024, 3, 6)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DeliveryDetailsReportLoadsAVanOnADay()
         Using db As New FreshDatabase()
             Dim r As New Round(db)

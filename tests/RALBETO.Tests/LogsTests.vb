@@ -369,6 +369,30 @@ Public Class LogsTests
     End Sub
 
     <Fact>
+    Public Sub CypherUpdateKeepsItsChangesWhenTheCommitFails()
+        Using db As New FreshDatabase()
+            Dim adapter As ICypherDataAdapter = Factory.GetCypherDataAdapter()
+            Dim ds As New CypherDataSet()
+            ds.Cypher.AddCypherRow("CD")
+            ' Another session is reading, so the commit can't take the write lock (and gives up at
+            ' once); the row stays pending and the next Update saves it.
+            AppConfig.Config.Instance.ConnectionString = "Data Source=" & db.FileName & ";Default Timeout=0"
+            Using reading As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & db.FileName)
+                reading.Open()
+                Using cmd As Mono.Data.Sqlite.SqliteCommand = reading.CreateCommand()
+                    cmd.CommandText = "BEGIN; SELECT COUNT(*) FROM [Cypher]"
+                    cmd.ExecuteScalar()
+                End Using
+                Assert.Throws(Of Mono.Data.Sqlite.SqliteException)(Sub() adapter.Update(ds))
+            End Using
+            AppConfig.Config.Instance.ConnectionString = "Data Source=" & db.FileName
+            Assert.True(ds.HasChanges())
+            adapter.Update(ds)
+            Assert.Equal("CD", db.Execute("SELECT group_concat([CyhperType]) FROM [Cypher]"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CypherReaderOpensAllOrOne()
         Using db As New FreshDatabase()
             Put(db, "Cypher", "CyhperType", "ZX")

@@ -170,6 +170,24 @@ Public Class OrderTemplatesTests
     End Sub
 
     <Fact>
+    Public Sub OrderTemplateViewLoadsACompanyWithASixDigitID()
+        Using db As New FreshDatabase()
+            Dim state As Integer = Put(db, "State", "StateName", "Victoria")
+            Dim suburb As Integer = Put(db, "Suburb", "SuburbName", "Carlton")
+            Dim company As Integer = Put(db, "Company", "CompanyID", 100000, "CompanyName", "Bistro Tre", "SuburbID", suburb, "StateID", state)
+            Put(db, "OrderTemplates", "OrderTemplateDescription", "Sunday", "CompanyID", company)
+            Dim adapter As IOrderTemplateViewDataAdapter = Factory.GetOrderTemplateViewDataAdapter()
+            Dim ds As New OrderTemplateViewDataSet()
+            adapter.Fill(ds, company)
+            Assert.Equal({"Sunday"}, Values(ds.OrderTemplates, "OrderTemplateDescription"))
+            Assert.Equal(1, adapter.GetRecordCount(company))
+            Using reader As New OrderTemplateViewDataReader()
+                Assert.Equal({"Sunday"}, Column(reader.Open(company), "OrderTemplateDescription"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OrdersLocationsLoadSaveAndRefuseWhatTheyCheck()
         Using db As New FreshDatabase()
             Dim s As New OrdersTests.Shop(db)

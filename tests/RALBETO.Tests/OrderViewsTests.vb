@@ -326,4 +326,103 @@ Public Class OrderViewsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TotalsWithDiscountAreNotCarriedToTheNextOrder()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            db.Execute("UPDATE [Orders] SET [OrderDiscount] = 1.5 WHERE [OrderID] = @p0", s.Order1)
+            Dim company As New OrderCompanyDataDateRangeDataSet()
+            Factory.GetOrderCompanyDataDateRangeDataAdapter().Fill(company, March5, March7, s.Cafe)
+            Assert.Equal("18|0", Values(company.Orders, "OrderTotalCostWithDiscount"))
+            Dim range As New OrderDataDateRangeDataSet()
+            Factory.GetOrderDataDateRangeDataAdapter().Fill(range, March5, March7)
+            Assert.Equal("18|0|0", Values(range.Orders, "OrderTotalCostWithDiscount"))
+            Dim view As New OrderViewDataSet()
+            Factory.GetOrderViewDataAdapter().Fill(view, 0, "", "", March5, March7, False, False, False, False, False, False, 0, "", 0)
+            Assert.Equal("18|0|0", Values(view.Orders, "OrderTotalCostWithDiscount"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub IdsAbove99999AreFound()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            Dim big As Integer = Put(db, "Company", "CompanyID", 100000, "CompanyName", "Big Bistro", "CompanyCode", "BIG")
+            Dim shelf As Integer = Put(db, "OrdersLocation", "OrdersLocationID", 100000, "OrdersLocationDescription", "Shelf", "OrdersLocationActive", 1)
+            Dim order As Integer = Put(db, "Orders", "OrderID", 100000, "OrderNo", "N5", "EmployeeID", s.Ann, "CompanyID", big, "OrdersLocationID", shelf, "OrderedDate", "2024-03-06 00:00:00", "OrderCheckoutDate", "2024-03-07 00:00:00")
+            OrdersTests.Shop.PutLine(db, order, s.Bread, 2, 1, 2.5, 0, False)
+
+            Using reader As New OrderViewDataReader()
+                Assert.Equal("N5", Read(reader.Open(order, "", "", March5, March7, False, False, False, False, False, False, 0, "", shelf), "OrderNo"))
+            End Using
+            Dim view As IOrderViewDataAdapter = Factory.GetOrderViewDataAdapter()
+            Dim orders As New OrderViewDataSet()
+            view.Fill(orders, order, "", "", March5, March7, False, False, False, False, False, False, 0, "", shelf)
+            Assert.Equal("N5", Values(orders.Orders, "OrderNo"))
+            Assert.Equal(1, view.GetRecordCount(order, "", "", March5, March7, False, False, False, False, False, False, 0, "", shelf))
+
+            Using reader As New PickingSlipViewDataReader()
+                Assert.Equal("Bread", Read(reader.Open(big, #3/6/2024#, False, order), "ProductDescription"))
+            End Using
+            Dim slip As IPickingSlipViewDataAdapter = Factory.GetPickingSlipViewDataAdapter()
+            Dim lines As New PickingSlipViewDataSet()
+            slip.Fill(lines, big, #3/6/2024#, False, order)
+            Assert.Equal("Bread", Values(lines.OrdersDetails, "ProductDescription"))
+            Assert.Equal(1, slip.GetRecordCount(big, #3/6/2024#, False, order))
+
+            Dim shortages As IOrderShortagesDataAdapter = Factory.GetOrderShortagesDataAdapter()
+            Dim given As New OrderShortagesDataSet()
+            shortages.Fill(given, March5, March7, big, "")
+            Assert.Equal("N5", Values(given.OrdersDetails, "OrderNo"))
+            Assert.Equal(1, shortages.GetRecordCount(March5, March7, big, ""))
+            Using reader As New OrderShortagesDataReader()
+                Assert.Equal("N5", Read(reader.Open(March5, March7, big, ""), "OrderNo"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CountsApplyTheFilterAndTheWholeSecondsOfTheFill()
+        Using db As New FreshDatabase()
+            Dim s As New OrdersTests.Shop(db)
+            db.Execute("UPDATE [OrdersDetails] SET [OrderItemNote] = 'N/A: Not Available' WHERE [OrderID] = @p0", s.Order3)
+            Dim list As IOrderListRptViewDataAdapter = Factory.GetOrderListRptViewDataAdapter()
+            Assert.Equal(4, list.GetRecordCount(#3/4/2024#.AddMilliseconds(500), #3/6/2024#))
+            list.Filter = "T5.[OrderNo] = 'N1'"
+            Assert.Equal(2, list.GetRecordCount(#3/4/2024#, #3/6/2024#))
+            Dim rpt As IOrderRptViewDataAdapter = Factory.GetOrderRptViewDataAdapter()
+            Assert.Equal(2, rpt.GetRecordCount(s.Cafe, #3/4/2024#.AddMilliseconds(500)))
+            rpt.Filter = "T2.[ProductDescription] = 'Bread'"
+            Assert.Equal(1, rpt.GetRecordCount(s.Cafe, #3/4/2024#))
+
+            Dim zero As IOrderZeroProductsDataAdapter = Factory.GetOrderZeroProductsDataAdapter()
+            zero.Filter = "T3.[OrderNo] = 'N1'"
+            Assert.Equal(0, zero.GetRecordCount(March5, March7))
+            Dim noNA As IOrderZeroProductsNoNADataAdapter = Factory.GetOrderZeroProductsNoNADataAdapter()
+            noNA.Filter = "T3.[OrderNo] = 'N1'"
+            Assert.Equal(0, noNA.GetRecordCount(March5, March7))
+            Dim search As ISearchOrderItemsDataAdapter = Factory.GetSearchOrderItemsDataAdapter()
+            search.Filter = "T3.[OrderNo] = 'N1'"
+            Assert.Equal(2, search.GetRecordCount("", "", March5, March7))
+            Dim company As IOrderCompanyDataDateRangeDataAdapter = Factory.GetOrderCompanyDataDateRangeDataAdapter()
+            company.Filter = "T1.[OrderNo] = 'N1'"
+            Assert.Equal(1, company.GetRecordCount(March5, March7, s.Cafe))
+            Dim range As IOrderDataDateRangeDataAdapter = Factory.GetOrderDataDateRangeDataAdapter()
+            range.Filter = "T1.[OrderNo] = 'N1'"
+            Assert.Equal(1, range.GetRecordCount(March5, March7))
+            Dim details As IOrderDataDetailsDateRangeDataAdapter = Factory.GetOrderDataDetailsDateRangeDataAdapter()
+            details.Filter = "T5.[OrderNo] = 'N1'"
+            Assert.Equal(2, details.GetRecordCount(March5, March7))
+            Dim report As IOrderReportDataAdapter = Factory.GetOrderReportDataAdapter()
+            report.Filter = "T10.[ProductDescription] = 'Bread'"
+            Assert.Equal(1, report.GetRecordCount(s.Order1))
+            Dim byCompany As IOrderShortagesByCompanyDataAdapter = Factory.GetOrderShortagesByCompanyDataAdapter()
+            byCompany.Filter = "T3.[OrderNo] = 'N1'"
+            Assert.Equal(0, byCompany.GetRecordCount(March5, March7))
+            Dim zeroValue As IOrdersZeroValueDataAdapter = Factory.GetOrdersZeroValueDataAdapter()
+            zeroValue.Filter = "T1.[OrderNo] = 'N1'"
+            Assert.Equal(1, zeroValue.GetRecordCount(March5, March7))
+        End Using
+    End Sub
+
 End Class

@@ -707,6 +707,33 @@ Public Class ProductsTests
         End Using
     End Sub
 
+    ''' <summary>The counts of the product adapters take the Filter that their fills apply.</summary>
+    <Fact>
+    Public Sub ProductCountsApplyTheFilterOfTheFills()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutSales(db, c)
+            PutException(db, c.Rump, c.Alpha, 10D)
+            PutException(db, c.Mince, c.Beta, 7D)
+            db.Execute("UPDATE [OrdersDetails] SET [PriceChangeReason] = 'Short weight' WHERE [ProductID] = @p0", c.Mince)
+            Dim products As IProductDataDataAdapter = Factory.GetProductDataDataAdapter()
+            products.Filter = "T2.[ProductType] = 'Veg'"
+            Assert.Equal(1, products.GetRecordCount())
+            Dim exceptions As IProductExceptionsDataAdapter = Factory.GetProductExceptionsDataAdapter()
+            exceptions.Filter = "T3.[CompanyName] = 'Beta'"
+            Assert.Equal(1, exceptions.GetRecordCount())
+            Dim typeView As IProductCompanyTypeViewDataAdapter = Factory.GetProductCompanyTypeViewDataAdapter()
+            typeView.Filter = "T1.[ProductPLUCode] = '200'"
+            Assert.Equal(1, typeView.GetRecordCount("reta"))
+            Dim sales As IProductCompanySaleDataAdapter = Factory.GetProductCompanySaleDataAdapter()
+            sales.Filter = "T3.[CompanyName] = 'Beta'"
+            Assert.Equal(1, sales.GetRecordCount(c.Rump, March, EndOfMarch))
+            Dim reasons As IPriceChangeReasonRptViewDataAdapter = Factory.GetPriceChangeReasonRptViewDataAdapter()
+            reasons.Filter = "T2.[ProductDescription] = 'Mince'"
+            Assert.Equal(2, reasons.GetRecordCount("%", March, EndOfMarch))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ProductExceptionsLoadEveryExceptionPriceAndTheFilteredOnes()
         Using db As New FreshDatabase()
@@ -785,6 +812,40 @@ Public Class ProductsTests
     End Sub
 
     ''' <summary>
+    ''' A thirteen-digit EAN barcode and a six-digit company id go into the searches' SQL whole.
+    ''' </summary>
+    <Fact>
+    Public Sub SearchesTakeAThirteenDigitBarcodeAndASixDigitCompany()
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            Const Ean As Long = 9300000000017L
+            db.Execute("UPDATE [Product] SET [ProductEANBarcode] = @p0 WHERE [ProductID] = @p1", Ean, c.Carrot)
+            Dim view As New ProductViewDataSet()
+            Factory.GetProductViewDataAdapter().Fill(view, "", Ean, "", "", False, 0)
+            Assert.Equal("Carrot", Values(view.Product, "ProductDescription"))
+            Assert.Equal(1, Factory.GetProductViewDataAdapter().GetRecordCount("", Ean, "", "", False, 0))
+            Assert.Equal("Carrot", Values(New ProductViewDataReader().Open("", Ean, "", "", False, 0), "ProductDescription"))
+            Dim search As New ProductSearchViewDataSet()
+            Factory.GetProductSearchViewDataAdapter().Fill(search, "", Ean, "")
+            Assert.Equal("Carrot", Values(search.Product, "ProductDescription"))
+            Assert.Equal(1, Factory.GetProductSearchViewDataAdapter().GetRecordCount("", Ean, ""))
+            Assert.Equal("Carrot", Values(New ProductSearchViewDataReader().Open("", Ean, ""), "ProductDescription"))
+            Dim search2 As New ProductSearchView2DataSet()
+            Factory.GetProductSearchView2DataAdapter().Fill(search2, "", "", Ean, "", False)
+            Assert.Equal("Carrot", Values(search2.Product, "ProductDescription"))
+            Assert.Equal(1, Factory.GetProductSearchView2DataAdapter().GetRecordCount("", "", Ean, "", False))
+            Assert.Equal("Carrot", Values(New ProductSearchView2DataReader().Open("", "", Ean, "", False), "ProductDescription"))
+            Dim gamma As Integer = Put(db, "Company", "CompanyID", 123456, "CompanyName", "Gamma", "CompanyCode", "GA")
+            PutLine(db, PutSale(db, DeliveryRows.PutEmployee(db, "Ann", "Archer"), gamma, "G-1", "2024-03-07"), c.Rump, 1, 12.5D, "", False)
+            Dim summary As New dvProductSaleSummaryDataSet()
+            Factory.GetdvProductSaleSummaryDataAdapter().Fill(summary, March, EndOfMarch, gamma)
+            Assert.Equal("Rump", Values(summary.OrdersDetails, "ProductDescription"))
+            Assert.Equal(1, Factory.GetdvProductSaleSummaryDataAdapter().GetRecordCount(March, EndOfMarch, gamma))
+            Assert.Equal("Rump", Values(New dvProductSaleSummaryDataReader().Open(March, EndOfMarch, gamma), "ProductDescription"))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' The production reports over March's checkouts: the history takes every line, the level and
     ''' production reports the lines not yet picked outside the Christmas orders, the retail report
     ''' those of the Christmas orders.
@@ -824,6 +885,22 @@ Public Class ProductsTests
             Assert.Equal(1, plain.Tables("OrdersDetails").Rows.Count)
             Dim reader As Object = Activator.CreateInstance(GetType(ProductDataSet).Assembly.GetType("RALBETO." & name & "DataReader"))
             Assert.Equal(ids.Count, Values(CType(reader.Open(March, EndOfMarch), IDataReader), "OrderID").Split(","c).Length)
+        End Using
+    End Sub
+
+    ''' <summary>The production reports count the lines their fills load under the same Filter.</summary>
+    <Theory>
+    <InlineData("ProductionHistoryReport", 2)>
+    <InlineData("ProductionLevelReport", 1)>
+    <InlineData("ProductionReport", 1)>
+    <InlineData("ProductionRetailReport", 0)>
+    Public Sub ProductionReportCountsApplyTheFilterOfTheFills(ByVal name As String, ByVal linesOfBeta As Integer)
+        Using db As New FreshDatabase()
+            Dim c As New Catalog(db)
+            PutSales(db, c)
+            Dim adapter As Object = CallByName(Factory, "Get" & name & "DataAdapter", CallType.Method)
+            adapter.Filter = "T7.[CompanyName] = 'Beta'"
+            Assert.Equal(linesOfBeta, CInt(adapter.GetRecordCount(March, EndOfMarch)))
         End Using
     End Sub
 

@@ -156,6 +156,30 @@ Public Class StaffTests
     End Sub
 
     <Fact>
+    Public Sub EmployeeUpdateWhoseCommitFailsKeepsTheEditForARetry()
+        Using db As New FreshDatabase()
+            Dim s As New Staff(db)
+            Dim adapter As IEmployeeDataAdapter = Factory.GetEmployeeDataAdapter()
+            Dim ds As New EmployeeDataSet()
+            adapter.Fill(ds, s.Bob)
+            ds.Employee(0).EmployeePhone = "555"
+            ' Another session's open read keeps the commit from taking the write lock.
+            AppConfig.Config.Instance.ConnectionString = "Data Source=" & db.FileName & ";Default Timeout=0"
+            Using reader As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & db.FileName)
+                reader.Open()
+                Using cmd As Mono.Data.Sqlite.SqliteCommand = reader.CreateCommand()
+                    cmd.CommandText = "BEGIN; SELECT COUNT(*) FROM [Employee]"
+                    cmd.ExecuteScalar()
+                End Using
+                Assert.ThrowsAny(Of Exception)(Sub() adapter.Update(ds))
+            End Using
+            Assert.True(ds.HasChanges())
+            adapter.Update(ds)
+            Assert.Equal("555", db.Execute("SELECT [EmployeePhone] FROM [Employee] WHERE [EmployeeID] = @p0", s.Bob))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EmployeeReaderOpensAllOrByKeyPositionOrSecurityLevel()
         Using db As New FreshDatabase()
             Dim s As New Staff(db)

@@ -61,4 +61,27 @@ Public Class TransactionTests
             Assert.Equal(0L, db.Execute("SELECT COUNT(*) FROM [Company]"))
         End Using
     End Sub
+
+    ' Another thread's transaction ends while this thread's is open; the saves still join this
+    ' thread's transaction, so its Rollback discards them.
+    <Fact>
+    Public Sub AnotherThreadsTransactionEndingLeavesThisOneInPlace()
+        Using db As New FreshDatabase()
+            Dim suburbID As Integer = PutSuburb(db), stateID As Integer = PutState(db)
+            Dim factory As New SimpleDataAdapterFactory()
+            Using transaction As IDeklaritTransaction = factory.GetDeklaritTransaction()
+                Dim other As New System.Threading.Thread(Sub()
+                                                             Using second As IDeklaritTransaction = factory.GetDeklaritTransaction()
+                                                                 second.Commit()
+                                                             End Using
+                                                         End Sub)
+                other.Start()
+                other.Join()
+                SaveTypeAndCompany(factory, suburbID, stateID)
+                transaction.Rollback()
+            End Using
+            Assert.Equal(0L, db.Execute("SELECT COUNT(*) FROM [CompanyType]"))
+            Assert.Equal(0L, db.Execute("SELECT COUNT(*) FROM [Company]"))
+        End Using
+    End Sub
 End Class
