@@ -292,7 +292,7 @@ Public Class PriceChangeReasonRptViewDataAdapter
   Private Function GetInternalRecordCount(ByVal strCompanyName As String, ByVal dtStartOrderDate As DateTime, ByVal dtEndOrderDate As DateTime) As Integer
 
     ' Like the fill, this reads through the Transaction when one has been set.
-    If daCurrentTransaction IsNot Nothing Then
+    If daCurrentTransaction IsNot Nothing AndAlso daCurrentTransaction.Connection IsNot Nothing Then
       connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
     Else
       connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()

@@ -309,7 +309,7 @@ Public Class ProductCompanySaleDataAdapter
 
     Private Function GetInternalRecordCount(ByVal lngProductID As Integer, ByVal dteStartDate As DateTime,
         ByVal dteEndDate As DateTime) As Integer
-        If Not daCurrentTransaction Is Nothing Then
+        If Not daCurrentTransaction Is Nothing AndAlso daCurrentTransaction.Connection IsNot Nothing Then
             connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
         Else
             connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()

@@ -327,7 +327,7 @@ Public Class ProductCompanyTypeViewDataAdapter
 	Private Function GetInternalRecordCount(ByVal strCompanyType As String) As Integer
 
 		' Like the fill, the count runs on the Transaction's connection when one is set.
-		If Not (daCurrentTransaction Is Nothing) Then
+		If Not (daCurrentTransaction Is Nothing) AndAlso daCurrentTransaction.Connection IsNot Nothing Then
 			connProductSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
 		Else
 			connProductSelect1 = dsDefault.GetReadOnlyConnection()

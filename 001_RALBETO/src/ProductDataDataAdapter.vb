@@ -248,7 +248,7 @@ Public Class ProductDataDataAdapter
     Private cmProductSelect1 As ReadOnlyCommand
     Private ProductSelect1 As IDataReader
     Private Function GetInternalRecordCount() As Integer
-        If Not daCurrentTransaction Is Nothing Then
+        If Not daCurrentTransaction Is Nothing AndAlso daCurrentTransaction.Connection IsNot Nothing Then
             connProductSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
         Else
             connProductSelect1 = dsDefault.GetReadOnlyConnection

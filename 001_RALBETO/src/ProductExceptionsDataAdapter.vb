@@ -243,7 +243,7 @@ Public Class ProductExceptionsDataAdapter
         Return GetInternalRecordCount()
     End Function
     Private Function GetInternalRecordCount() As Integer
-        If (Me.daCurrentTransaction Is Nothing) Then
+        If (Me.daCurrentTransaction Is Nothing OrElse Me.daCurrentTransaction.Connection Is Nothing) Then
             Me.connProductExceptionSelect1 = Me.dsDefault.GetReadOnlyConnection
         Else
             Me.connProductExceptionSelect1 = Me.dsDefault.GetReadOnlyExternalConnection(Me.daCurrentTransaction.Connection, Me.daCurrentTransaction)

@@ -212,7 +212,7 @@ Private ProductSelect2 As IDataReader
         scmdbuf = scmdbuf & sWhereString
         scmdbuf = scmdbuf & "" 'Order clause None/Empty
 
-        If Not daCurrentTransaction Is Nothing Then
+        If Not daCurrentTransaction Is Nothing AndAlso daCurrentTransaction.Connection IsNot Nothing Then
             connProductSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
         Else
             connProductSelect1 = dsDefault.GetReadOnlyConnection()

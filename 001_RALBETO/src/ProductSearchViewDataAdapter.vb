@@ -252,7 +252,7 @@ Public Class ProductSearchViewDataAdapter
 		scmdbuf = scmdbuf & ""
 		' Like the fill, the count runs on the Transaction's connection when one is set, so rows
 		' written in that open transaction are counted.
-		If (Not daCurrentTransaction Is Nothing) Then
+		If (Not daCurrentTransaction Is Nothing AndAlso daCurrentTransaction.Connection IsNot Nothing) Then
 			connProductSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection(), daCurrentTransaction)
 		Else
 			connProductSelect1 = dsDefault.GetReadOnlyConnection

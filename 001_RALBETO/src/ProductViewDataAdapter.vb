@@ -197,7 +197,7 @@ Public Class ProductViewDataAdapter
         End If
 
         ' Like the fill, the count runs on the adapter's Transaction when one is set.
-        If daCurrentTransaction IsNot Nothing Then
+        If daCurrentTransaction IsNot Nothing AndAlso daCurrentTransaction.Connection IsNot Nothing Then
             connProductSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
         Else
             connProductSelect1 = dsDefault.GetReadOnlyConnection

@@ -332,7 +332,7 @@ Public Class ProductionHistoryReportDataAdapter
 
         ' GET CONNECTION
         OrdersDetailsSelect1 = Nothing
-        If Not daCurrentTransaction Is Nothing Then
+        If Not daCurrentTransaction Is Nothing AndAlso daCurrentTransaction.Connection IsNot Nothing Then
             connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
         Else
             connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()

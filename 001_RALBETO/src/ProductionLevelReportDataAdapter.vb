@@ -309,7 +309,7 @@ Public Class ProductionLevelReportDataAdapter
 	''' Return the number of raws for the give SQL query.
 	''' </summary>
 	Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As DateTime, ByVal dteEndCheckoutDate As DateTime) As Integer
-		If Not daCurrentTransaction Is Nothing Then
+		If Not daCurrentTransaction Is Nothing AndAlso daCurrentTransaction.Connection IsNot Nothing Then
 			connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
 		Else
 			connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()

@@ -299,7 +299,7 @@ Public Class ProductionReportDataAdapter
    Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As Date, ByVal dteEndCheckoutDate As Date) As Int32
       Dim sT2CCOCI As String
 
-      If (daCurrentTransaction IsNot Nothing) Then
+      If (daCurrentTransaction IsNot Nothing AndAlso daCurrentTransaction.Connection IsNot Nothing) Then
          connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection(daCurrentTransaction.Connection, daCurrentTransaction)
       Else
          connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()

@@ -250,7 +250,7 @@ Public Class ProductionRetailReportDataAdapter
 
     Private Function GetInternalRecordCount(ByVal dteStartCheckoutDate As Date, ByVal dteEndCheckoutDate As Date) As Integer
 
-        If Not Me.daCurrentTransaction Is Nothing Then
+        If Not Me.daCurrentTransaction Is Nothing AndAlso Me.daCurrentTransaction.Connection IsNot Nothing Then
             Me.connOrdersDetailsSelect1 = Me.dsDefault.GetReadOnlyExternalConnection(Me.daCurrentTransaction.Connection, Me.daCurrentTransaction)
         Else
             Me.connOrdersDetailsSelect1 = Me.dsDefault.GetReadOnlyConnection()

@@ -240,7 +240,7 @@ Public Class dvProductSaleSummaryDataAdapter
 
 		scmdbuf = scmdbuf & ""
 
-		If daCurrentTransaction IsNot Nothing Then
+		If daCurrentTransaction IsNot Nothing AndAlso daCurrentTransaction.Connection IsNot Nothing Then
 			connOrdersDetailsSelect1 = dsDefault.GetReadOnlyExternalConnection( daCurrentTransaction.Connection, daCurrentTransaction )
 		Else
 			connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
