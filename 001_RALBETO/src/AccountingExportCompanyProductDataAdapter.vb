@@ -583,7 +583,8 @@ Public Class AccountingExportCompanyProductDataAdapter
 		m__ItemUnitPriceIsNull = False
 		m_ItemUnitPrice = Nothing
 		m_ItemTotalPrice = Nothing
-		' The thread's named slot is used only when no transaction was set. Once picked up, it
+		' The thread's named slot is used only when no transaction was set, or the one set has
+		' completed. Once picked up, it
 		' stays on the adapter for later fills until it has completed.
 		If (Transaction Is Nothing OrElse Transaction.Connection Is Nothing) Then
 			Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)

@@ -487,8 +487,8 @@ Public Class AccountingExportDataAdapter
         OrdersSelect2.Close()
         dsDefault.CloseConnection(connOrdersSelect2)
 
-        ' Fill and FillPage also call Cleanup in their Finally blocks, so the data store is
-        ' disposed twice on a normal run.
+        ' Fill and FillPage also call Cleanup in their Finally blocks, so Cleanup runs twice on a
+        ' normal run.
         Cleanup()
     End Sub
 #End Region

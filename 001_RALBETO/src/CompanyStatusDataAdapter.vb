@@ -569,7 +569,7 @@ Public Class CompanyStatusDataAdapter
 
 		If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
 			' Fallback: a transaction stored for this thread under "_Deklarit_Transaction" is
-			' used only when none was set explicitly.
+			' used only when none was set explicitly, or the one set has completed.
 			Transaction = Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction"))
 		End If
 	End Sub

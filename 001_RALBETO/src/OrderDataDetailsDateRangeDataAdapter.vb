@@ -498,8 +498,8 @@ Public Class OrderDataDetailsDateRangeDataAdapter
 	End Sub
 
 	''' <summary>
-	''' Setting the filter rebuilds the WHERE fragment immediately. The next fill uses it, but
-	''' GetRecordCount does not.
+	''' Setting the filter rebuilds the WHERE fragment immediately. The next fill and
+	''' GetRecordCount both use it.
 	''' </summary>
 	Public Property Filter() As String Implements IOrderDataDetailsDateRangeDataAdapter.Filter
 		Get

@@ -345,8 +345,8 @@ Public Class ProductSearchViewDataAdapter
 		If AV9lngProd <> 0 Then
 			If String.Compare("".TrimEnd(New Char(){" "c}),sWhereString.TrimEnd(New Char(){" "c}), False,System.Globalization.CultureInfo.CurrentCulture) <> 0 Then
 				' A barcode of 0 means no barcode filter, so a product whose barcode really is 0
-				' cannot be searched for here. The value is formatted by StringUtil.Str with
-				' length 12 and no decimals before it is written into the SQL text.
+				' cannot be searched for here. The value is written into the SQL text as a plain
+				' number.
 				sWhereString = sWhereString & " and (T1.[ProductEANBarcode] = " & AV9lngProd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 			Else
 				sWhereString = sWhereString & "T1.[ProductEANBarcode] = " & AV9lngProd.ToString(System.Globalization.CultureInfo.InvariantCulture)
@@ -486,8 +486,7 @@ Public Class ProductSearchViewDataAdapter
 		Loop
 		ProductSelect2.Close
 		dsDefault.CloseConnection(connProductSelect2)
-		' On a normal run, dsDefault is disposed both here and again in the caller's Finally
-		' block.
+		' On a normal run, Cleanup runs both here and again in the caller's Finally block.
 		Cleanup()
 	End Sub
 	

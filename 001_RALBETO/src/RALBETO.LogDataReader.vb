@@ -2,7 +2,7 @@ Imports Deklarit.Data
 
 ''' <summary>
 ''' Reads Log rows joined to their type description and employee name. Each Open method returns a
-''' reader that the caller owns until Close or Dispose.
+''' reader that the caller owns until Close, Dispose or the next Open.
 ''' </summary>
 Public Class LogDataReader
     Implements IDisposable
@@ -24,7 +24,7 @@ Public Class LogDataReader
 #Region "Methods"
     ' Methods
     Private Sub init_reader()
-        If Not m_Disposed AndAlso dsDefault IsNot Nothing Then Me.Dispose()
+        If dsDefault IsNot Nothing Then Me.Dispose()
         Me.Initialize()
         dsDefault = New Deklarit.Data.DataStore(New Deklarit.Data.SqlServerHandler(), RALBETO.Configuration.ConnectionString)
 

@@ -1271,8 +1271,8 @@ Public Class SecurityLevelDataAdapter
         ' Failsafe for a null transaction coming in
         If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             ' A transaction stored in the thread's "_Deklarit_Transaction" slot is used only
-            ' when none was set through the Transaction property. Because data slots are per
-            ' thread, a transaction stored on another thread is not seen.
+            ' when none was set through the Transaction property, or the one set has completed.
+            ' Because data slots are per thread, a transaction stored on another thread is not seen.
             Transaction = CType(Thread.GetData(Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
 

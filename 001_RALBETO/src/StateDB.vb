@@ -811,8 +811,9 @@ Public Class StateDataAdapter
         _Gxremove = False
         _StateNameOriginal = New Object()
         scmdbuf = ""
-        ' This applies only when no transaction was set on the adapter. An IDbTransaction stored
-        ' in the named thread slot "_Deklarit_Transaction" lets adapters on that thread join it.
+        ' This applies only when no transaction was set on the adapter, or the one set has
+        ' completed. An IDbTransaction stored in the named thread slot "_Deklarit_Transaction" lets
+        ' adapters on that thread join it.
         If Transaction Is Nothing OrElse Transaction.Connection Is Nothing Then
             Transaction = CType(Thread.GetData(System.Threading.Thread.GetNamedDataSlot("_Deklarit_Transaction")), IDbTransaction)
         End If
