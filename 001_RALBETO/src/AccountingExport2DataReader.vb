@@ -46,6 +46,7 @@ Public Class AccountingExport2DataReader
     End Sub
 
     Private Sub init_reader()
+        If dsDefault IsNot Nothing Then Dispose()
         Initialize()
 
         ' The sort string is rebuilt on each Open, so changes to Order made after construction

@@ -25,7 +25,7 @@ Public Class CypherDataReader : Implements IDisposable
 
 #Region "Inicialization and cleanup"
   Private Sub init_reader()
-    If Not m_Disposed AndAlso dsDefault IsNot Nothing Then Dispose()
+    If dsDefault IsNot Nothing Then Dispose()
     Initialize()
     dsDefault = New DataStore(New Deklarit.Data.SqlServerHandler(), Configuration.ConnectionString)
     m_Disposed = False

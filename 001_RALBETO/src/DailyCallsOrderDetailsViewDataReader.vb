@@ -25,7 +25,7 @@ Public Class DailyCallsOrderDetailsViewDataReader
         End Sub
         
 		Private Sub init_reader
-            If dsDefault IsNot Nothing AndAlso Not m_Disposed Then Dispose()
+            If dsDefault IsNot Nothing Then Dispose()
             OrdersDetailsSelect3 = Nothing : connDefault = Nothing
             Initialize()
             ' Each Open creates a fresh data store, and Dispose disposes it.

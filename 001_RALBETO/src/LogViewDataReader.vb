@@ -16,7 +16,7 @@ Public Class LogViewDataReader
     End Sub
 
     Private Sub init_reader()
-        If Not b_Disposed AndAlso dsDefault IsNot Nothing Then
+        If dsDefault IsNot Nothing Then
             Dispose()
         End If
         Initialize()

@@ -472,7 +472,7 @@ Implements IDisposable
  End Sub
 
  Private Sub init_reader()
-     If Not m_Disposed AndAlso dsDefault IsNot Nothing Then Dispose()
+     If dsDefault IsNot Nothing Then Dispose()
      Initialize()
      ' Every Open creates its own data store.
      dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)

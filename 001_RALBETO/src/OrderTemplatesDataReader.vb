@@ -20,7 +20,7 @@ Public Class OrderTemplatesDataReader
         'Purpose: Create required objects.
        
         'Release the reader of an earlier Open.
-        If Not m_Disposed AndAlso dsDefault IsNot Nothing Then Dispose()
+        If dsDefault IsNot Nothing Then Dispose()
 
         'Initialize variables.
         Initialize()

@@ -29,7 +29,7 @@ Public Class OrdersDataReader
 	''' of an earlier Open and builds a new DataStore. One instance holds one open reader at a time.
 	''' </summary>
 	Private Sub init_reader()
-		If Not m_Disposed AndAlso dsDefault IsNot Nothing Then Dispose()
+		If dsDefault IsNot Nothing Then Dispose()
 		Initialize()
 		dsDefault = New DataStore(New SqlServerHandler(), Configuration.ConnectionString)
 		' Clearing the flag here lets a disposed instance be opened again and then disposed again.

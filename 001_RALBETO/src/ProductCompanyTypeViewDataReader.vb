@@ -65,7 +65,6 @@ Public Class ProductCompanyTypeViewDataReader
 		Dispose()
 		ProductSelect3 = Nothing
 		connDefault = Nothing
-		dsDefault = Nothing
 		Initialize()
 
 		' Order
