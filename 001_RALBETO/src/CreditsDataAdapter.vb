@@ -520,8 +520,8 @@ Public Class CreditsDataAdapter
                     For Each creditsRow In CreditsSet.Credits
                         rowCredits = creditsRow
                         ' Unchanged credits are skipped together with their lines. Lines are
-                        ' written only from InsertCredits, UpdateCredits or Delete, so a changed
-                        ' line under an unchanged Credits row is not saved.
+                        ' written only from InsertCredits, UpdateCredits or Delete, so a credit
+                        ' counts as changed when one of its lines is.
                         If Helpers.IsRowChanged(rowCredits) Then
 
                             ' This must run first. It sets Gx_mode, takes the snapshots and sets

@@ -123,6 +123,9 @@ Public Class CreditsTests
             Assert.Equal(True, db.Execute("SELECT [CreditApproved] FROM [Credits] WHERE [CreditID] = @p0", c.Credit1))
             Assert.Equal(2D, db.Execute("SELECT [AcceptedQuantity] FROM [CreditsLines] WHERE [CreditLineID] = 1"))
             Assert.Equal("1,3", db.Execute("SELECT group_concat([CreditLineID]) FROM (SELECT [CreditLineID] FROM [CreditsLines] ORDER BY 1)"))
+            ds.CreditsLines.FindByCreditIDCreditLineID(c.Credit1, 1).AcceptedQuantity = 3
+            adapter.Update(ds)
+            Assert.Equal(3D, db.Execute("SELECT [AcceptedQuantity] FROM [CreditsLines] WHERE [CreditLineID] = 1"))
 
             ds.Credits(0).Delete()
             adapter.Update(ds)

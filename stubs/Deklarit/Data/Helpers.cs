@@ -6,10 +6,18 @@ namespace Deklarit.Data
 {
     public static class Helpers
     {
-        /// <summary>The row is to be inserted, updated or deleted.</summary>
+        /// <summary>The row is to be inserted, updated or deleted, or one of its child rows through the
+        /// data set's relations is to be inserted or updated: the adapters write lines only while they
+        /// write the parent row (a deleted line already marks its parent modified).</summary>
         public static bool IsRowChanged(DataRow row)
         {
-            return row.RowState == DataRowState.Added || row.RowState == DataRowState.Modified || row.RowState == DataRowState.Deleted;
+            if (row.RowState != DataRowState.Unchanged)
+                return row.RowState == DataRowState.Added || row.RowState == DataRowState.Modified || row.RowState == DataRowState.Deleted;
+            foreach (DataRelation relation in row.Table.ChildRelations)
+                foreach (DataRow child in row.GetChildRows(relation))
+                    if (IsRowChanged(child))
+                        return true;
+            return false;
         }
     }
 
