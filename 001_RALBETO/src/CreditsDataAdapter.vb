@@ -1314,6 +1314,12 @@ Public Class CreditsDataAdapter
 
         cmDeleteCredits.ExecuteStmt()
 
+        ' A foreign key error here means the database holds lines of this credit that were not
+        ' read, so the credit was changed since it was read.
+        If cmDeleteCredits.ForeignKeyError Then
+            Throw New CreditsLinesDataChangedException(String.Format(System.Globalization.CultureInfo.InvariantCulture, _
+             resourceManager.GetString("waschg"), "CreditsLines"))
+        End If
 
         OnCreditsUpdated(New CreditsEventArgs(rowCredits, StatementType.Delete))
 

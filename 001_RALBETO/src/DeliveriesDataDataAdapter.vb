@@ -487,56 +487,59 @@ Public Class DeliveriesDataDataAdapter
 
             i = i + 1
 
-            ' Execute the OrdersDetails select statement.
+            If i = 1 Then
+                ' Execute the OrdersDetails select statement.
 
-            connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
+                connOrdersDetailsSelect1 = dsDefault.GetReadOnlyConnection()
 
-            ' Runs once for every delivery row, on its own read-only connection. That connection
-            ' is taken while DeliverySelect2 is still open and is closed before the outer reader
-            ' advances.
-            cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand( _
-            "SELECT " & _
-                        "T1.[OrderID], " & _
-                        "T1.[ProductID], " & _
-                        "T1.[OrderItemWeight], " & _
-                        "T2.[ProductWeight] " & _
-            "FROM ([OrdersDetails] T1 " & _
-                   "INNER JOIN [Product] T2 " & _
-                   "ON T2.[ProductID] = T1.[ProductID]" & _
-                  ") " & _
-                  "", _
-                  False)
+                ' Runs once, with the first delivery row, on its own read-only connection. The query
+                ' takes every order detail, whatever the delivery, so running it again for each delivery
+                ' would only add the same rows again. That connection is taken while DeliverySelect2
+                ' is still open and is closed before the outer reader advances.
+                cmOrdersDetailsSelect1 = connOrdersDetailsSelect1.GetCommand( _
+                "SELECT " & _
+                            "T1.[OrderID], " & _
+                            "T1.[ProductID], " & _
+                            "T1.[OrderItemWeight], " & _
+                            "T2.[ProductWeight] " & _
+                "FROM ([OrdersDetails] T1 " & _
+                       "INNER JOIN [Product] T2 " & _
+                       "ON T2.[ProductID] = T1.[ProductID]" & _
+                      ") " & _
+                      "", _
+                      False)
 
-            cmOrdersDetailsSelect1.ErrorMask = ErrorMask.FailOnFirstError
+                cmOrdersDetailsSelect1.ErrorMask = ErrorMask.FailOnFirstError
 
-            OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
+                OrdersDetailsSelect1 = cmOrdersDetailsSelect1.FetchData()
 
-            ' Loop through all returned records.
-            Do While cmOrdersDetailsSelect1.HasMoreRows
-                ' Populate the Output Data Attributes from the Data Reader.
-                m_OrderID = dsDefault.Db.GetInt32(OrdersDetailsSelect1, 0, m__OrderIDIsNull)
-                m_ProductID = dsDefault.Db.GetInt32(OrdersDetailsSelect1, 1, m__ProductIDIsNull)
-                m_OrderItemWeight = dsDefault.Db.GetDecimal(OrdersDetailsSelect1, 2, m__OrderItemWeightIsNull)
-                m_ProductWeight = dsDefault.Db.GetDecimal(OrdersDetailsSelect1, 3, m__ProductWeightIsNull)
-                m_ProductWeight = dsDefault.Db.GetDecimal(OrdersDetailsSelect1, 3, m__ProductWeightIsNull)
+                ' Loop through all returned records.
+                Do While cmOrdersDetailsSelect1.HasMoreRows
+                    ' Populate the Output Data Attributes from the Data Reader.
+                    m_OrderID = dsDefault.Db.GetInt32(OrdersDetailsSelect1, 0, m__OrderIDIsNull)
+                    m_ProductID = dsDefault.Db.GetInt32(OrdersDetailsSelect1, 1, m__ProductIDIsNull)
+                    m_OrderItemWeight = dsDefault.Db.GetDecimal(OrdersDetailsSelect1, 2, m__OrderItemWeightIsNull)
+                    m_ProductWeight = dsDefault.Db.GetDecimal(OrdersDetailsSelect1, 3, m__ProductWeightIsNull)
+                    m_ProductWeight = dsDefault.Db.GetDecimal(OrdersDetailsSelect1, 3, m__ProductWeightIsNull)
 
-                rowOrdersDetails = DeliveriesDataSet.OrdersDetails.NewOrdersDetailsRow
+                    rowOrdersDetails = DeliveriesDataSet.OrdersDetails.NewOrdersDetailsRow
 
-                rowOrdersDetails("OrderID") = IIf(m__OrderIDIsNull, DBNull.Value, m_OrderID)
-                rowOrdersDetails("ProductID") = IIf(m__ProductIDIsNull, DBNull.Value, m_ProductID)
-                rowOrdersDetails("OrderItemWeight") = IIf(m__OrderItemWeightIsNull, DBNull.Value, m_OrderItemWeight)
-                rowOrdersDetails("ProductWeight") = IIf(m__ProductWeightIsNull, DBNull.Value, m_ProductWeight)
+                    rowOrdersDetails("OrderID") = IIf(m__OrderIDIsNull, DBNull.Value, m_OrderID)
+                    rowOrdersDetails("ProductID") = IIf(m__ProductIDIsNull, DBNull.Value, m_ProductID)
+                    rowOrdersDetails("OrderItemWeight") = IIf(m__OrderItemWeightIsNull, DBNull.Value, m_OrderItemWeight)
+                    rowOrdersDetails("ProductWeight") = IIf(m__ProductWeightIsNull, DBNull.Value, m_ProductWeight)
 
-                ' Populate the DataSet Data Row from the Output Data Attributes.
-                AddRowOrdersdetails()
+                    ' Populate the DataSet Data Row from the Output Data Attributes.
+                    AddRowOrdersdetails()
 
-                ' Updating the flag with Read is what ends the loop. Without it, the loop would
-                ' keep adding rows from the same reader position.
-                cmOrdersDetailsSelect1.HasMoreRows = OrdersDetailsSelect1.Read()
-            Loop
-            OrdersDetailsSelect1.Close()
+                    ' Updating the flag with Read is what ends the loop. Without it, the loop would
+                    ' keep adding rows from the same reader position.
+                    cmOrdersDetailsSelect1.HasMoreRows = OrdersDetailsSelect1.Read()
+                Loop
+                OrdersDetailsSelect1.Close()
 
-            dsDefault.CloseConnection(connOrdersDetailsSelect1)
+                dsDefault.CloseConnection(connOrdersDetailsSelect1)
+            End If
 
             ' The outer loop ends the same way, only when Read returns False.
             cmDeliverySelect2.HasMoreRows = DeliverySelect2.Read()

@@ -249,9 +249,9 @@ Public Class clsXero
 #Region "ManualJournals"
     Public Function GetManualJournalsByDateRange(ByVal dtStartDate As DateTime, ByVal dtEndDate As DateTime) As List(Of ManualJournal)
         Try
-            ' Only year, month and day of each bound are used, so the time of day is dropped. Both
-            ' comparisons are strict, so journals dated at midnight on either day are not returned.
-            Dim objReport As List(Of ManualJournal) = m_xeroAPICore.ManualJournals.Where("Date > DateTime(" & dtStartDate.Year & "," & dtStartDate.Month & "," & dtStartDate.Day & ") && Date < DateTime(" & dtEndDate.Year & "," & dtEndDate.Month & "," & dtEndDate.Day & ")").Find().ToList
+            ' Only year, month and day of each bound are used, so the time of day is dropped. Journal
+            ' dates are whole days, so both bounds are inclusive.
+            Dim objReport As List(Of ManualJournal) = m_xeroAPICore.ManualJournals.Where("Date >= DateTime(" & dtStartDate.Year & "," & dtStartDate.Month & "," & dtStartDate.Day & ") && Date <= DateTime(" & dtEndDate.Year & "," & dtEndDate.Month & "," & dtEndDate.Day & ")").Find().ToList
             Return objReport
         Catch vex As ValidationException
             Throw vex
@@ -267,9 +267,9 @@ Public Class clsXero
 #Region "Journals"
     Public Function GetJournalsByDateRange(ByVal dtStartDate As DateTime, ByVal dtEndDate As DateTime) As List(Of Journal)
         Try
-            ' Only year, month and day of each bound are used. Both comparisons are strict, so a
-            ' journal created exactly at midnight on either bound is left out.
-            Dim objReport As List(Of Journal) = m_xeroAPICore.Journals.Where("CreatedDateUTC > DateTime(" & dtStartDate.Year & "," & dtStartDate.Month & "," & dtStartDate.Day & ") && CreatedDateUTC < DateTime(" & dtEndDate.Year & "," & dtEndDate.Month & "," & dtEndDate.Day & ") ").Find().ToList
+            ' Only year, month and day of each bound are used. Journals created at any time on the
+            ' start day or the end day are included, so the upper bound is midnight after the end day.
+            Dim objReport As List(Of Journal) = m_xeroAPICore.Journals.Where("CreatedDateUTC >= DateTime(" & dtStartDate.Year & "," & dtStartDate.Month & "," & dtStartDate.Day & ") && CreatedDateUTC < DateTime(" & dtEndDate.AddDays(1).Year & "," & dtEndDate.AddDays(1).Month & "," & dtEndDate.AddDays(1).Day & ") ").Find().ToList
             Return objReport
         Catch vex As ValidationException
             Throw vex
@@ -312,9 +312,8 @@ Public Class clsXero
 #Region "Invoices"
     Public Function GetInvoicesByDateRange(ByVal dtStartDate As DateTime, ByVal dtEndDate As DateTime) As List(Of Invoice)
         Try
-            ' Both bounds are strict and use whole days, so invoices dated at midnight on either
-            ' day are not included.
-            Return m_xeroAPICore.Invoices.Where("Date > DateTime(" & dtStartDate.Year & "," & dtStartDate.Month & "," & dtStartDate.Day & ") && Date < DateTime(" & dtEndDate.Year & "," & dtEndDate.Month & "," & dtEndDate.Day & ")").Find().ToList
+            ' Both bounds use whole days, as invoice dates do, and are inclusive.
+            Return m_xeroAPICore.Invoices.Where("Date >= DateTime(" & dtStartDate.Year & "," & dtStartDate.Month & "," & dtStartDate.Day & ") && Date <= DateTime(" & dtEndDate.Year & "," & dtEndDate.Month & "," & dtEndDate.Day & ")").Find().ToList
         Catch ex As Exception
             Throw ex
         End Try

@@ -174,6 +174,13 @@ Public Class CreditsTests
             Assert.Throws(Of CreditsDataAdapter.CreditsDataChangedException)(Sub() adapter.Update(ds))
 
             ds = New CreditsDataSet()
+            adapter.Fill(ds, c.Credit3)
+            db.Execute("INSERT INTO [CreditsLines] ([CreditID], [CreditLineID], [RequestedQuantity], [AcceptedQuantity], [AcceptedItemPrice], [Notes], [CreditLineApproved], [ProductID]) VALUES (@p0, 1, 1, 1, 1, '', 0, @p1)", c.Credit3, c.Bread)
+            ds.Credits(0).Delete()
+            Assert.Throws(Of CreditsDataAdapter.CreditsLinesDataChangedException)(Sub() adapter.Update(ds))
+            Assert.Equal(1L, db.Execute("SELECT COUNT(*) FROM [Credits] WHERE [CreditID] = @p0", c.Credit3))
+
+            ds = New CreditsDataSet()
             adapter.Fill(ds, c.Credit2)
             ds.Credits(0).Imported = True
             WhileLocked(db, Sub() Assert.Throws(Of CreditsDataAdapter.CreditsDataLockedException)(Sub() adapter.Update(ds)))

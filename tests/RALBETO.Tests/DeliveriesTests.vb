@@ -444,7 +444,7 @@ Public Class DeliveriesTests
             found.Sort()
             Assert.Equal({r.Delivery2, r.Delivery3}, found.ToArray())
             Assert.Equal("BBB222", ds.Delivery.Select("DeliveryID = " & r.Delivery2)(0)("CarPlate"))
-            Assert.Equal(2D, ds.OrdersDetails.Select("OrderItemWeight = 1.2")(0)("ProductWeight"))
+            Assert.Equal(2D, Assert.Single(ds.OrdersDetails.Select("OrderItemWeight = 1.2"))("ProductWeight"))
         End Using
     End Sub
 

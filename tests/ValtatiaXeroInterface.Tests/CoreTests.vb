@@ -130,20 +130,22 @@ Public Class CoreTests
     Public Sub ManualJournals_ByDateRange_LeaveOutThoseAfterTheEnd()
         m_core.ManualJournals.Create(New List(Of ManualJournal) From {
             New ManualJournal With {.Date = New Date(2024, 3, 1)},
-            New ManualJournal With {.Date = New Date(2024, 3, 10)},
+            New ManualJournal With {.Date = New Date(2024, 3, 5)},
+            New ManualJournal With {.Date = New Date(2024, 3, 20)},
             New ManualJournal With {.Date = New Date(2024, 3, 25)}})
 
-        Assert.Equal("10", Joined(m_xero.GetManualJournalsByDateRange(New Date(2024, 3, 5), New Date(2024, 3, 20)), Function(j) j.Date.Day))
+        Assert.Equal("5,20", Joined(m_xero.GetManualJournalsByDateRange(New Date(2024, 3, 5), New Date(2024, 3, 20)), Function(j) j.Date.Day))
     End Sub
 
     <Fact>
     Public Sub Journals_ByDateRange()
         m_core.Journals.Create(New List(Of Journal) From {
             New Journal With {.CreatedDateUTC = New Date(2024, 3, 1)},
-            New Journal With {.CreatedDateUTC = New Date(2024, 3, 10)},
-            New Journal With {.CreatedDateUTC = New Date(2024, 3, 25)}})
+            New Journal With {.CreatedDateUTC = New Date(2024, 3, 5)},
+            New Journal With {.CreatedDateUTC = New Date(2024, 3, 20, 15, 0, 0)},
+            New Journal With {.CreatedDateUTC = New Date(2024, 3, 21)}})
 
-        Assert.Equal("10", Joined(m_xero.GetJournalsByDateRange(New Date(2024, 3, 5), New Date(2024, 3, 20)), Function(j) j.CreatedDateUTC.Day))
+        Assert.Equal("5,20", Joined(m_xero.GetJournalsByDateRange(New Date(2024, 3, 5), New Date(2024, 3, 20)), Function(j) j.CreatedDateUTC.Day))
     End Sub
 
     <Fact>
@@ -176,15 +178,15 @@ Public Class CoreTests
     End Sub
 
     <Fact>
-    Public Sub Invoices_ByDateRange_BoundsAreStrict()
+    Public Sub Invoices_ByDateRange_TakeInBothBoundaryDays()
         Dim bob As New Contact With {.Name = "Bob"}
         m_core.Invoices.Create(New List(Of Invoice) From {
             New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 5)},
-            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 5, 12, 0, 0)},
-            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 19)},
-            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 20)}})
+            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 4)},
+            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 20)},
+            New Invoice With {.Contact = bob, .Date = New Date(2024, 3, 21)}})
 
-        Assert.Equal("05 12:00,19 00:00", Joined(m_xero.GetInvoicesByDateRange(New Date(2024, 3, 5, 9, 0, 0), New Date(2024, 3, 20, 17, 0, 0)), Function(i) i.Date.ToString("dd HH:mm")))
+        Assert.Equal("5,20", Joined(m_xero.GetInvoicesByDateRange(New Date(2024, 3, 5, 9, 0, 0), New Date(2024, 3, 20, 17, 0, 0)), Function(i) i.Date.Day))
     End Sub
 
     <Fact>
